@@ -1,0 +1,1791 @@
+namespace XGEM300PRO.Library
+{
+    using System;
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+
+    public class XGem300ProW
+    {
+        /// <summary>
+        /// The native engine instance. Null before creation and after teardown, and only DeleteCtrl
+        /// sets it back to null once the engine is created.
+        /// </summary>
+        private unsafe IXGem300Pro* m_pLib;
+        /// <summary>
+        /// The native lock that guards access to the engine. Its lifetime ends in DeleteCtrl, where
+        /// it is deleted before its storage is released.
+        /// </summary>
+        private unsafe _RTL_CRITICAL_SECTION* m_pCrSection;
+        private bool m_fEnableLog;
+        /// <summary>
+        /// A native, C-runtime-allocated copy of the log path. It is null when no path is held and
+        /// is released with free during teardown.
+        /// </summary>
+        private unsafe sbyte* m_pszLogPath;
+        /// <summary>
+        /// The GCHandle fields keep each callback delegate reachable while native code holds its
+        /// function pointer. Without them the collector could reclaim a delegate and a later native
+        /// callback would jump into freed memory. Each one is paired with the m_cb field of the
+        /// same name.
+        /// </summary>
+        private GCHandle m_gchGEMCommStateChanged;
+        private GCHandle m_gchGEMControlStateChanged;
+        private GCHandle m_gchGEMECVChanged;
+        private GCHandle m_gchGEMErrorEvent;
+        private GCHandle m_gchGEMNotifyPerformanceWarning;
+        private GCHandle m_gchGEMReportedEvent;
+        private GCHandle m_gchGEMReqChangeECV;
+        private GCHandle m_gchGEMReqDateTime;
+        private GCHandle m_gchGEMReqGetDateTime;
+        private GCHandle m_gchGEMReqOffline;
+        private GCHandle m_gchGEMReqOnline;
+        private GCHandle m_gchGEMReqPP;
+        private GCHandle m_gchGEMReqPPDelete;
+        private GCHandle m_gchGEMReqPPEx;
+        private GCHandle m_gchGEMReqPPFmt;
+        private GCHandle m_gchGEMReqPPFmtSend;
+        private GCHandle m_gchGEMReqPPFmtSend2;
+        private GCHandle m_gchGEMReqPPList;
+        private GCHandle m_gchGEMReqPPLoadInquire;
+        private GCHandle m_gchGEMReqPPSend;
+        private GCHandle m_gchGEMReqPPSendEx;
+        private GCHandle m_gchGEMReqRemoteCommand;
+        private GCHandle m_gchGEMRspAllECInfo;
+        private GCHandle m_gchGEMRspGetDateTime;
+        private GCHandle m_gchGEMRspLoopback;
+        private GCHandle m_gchGEMRspPP;
+        private GCHandle m_gchGEMRspPPEx;
+        private GCHandle m_gchGEMRspPPFmt;
+        private GCHandle m_gchGEMRspPPFmt2;
+        private GCHandle m_gchGEMRspPPFmtSend;
+        private GCHandle m_gchGEMRspPPFmtVerification;
+        private GCHandle m_gchGEMRspPPLoadInquire;
+        private GCHandle m_gchGEMRspPPSend;
+        private GCHandle m_gchGEMRspPPSendEx;
+        private GCHandle m_gchGEMSecondaryMsgReceived;
+        private GCHandle m_gchGEMSpoolStateChanged;
+        private GCHandle m_gchGEMTerminalMessage;
+        private GCHandle m_gchGEMTerminalMultiMessage;
+        private GCHandle m_gchSECSMessageReceived;
+        private GCHandle m_gchXGEMStateEvent;
+        private GCHandle m_gchGEMReportedEvent2;
+        private GCHandle m_gchRecvSignal;
+        private GCHandle m_gchGEMReqEnhancedPPSend;
+        private GCHandle m_gchGEMRspEnhancedPPSend;
+        private GCHandle m_gchGEMReqEnhancedPP;
+        private GCHandle m_gchGEMRspEnhancedPP;
+        private GCHandle m_gchGEMReqEnhancedPPList;
+        private GCHandle m_gchGEMReqEnhancedPPDelete;
+        private GCHandle m_gchCMSAccessModeStateChanged;
+        private GCHandle m_gchCMSAssociationStateChanged;
+        private GCHandle m_gchCMSCancelAllCarrierOut;
+        private GCHandle m_gchCMSCarrierAccessStatusChanged;
+        private GCHandle m_gchCMSCarrierDeleted;
+        private GCHandle m_gchCMSCarrierIDStatusChanged;
+        private GCHandle m_gchCMSCarrierIDVerifyDisplay;
+        private GCHandle m_gchCMSCarrierInStart;
+        private GCHandle m_gchCMSCarrierReCreated;
+        private GCHandle m_gchCMSCarrierVerifyFailed;
+        private GCHandle m_gchCMSCarrierVerifySucceeded;
+        private GCHandle m_gchCMSReqCancelCarrier;
+        private GCHandle m_gchCMSReqCancelCarrierAtPort;
+        private GCHandle m_gchCMSReqCancelCarrierOut;
+        private GCHandle m_gchCMSReqCarrierIn;
+        private GCHandle m_gchCMSReqCarrierOut;
+        private GCHandle m_gchCMSReqCarrierRelease;
+        private GCHandle m_gchCMSReqCarrierTagReadData;
+        private GCHandle m_gchCMSReqCarrierTagWriteData;
+        private GCHandle m_gchCMSReqChangeAccess;
+        private GCHandle m_gchCMSReqChangeServiceStatus;
+        private GCHandle m_gchCMSReservationStateChanged;
+        private GCHandle m_gchCMSRspBind;
+        private GCHandle m_gchCMSRspCancelBind;
+        private GCHandle m_gchCMSRspCancelCarrier;
+        private GCHandle m_gchCMSRspCarrierIn;
+        private GCHandle m_gchCMSRspCarrierOut;
+        private GCHandle m_gchCMSRspCarrierReCreate;
+        private GCHandle m_gchCMSRspChangeAccess;
+        private GCHandle m_gchCMSRspChangeServiceStatus;
+        private GCHandle m_gchCMSRspProceedCarrier;
+        private GCHandle m_gchCMSServiceReceived;
+        private GCHandle m_gchCMSSlotMapStatusChanged;
+        private GCHandle m_gchCMSSlotMapVerifyDisplay;
+        private GCHandle m_gchCMSSubstrateCountChanged;
+        private GCHandle m_gchCMSTransferStateChanged;
+        private GCHandle m_gchCMSUsageChanged;
+        private GCHandle m_gchPJCreated;
+        private GCHandle m_gchPJCreatedEx;
+        private GCHandle m_gchPJDeleted;
+        private GCHandle m_gchPJManualStartDisplay;
+        private GCHandle m_gchPJReqCommand;
+        private GCHandle m_gchPJReqSetMtrlOrder;
+        private GCHandle m_gchPJReqSetRecipeVariable;
+        private GCHandle m_gchPJReqSetRecipeVariableEx;
+        private GCHandle m_gchPJReqSetStartMethod;
+        private GCHandle m_gchPJReqVerify;
+        private GCHandle m_gchPJReqVerifyEx;
+        private GCHandle m_gchPJRspCommand;
+        private GCHandle m_gchPJRspCreate;
+        private GCHandle m_gchPJRspGetAllJobID;
+        private GCHandle m_gchPJRspGetJob;
+        private GCHandle m_gchPJRspGetJobEx;
+        private GCHandle m_gchPJSettingUpStart;
+        private GCHandle m_gchPJStateChanged;
+        private GCHandle m_gchCJCreated;
+        private GCHandle m_gchCJDeleted;
+        private GCHandle m_gchCJGetHOQJob;
+        private GCHandle m_gchCJHOQJobChanged;
+        private GCHandle m_gchCJManualStartDisplay;
+        private GCHandle m_gchCJReqCommand;
+        private GCHandle m_gchCJReqVerify;
+        private GCHandle m_gchCJRspCommand;
+        private GCHandle m_gchCJRspCreate;
+        private GCHandle m_gchCJRspGetAllJobID;
+        private GCHandle m_gchCJRspGetJob;
+        private GCHandle m_gchCJRspHOQJob;
+        private GCHandle m_gchCJRspSelect;
+        private GCHandle m_gchCJStateChanged;
+        private GCHandle m_gchSTSBatchLocStateChanged;
+        private GCHandle m_gchSTSConfirmDisplay;
+        private GCHandle m_gchSTSConfirmFailed;
+        private GCHandle m_gchSTSConfirmSucceeded;
+        private GCHandle m_gchSTSProcessingChanged;
+        private GCHandle m_gchSTSReadingChanged;
+        private GCHandle m_gchSTSReqCancelSubstrate;
+        private GCHandle m_gchSTSReqCreateSubstrate;
+        private GCHandle m_gchSTSReqDeleteSubstrate;
+        private GCHandle m_gchSTSReqUpdateSubstrate;
+        private GCHandle m_gchSTSRspCancelSubstrate;
+        private GCHandle m_gchSTSRspCreateSubstrate;
+        private GCHandle m_gchSTSRspDeleteSubstrate;
+        private GCHandle m_gchSTSSubstLocStateChanged;
+        private GCHandle m_gchSTSSubstrateCreated;
+        private GCHandle m_gchSTSSubstrateDeleted;
+        private GCHandle m_gchSTSTransportChanged;
+        private GCHandle m_gchEPTStateChanged;
+        /// <summary>
+        /// The m_cb fields hold the delegates handed to native code, one per native callback kind.
+        /// The matching m_gch handle is what keeps each delegate alive; the field alone is tied to
+        /// this wrapper's lifetime.
+        /// </summary>
+        private CLR_ON_GEM_COMM_STATE_CHANGED m_cbGEMCommStateChanged;
+        private CLR_ON_GEM_CONTROL_STATE_CHANGED m_cbGEMControlStateChanged;
+        private CLR_ON_GEM_ECV_CHANGED m_cbGEMECVChanged;
+        private CLR_ON_GEM_ERROR_EVENT m_cbGEMErrorEvent;
+        private CLR_ON_GEM_NOTIFY_PERFORMANCE_WARNING m_cbGEMNotifyPerformanceWarning;
+        private CLR_ON_GEM_REPORTED_EVENT m_cbGEMReportedEvent;
+        private CLR_ON_GEM_REQ_CHANGE_ECV m_cbGEMReqChangeECV;
+        private CLR_ON_GEM_REQ_DATE_TIME m_cbGEMReqDateTime;
+        private CLR_ON_GEM_REQ_GET_DATE_TIME m_cbGEMReqGetDateTime;
+        private CLR_ON_GEM_REQ_OFFLINE m_cbGEMReqOffline;
+        private CLR_ON_GEM_REQ_ONLINE m_cbGEMReqOnline;
+        private CLR_ON_GEM_REQ_PP m_cbGEMReqPP;
+        private CLR_ON_GEM_REQ_PP_DELETE m_cbGEMReqPPDelete;
+        private CLR_ON_GEM_REQ_PP_EX m_cbGEMReqPPEx;
+        private CLR_ON_GEM_REQ_PP_FMT m_cbGEMReqPPFmt;
+        private CLR_ON_GEM_REQ_PP_FMT_SEND m_cbGEMReqPPFmtSend;
+        private CLR_ON_GEM_REQ_PP_FMT_SEND2 m_cbGEMReqPPFmtSend2;
+        private CLR_ON_GEM_REQ_PP_LIST m_cbGEMReqPPList;
+        private CLR_ON_GEM_REQ_PP_LOAD_INQUIRE m_cbGEMReqPPLoadInquire;
+        private CLR_ON_GEM_REQ_PP_SEND m_cbGEMReqPPSend;
+        private CLR_ON_GEM_REQ_PP_SEND_EX m_cbGEMReqPPSendEx;
+        private CLR_ON_GEM_REQ_REMOTE_COMMAND m_cbGEMReqRemoteCommand;
+        private CLR_ON_GEM_RSP_ALL_EC_INFO m_cbGEMRspAllECInfo;
+        private CLR_ON_GEM_RSP_GET_DATE_TIME m_cbGEMRspGetDateTime;
+        private CLR_ON_GEM_RSP_LOOPBACK m_cbGEMRspLoopback;
+        private CLR_ON_GEM_RSP_PP m_cbGEMRspPP;
+        private CLR_ON_GEM_RSP_PP_EX m_cbGEMRspPPEx;
+        private CLR_ON_GEM_RSP_PP_FMT m_cbGEMRspPPFmt;
+        private CLR_ON_GEM_RSP_PP_FMT2 m_cbGEMRspPPFmt2;
+        private CLR_ON_GEM_RSP_PP_FMT_SEND m_cbGEMRspPPFmtSend;
+        private CLR_ON_GEM_RSP_PP_FMT_VERIFICATION m_cbGEMRspPPFmtVerification;
+        private CLR_ON_GEM_RSP_PP_LOAD_INQUIRE m_cbGEMRspPPLoadInquire;
+        private CLR_ON_GEM_RSP_PP_SEND m_cbGEMRspPPSend;
+        private CLR_ON_GEM_RSP_PP_SEND_EX m_cbGEMRspPPSendEx;
+        private CLR_ON_GEM_SECONDARY_MSG_RECEIVED m_cbGEMSecondaryMsgReceived;
+        private CLR_ON_GEM_SPOOL_STATE_CHANGED m_cbGEMSpoolStateChanged;
+        private CLR_ON_GEM_TERMINAL_MESSAGE m_cbGEMTerminalMessage;
+        private CLR_ON_GEM_TERMINAL_MULTI_MESSAGE m_cbGEMTerminalMultiMessage;
+        private CLR_ON_SECS_MESSAGE_RECEIVED m_cbSECSMessageReceived;
+        private CLR_ON_XGEM_STATE_EVENT m_cbXGEMStateEvent;
+        private CLR_ON_GEM_REPORTED_EVENT2 m_cbGEMReportedEvent2;
+        private CLR_ON_RECV_SIGNAL m_cbRecvSignal;
+        private CLR_ON_GEM_REQ_ENHANCED_PP_SEND m_cbGEMReqEnhancedPPSend;
+        private CLR_ON_GEM_RSP_ENHANCED_PP_SEND m_cbGEMRspEnhancedPPSend;
+        private CLR_ON_GEM_REQ_ENHANCED_PP m_cbGEMReqEnhancedPP;
+        private CLR_ON_GEM_RSP_ENHANCED_PP m_cbGEMRspEnhancedPP;
+        private CLR_ON_GEM_REQ_ENHANCED_PP_LIST m_cbGEMReqEnhancedPPList;
+        private CLR_ON_GEM_REQ_ENHANCED_PP_DELETE m_cbGEMReqEnhancedPPDelete;
+        private CLR_ON_CMS_ACCESS_MODE_STATE_CHANGED m_cbCMSAccessModeStateChanged;
+        private CLR_ON_CMS_ASSOCIATION_STATE_CHANGED m_cbCMSAssociationStateChanged;
+        private CLR_ON_CMS_CANCEL_ALL_CARRIER_OUT m_cbCMSCancelAllCarrierOut;
+        private CLR_ON_CMS_CARRIER_ACCESS_STATUS_CHANGED m_cbCMSCarrierAccessStatusChanged;
+        private CLR_ON_CMS_CARRIER_DELETED m_cbCMSCarrierDeleted;
+        private CLR_ON_CMS_CARRIER_ID_STATUS_CHANGED m_cbCMSCarrierIDStatusChanged;
+        private CLR_ON_CMS_CARRIER_ID_VERIFY_DISPLAY m_cbCMSCarrierIDVerifyDisplay;
+        private CLR_ON_CMS_CARRIER_IN_START m_cbCMSCarrierInStart;
+        private CLR_ON_CMS_CARRIER_RE_CREATED m_cbCMSCarrierReCreated;
+        private CLR_ON_CMS_CARRIER_VERIFY_FAILED m_cbCMSCarrierVerifyFailed;
+        private CLR_ON_CMS_CARRIER_VERIFY_SUCCEEDED m_cbCMSCarrierVerifySucceeded;
+        private CLR_ON_CMS_REQ_CANCEL_CARRIER m_cbCMSReqCancelCarrier;
+        private CLR_ON_CMS_REQ_CANCEL_CARRIER_AT_PORT m_cbCMSReqCancelCarrierAtPort;
+        private CLR_ON_CMS_REQ_CANCEL_CARRIER_OUT m_cbCMSReqCancelCarrierOut;
+        private CLR_ON_CMS_REQ_CARRIER_IN m_cbCMSReqCarrierIn;
+        private CLR_ON_CMS_REQ_CARRIER_OUT m_cbCMSReqCarrierOut;
+        private CLR_ON_CMS_REQ_CARRIER_RELEASE m_cbCMSReqCarrierRelease;
+        private CLR_ON_CMS_REQ_CARRIER_TAG_READ_DATA m_cbCMSReqCarrierTagReadData;
+        private CLR_ON_CMS_REQ_CARRIER_TAG_WRITE_DATA m_cbCMSReqCarrierTagWriteData;
+        private CLR_ON_CMS_REQ_CHANGE_ACCESS m_cbCMSReqChangeAccess;
+        private CLR_ON_CMS_REQ_CHANGE_SERVICE_STATUS m_cbCMSReqChangeServiceStatus;
+        private CLR_ON_CMS_RESERVATION_STATE_CHANGED m_cbCMSReservationStateChanged;
+        private CLR_ON_CMS_RSP_BIND m_cbCMSRspBind;
+        private CLR_ON_CMS_RSP_CANCEL_BIND m_cbCMSRspCancelBind;
+        private CLR_ON_CMS_RSP_CANCEL_CARRIER m_cbCMSRspCancelCarrier;
+        private CLR_ON_CMS_RSP_CARRIER_IN m_cbCMSRspCarrierIn;
+        private CLR_ON_CMS_RSP_CARRIER_OUT m_cbCMSRspCarrierOut;
+        private CLR_ON_CMS_RSP_CARRIER_RE_CREATE m_cbCMSRspCarrierReCreate;
+        private CLR_ON_CMS_RSP_CHANGE_ACCESS m_cbCMSRspChangeAccess;
+        private CLR_ON_CMS_RSP_CHANGE_SERVICE_STATUS m_cbCMSRspChangeServiceStatus;
+        private CLR_ON_CMS_RSP_PROCEED_CARRIER m_cbCMSRspProceedCarrier;
+        private CLR_ON_CMS_SERVICE_RECEIVED m_cbCMSServiceReceived;
+        private CLR_ON_CMS_SLOT_MAP_STATUS_CHANGED m_cbCMSSlotMapStatusChanged;
+        private CLR_ON_CMS_SLOT_MAP_VERIFY_DISPLAY m_cbCMSSlotMapVerifyDisplay;
+        private CLR_ON_CMS_SUBSTRATE_COUNT_CHANGED m_cbCMSSubstrateCountChanged;
+        private CLR_ON_CMS_TRANSFER_STATE_CHANGED m_cbCMSTransferStateChanged;
+        private CLR_ON_CMS_USAGE_CHANGED m_cbCMSUsageChanged;
+        private CLR_ON_PJ_CREATED m_cbPJCreated;
+        private CLR_ON_PJ_CREATED_EX m_cbPJCreatedEx;
+        private CLR_ON_PJ_DELETED m_cbPJDeleted;
+        private CLR_ON_PJ_MANUAL_START_DISPLAY m_cbPJManualStartDisplay;
+        private CLR_ON_PJ_REQ_COMMAND m_cbPJReqCommand;
+        private CLR_ON_PJ_REQ_SET_MTRL_ORDER m_cbPJReqSetMtrlOrder;
+        private CLR_ON_PJ_REQ_SET_RECIPE_VARIABLE m_cbPJReqSetRecipeVariable;
+        private CLR_ON_PJ_REQ_SET_RECIPE_VARIABLE_EX m_cbPJReqSetRecipeVariableEx;
+        private CLR_ON_PJ_REQ_SET_START_METHOD m_cbPJReqSetStartMethod;
+        private CLR_ON_PJ_REQ_VERIFY m_cbPJReqVerify;
+        private CLR_ON_PJ_REQ_VERIFY_EX m_cbPJReqVerifyEx;
+        private CLR_ON_PJ_RSP_COMMAND m_cbPJRspCommand;
+        private CLR_ON_PJ_RSP_CREATE m_cbPJRspCreate;
+        private CLR_ON_PJ_RSP_GET_ALL_JOB_ID m_cbPJRspGetAllJobID;
+        private CLR_ON_PJ_RSP_GET_JOB m_cbPJRspGetJob;
+        private CLR_ON_PJ_RSP_GET_JOB_EX m_cbPJRspGetJobEx;
+        private CLR_ON_PJ_SETTING_UP_START m_cbPJSettingUpStart;
+        private CLR_ON_PJ_STATE_CHANGED m_cbPJStateChanged;
+        private CLR_ON_CJ_CREATED m_cbCJCreated;
+        private CLR_ON_CJ_DELETED m_cbCJDeleted;
+        private CLR_ON_CJ_GET_HOQ_JOB m_cbCJGetHOQJob;
+        private CLR_ON_CJ_HOQ_JOB_CHANGED m_cbCJHOQJobChanged;
+        private CLR_ON_CJ_MANUAL_START_DISPLAY m_cbCJManualStartDisplay;
+        private CLR_ON_CJ_REQ_COMMAND m_cbCJReqCommand;
+        private CLR_ON_CJ_REQ_VERIFY m_cbCJReqVerify;
+        private CLR_ON_CJ_RSP_COMMAND m_cbCJRspCommand;
+        private CLR_ON_CJ_RSP_CREATE m_cbCJRspCreate;
+        private CLR_ON_CJ_RSP_GET_ALL_JOB_ID m_cbCJRspGetAllJobID;
+        private CLR_ON_CJ_RSP_GET_JOB m_cbCJRspGetJob;
+        private CLR_ON_CJ_RSP_HOQ_JOB m_cbCJRspHOQJob;
+        private CLR_ON_CJ_RSP_SELECT m_cbCJRspSelect;
+        private CLR_ON_CJ_STATE_CHANGED m_cbCJStateChanged;
+        private CLR_ON_STS_BATCH_LOC_STATE_CHANGED m_cbSTSBatchLocStateChanged;
+        private CLR_ON_STS_CONFIRM_DISPLAY m_cbSTSConfirmDisplay;
+        private CLR_ON_STS_CONFIRM_FAILED m_cbSTSConfirmFailed;
+        private CLR_ON_STS_CONFIRM_SUCCEEDED m_cbSTSConfirmSucceeded;
+        private CLR_ON_STS_PROCESSING_CHANGED m_cbSTSProcessingChanged;
+        private CLR_ON_STS_READING_CHANGED m_cbSTSReadingChanged;
+        private CLR_ON_STS_REQ_CANCEL_SUBSTRATE m_cbSTSReqCancelSubstrate;
+        private CLR_ON_STS_REQ_CREATE_SUBSTRATE m_cbSTSReqCreateSubstrate;
+        private CLR_ON_STS_REQ_DELETE_SUBSTRATE m_cbSTSReqDeleteSubstrate;
+        private CLR_ON_STS_REQ_UPDATE_SUBSTRATE m_cbSTSReqUpdateSubstrate;
+        private CLR_ON_STS_RSP_CANCEL_SUBSTRATE m_cbSTSRspCancelSubstrate;
+        private CLR_ON_STS_RSP_CREATE_SUBSTRATE m_cbSTSRspCreateSubstrate;
+        private CLR_ON_STS_RSP_DELETE_SUBSTRATE m_cbSTSRspDeleteSubstrate;
+        private CLR_ON_STS_SUBST_LOC_STATE_CHANGED m_cbSTSSubstLocStateChanged;
+        private CLR_ON_STS_SUBSTRATE_CREATED m_cbSTSSubstrateCreated;
+        private CLR_ON_STS_SUBSTRATE_DELETED m_cbSTSSubstrateDeleted;
+        private CLR_ON_STS_TRANSPORT_CHANGED m_cbSTSTransportChanged;
+        private CLR_ON_EPT_STATE_CHANGED m_cbEPTStateChanged;
+
+        /// <summary>
+        /// The public events forward native notifications to subscribers. Handlers run on whatever
+        /// thread the Fire_ method is called on, so subscribers that touch UI or shared state must
+        /// marshal or lock on their own.
+        /// </summary>
+        public event OnGEMCommStateChanged OnGEMCommStateChanged;
+
+        public event OnGEMControlStateChanged OnGEMControlStateChanged;
+
+        public event OnGEMECVChanged OnGEMECVChanged;
+
+        public event OnGEMErrorEvent OnGEMErrorEvent;
+
+        public event OnGEMNotifyPerformanceWarning OnGEMNotifyPerformanceWarning;
+
+        public event OnGEMReportedEvent OnGEMReportedEvent;
+
+        public event OnGEMReqChangeECV OnGEMReqChangeECV;
+
+        public event OnGEMReqDateTime OnGEMReqDateTime;
+
+        public event OnGEMReqGetDateTime OnGEMReqGetDateTime;
+
+        public event OnGEMReqOffline OnGEMReqOffline;
+
+        public event OnGEMReqOnline OnGEMReqOnline;
+
+        public event OnGEMReqPP OnGEMReqPP;
+
+        public event OnGEMReqPPDelete OnGEMReqPPDelete;
+
+        public event OnGEMReqPPEx OnGEMReqPPEx;
+
+        public event OnGEMReqPPFmt OnGEMReqPPFmt;
+
+        public event OnGEMReqPPFmtSend OnGEMReqPPFmtSend;
+
+        public event OnGEMReqPPFmtSend2 OnGEMReqPPFmtSend2;
+
+        public event OnGEMReqPPList OnGEMReqPPList;
+
+        public event OnGEMReqPPLoadInquire OnGEMReqPPLoadInquire;
+
+        public event OnGEMReqPPSend OnGEMReqPPSend;
+
+        public event OnGEMReqPPSendEx OnGEMReqPPSendEx;
+
+        public event OnGEMReqRemoteCommand OnGEMReqRemoteCommand;
+
+        public event OnGEMRspAllECInfo OnGEMRspAllECInfo;
+
+        public event OnGEMRspGetDateTime OnGEMRspGetDateTime;
+
+        public event OnGEMRspLoopback OnGEMRspLoopback;
+
+        public event OnGEMRspPP OnGEMRspPP;
+
+        public event OnGEMRspPPEx OnGEMRspPPEx;
+
+        public event OnGEMRspPPFmt OnGEMRspPPFmt;
+
+        public event OnGEMRspPPFmt2 OnGEMRspPPFmt2;
+
+        public event OnGEMRspPPFmtSend OnGEMRspPPFmtSend;
+
+        public event OnGEMRspPPFmtVerification OnGEMRspPPFmtVerification;
+
+        public event OnGEMRspPPLoadInquire OnGEMRspPPLoadInquire;
+
+        public event OnGEMRspPPSend OnGEMRspPPSend;
+
+        public event OnGEMRspPPSendEx OnGEMRspPPSendEx;
+
+        public event OnGEMSecondaryMsgReceived OnGEMSecondaryMsgReceived;
+
+        public event OnGEMSpoolStateChanged OnGEMSpoolStateChanged;
+
+        public event OnGEMTerminalMessage OnGEMTerminalMessage;
+
+        public event OnGEMTerminalMultiMessage OnGEMTerminalMultiMessage;
+
+        public event OnSECSMessageReceived OnSECSMessageReceived;
+
+        public event OnXGEMStateEvent OnXGEMStateEvent;
+
+        public event OnGEMReportedEvent2 OnGEMReportedEvent2;
+
+        public event OnRecvSignal OnRecvSignal;
+
+        public event OnGEMReqEnhancedPPSend OnGEMReqEnhancedPPSend;
+
+        public event OnGEMRspEnhancedPPSend OnGEMRspEnhancedPPSend;
+
+        public event OnGEMReqEnhancedPP OnGEMReqEnhancedPP;
+
+        public event OnGEMRspEnhancedPP OnGEMRspEnhancedPP;
+
+        public event OnGEMReqEnhancedPPList OnGEMReqEnhancedPPList;
+
+        public event OnGEMReqEnhancedPPDelete OnGEMReqEnhancedPPDelete;
+
+        public event OnCMSAccessModeStateChanged OnCMSAccessModeStateChanged;
+
+        public event OnCMSAssociationStateChanged OnCMSAssociationStateChanged;
+
+        public event OnCMSCancelAllCarrierOut OnCMSCancelAllCarrierOut;
+
+        public event OnCMSCarrierAccessStatusChanged OnCMSCarrierAccessStatusChanged;
+
+        public event OnCMSCarrierDeleted OnCMSCarrierDeleted;
+
+        public event OnCMSCarrierIDStatusChanged OnCMSCarrierIDStatusChanged;
+
+        public event OnCMSCarrierIDVerifyDisplay OnCMSCarrierIDVerifyDisplay;
+
+        public event OnCMSCarrierInStart OnCMSCarrierInStart;
+
+        public event OnCMSCarrierReCreated OnCMSCarrierReCreated;
+
+        public event OnCMSCarrierVerifyFailed OnCMSCarrierVerifyFailed;
+
+        public event OnCMSCarrierVerifySucceeded OnCMSCarrierVerifySucceeded;
+
+        public event OnCMSReqCancelCarrier OnCMSReqCancelCarrier;
+
+        public event OnCMSReqCancelCarrierAtPort OnCMSReqCancelCarrierAtPort;
+
+        public event OnCMSReqCancelCarrierOut OnCMSReqCancelCarrierOut;
+
+        public event OnCMSReqCarrierIn OnCMSReqCarrierIn;
+
+        public event OnCMSReqCarrierOut OnCMSReqCarrierOut;
+
+        public event OnCMSReqCarrierRelease OnCMSReqCarrierRelease;
+
+        public event OnCMSReqCarrierTagReadData OnCMSReqCarrierTagReadData;
+
+        public event OnCMSReqCarrierTagWriteData OnCMSReqCarrierTagWriteData;
+
+        public event OnCMSReqChangeAccess OnCMSReqChangeAccess;
+
+        public event OnCMSReqChangeServiceStatus OnCMSReqChangeServiceStatus;
+
+        public event OnCMSReservationStateChanged OnCMSReservationStateChanged;
+
+        public event OnCMSRspBind OnCMSRspBind;
+
+        public event OnCMSRspCancelBind OnCMSRspCancelBind;
+
+        public event OnCMSRspCancelCarrier OnCMSRspCancelCarrier;
+
+        public event OnCMSRspCarrierIn OnCMSRspCarrierIn;
+
+        public event OnCMSRspCarrierOut OnCMSRspCarrierOut;
+
+        public event OnCMSRspCarrierReCreate OnCMSRspCarrierReCreate;
+
+        public event OnCMSRspChangeAccess OnCMSRspChangeAccess;
+
+        public event OnCMSRspChangeServiceStatus OnCMSRspChangeServiceStatus;
+
+        public event OnCMSRspProceedCarrier OnCMSRspProceedCarrier;
+
+        public event OnCMSServiceReceived OnCMSServiceReceived;
+
+        public event OnCMSSlotMapStatusChanged OnCMSSlotMapStatusChanged;
+
+        public event OnCMSSlotMapVerifyDisplay OnCMSSlotMapVerifyDisplay;
+
+        public event OnCMSSubstrateCountChanged OnCMSSubstrateCountChanged;
+
+        public event OnCMSTransferStateChanged OnCMSTransferStateChanged;
+
+        public event OnCMSUsageChanged OnCMSUsageChanged;
+
+        public event OnPJCreated OnPJCreated;
+
+        public event OnPJCreatedEx OnPJCreatedEx;
+
+        public event OnPJDeleted OnPJDeleted;
+
+        public event OnPJManualStartDisplay OnPJManualStartDisplay;
+
+        public event OnPJReqCommand OnPJReqCommand;
+
+        public event OnPJReqSetMtrlOrder OnPJReqSetMtrlOrder;
+
+        public event OnPJReqSetRecipeVariable OnPJReqSetRecipeVariable;
+
+        public event OnPJReqSetRecipeVariableEx OnPJReqSetRecipeVariableEx;
+
+        public event OnPJReqSetStartMethod OnPJReqSetStartMethod;
+
+        public event OnPJReqVerify OnPJReqVerify;
+
+        public event OnPJReqVerifyEx OnPJReqVerifyEx;
+
+        public event OnPJRspCommand OnPJRspCommand;
+
+        public event OnPJRspCreate OnPJRspCreate;
+
+        public event OnPJRspGetAllJobID OnPJRspGetAllJobID;
+
+        public event OnPJRspGetJob OnPJRspGetJob;
+
+        public event OnPJRspGetJobEx OnPJRspGetJobEx;
+
+        public event OnPJSettingUpStart OnPJSettingUpStart;
+
+        public event OnPJStateChanged OnPJStateChanged;
+
+        public event OnCJCreated OnCJCreated;
+
+        public event OnCJDeleted OnCJDeleted;
+
+        public event OnCJGetHOQJob OnCJGetHOQJob;
+
+        public event OnCJHOQJobChanged OnCJHOQJobChanged;
+
+        public event OnCJManualStartDisplay OnCJManualStartDisplay;
+
+        public event OnCJReqCommand OnCJReqCommand;
+
+        public event OnCJReqVerify OnCJReqVerify;
+
+        public event OnCJRspCommand OnCJRspCommand;
+
+        public event OnCJRspCreate OnCJRspCreate;
+
+        public event OnCJRspGetAllJobID OnCJRspGetAllJobID;
+
+        public event OnCJRspGetJob OnCJRspGetJob;
+
+        public event OnCJRspHOQJob OnCJRspHOQJob;
+
+        public event OnCJRspSelect OnCJRspSelect;
+
+        public event OnCJStateChanged OnCJStateChanged;
+
+        public event OnSTSBatchLocStateChanged OnSTSBatchLocStateChanged;
+
+        public event OnSTSConfirmDisplay OnSTSConfirmDisplay;
+
+        public event OnSTSConfirmFailed OnSTSConfirmFailed;
+
+        public event OnSTSConfirmSucceeded OnSTSConfirmSucceeded;
+
+        public event OnSTSProcessingChanged OnSTSProcessingChanged;
+
+        public event OnSTSReadingChanged OnSTSReadingChanged;
+
+        public event OnSTSReqCancelSubstrate OnSTSReqCancelSubstrate;
+
+        public event OnSTSReqCreateSubstrate OnSTSReqCreateSubstrate;
+
+        public event OnSTSReqDeleteSubstrate OnSTSReqDeleteSubstrate;
+
+        public event OnSTSReqUpdateSubstrate OnSTSReqUpdateSubstrate;
+
+        public event OnSTSRspCancelSubstrate OnSTSRspCancelSubstrate;
+
+        public event OnSTSRspCreateSubstrate OnSTSRspCreateSubstrate;
+
+        public event OnSTSRspDeleteSubstrate OnSTSRspDeleteSubstrate;
+
+        public event OnSTSSubstLocStateChanged OnSTSSubstLocStateChanged;
+
+        public event OnSTSSubstrateCreated OnSTSSubstrateCreated;
+
+        public event OnSTSSubstrateDeleted OnSTSSubstrateDeleted;
+
+        public event OnSTSTransportChanged OnSTSTransportChanged;
+
+        public event OnEPTStateChanged OnEPTStateChanged;
+
+        /// <summary>
+        /// Each Fire_ method copies the event into a local before the null test. Without the copy,
+        /// a subscriber removing the last handler on another thread between the test and the call
+        /// would leave a null delegate and throw NullReferenceException. With no subscribers the
+        /// notification is dropped silently.
+        /// </summary>
+        private void Fire_GEMCommStateChanged(int nState)
+        {
+            OnGEMCommStateChanged handler1 = OnGEMCommStateChanged;
+            if (handler1 != null)
+            {
+                // Handlers run in subscription order on the calling thread. An exception thrown by
+                // one handler stops the rest and propagates back to this method's caller.
+                handler1(nState);
+            }
+        }
+
+        private void Fire_GEMControlStateChanged(int nState)
+        {
+            OnGEMControlStateChanged handler1 = OnGEMControlStateChanged;
+            if (handler1 != null)
+            {
+                handler1(nState);
+            }
+        }
+
+        /// <summary>
+        /// Passes the interface name and error code through unchanged. No code here interprets or
+        /// filters the error.
+        /// </summary>
+        private void Fire_GEMErrorEvent(string sInterfaceName, int nErrorCode)
+        {
+            OnGEMErrorEvent handler1 = OnGEMErrorEvent;
+            if (handler1 != null)
+            {
+                handler1(sInterfaceName, nErrorCode);
+            }
+        }
+
+        private void Fire_GEMNotifyPerformanceWarning(int nLevel)
+        {
+            OnGEMNotifyPerformanceWarning handler1 = OnGEMNotifyPerformanceWarning;
+            if (handler1 != null)
+            {
+                handler1(nLevel);
+            }
+        }
+
+        private void Fire_GEMReportedEvent(int nEventID)
+        {
+            OnGEMReportedEvent handler1 = OnGEMReportedEvent;
+            if (handler1 != null)
+            {
+                handler1(nEventID);
+            }
+        }
+
+        /// <summary>
+        /// Request methods carry nMsgId so the subscriber can tie its reply to this request. The id
+        /// is passed through as received.
+        /// </summary>
+        private void Fire_GEMReqDateTime(int nMsgId, string sSystemTime)
+        {
+            OnGEMReqDateTime handler1 = OnGEMReqDateTime;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sSystemTime);
+            }
+        }
+
+        private void Fire_GEMReqGetDateTime(int nMsgId)
+        {
+            OnGEMReqGetDateTime handler1 = OnGEMReqGetDateTime;
+            if (handler1 != null)
+            {
+                handler1(nMsgId);
+            }
+        }
+
+        /// <summary>
+        /// The from and to states are passed through as received; no transition is checked here.
+        /// </summary>
+        private void Fire_GEMReqOffline(int nMsgId, int nFromState, int nToState)
+        {
+            OnGEMReqOffline handler1 = OnGEMReqOffline;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nFromState, nToState);
+            }
+        }
+
+        private void Fire_GEMReqOnline(int nMsgId, int nFromState, int nToState)
+        {
+            OnGEMReqOnline handler1 = OnGEMReqOnline;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nFromState, nToState);
+            }
+        }
+
+        private void Fire_GEMReqPP(int nMsgId, string sPpid)
+        {
+            OnGEMReqPP handler1 = OnGEMReqPP;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid);
+            }
+        }
+
+        private void Fire_GEMReqPPEx(int nMsgId, string sPpid, string sRecipePath)
+        {
+            OnGEMReqPPEx handler1 = OnGEMReqPPEx;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid, sRecipePath);
+            }
+        }
+
+        private void Fire_GEMReqPPFmt(int nMsgId, string sPpid)
+        {
+            OnGEMReqPPFmt handler1 = OnGEMReqPPFmt;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid);
+            }
+        }
+
+        private void Fire_GEMReqPPList(int nMsgId)
+        {
+            OnGEMReqPPList handler1 = OnGEMReqPPList;
+            if (handler1 != null)
+            {
+                handler1(nMsgId);
+            }
+        }
+
+        /// <summary>
+        /// nLength is forwarded as received with no range check, so subscribers must not assume it
+        /// is non-negative or matches any data size.
+        /// </summary>
+        private void Fire_GEMReqPPLoadInquire(int nMsgId, string sPpid, int nLength)
+        {
+            OnGEMReqPPLoadInquire handler1 = OnGEMReqPPLoadInquire;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid, nLength);
+            }
+        }
+
+        private void Fire_GEMReqPPSendEx(int nMsgId, string sPpid, string sRecipePath)
+        {
+            OnGEMReqPPSendEx handler1 = OnGEMReqPPSendEx;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid, sRecipePath);
+            }
+        }
+
+        private void Fire_GEMRspGetDateTime(string sSystemTime)
+        {
+            OnGEMRspGetDateTime handler1 = OnGEMRspGetDateTime;
+            if (handler1 != null)
+            {
+                handler1(sSystemTime);
+            }
+        }
+
+        private void Fire_GEMRspPPEx(string sPpid, string sRecipePath)
+        {
+            OnGEMRspPPEx handler1 = OnGEMRspPPEx;
+            if (handler1 != null)
+            {
+                handler1(sPpid, sRecipePath);
+            }
+        }
+
+        private void Fire_GEMRspPPFmtSend(string sPpid, int nResult)
+        {
+            OnGEMRspPPFmtSend handler1 = OnGEMRspPPFmtSend;
+            if (handler1 != null)
+            {
+                handler1(sPpid, nResult);
+            }
+        }
+
+        private void Fire_GEMRspPPFmtVerification(string sPpid, int nResult)
+        {
+            OnGEMRspPPFmtVerification handler1 = OnGEMRspPPFmtVerification;
+            if (handler1 != null)
+            {
+                handler1(sPpid, nResult);
+            }
+        }
+
+        private void Fire_GEMRspPPLoadInquire(string sPpid, int nResult)
+        {
+            OnGEMRspPPLoadInquire handler1 = OnGEMRspPPLoadInquire;
+            if (handler1 != null)
+            {
+                handler1(sPpid, nResult);
+            }
+        }
+
+        private void Fire_GEMRspPPSend(string sPpid, int nResult)
+        {
+            OnGEMRspPPSend handler1 = OnGEMRspPPSend;
+            if (handler1 != null)
+            {
+                handler1(sPpid, nResult);
+            }
+        }
+
+        private void Fire_GEMRspPPSendEx(string sPpid, string sRecipePath, int nResult)
+        {
+            OnGEMRspPPSendEx handler1 = OnGEMRspPPSendEx;
+            if (handler1 != null)
+            {
+                handler1(sPpid, sRecipePath, nResult);
+            }
+        }
+
+        /// <summary>
+        /// The stream, function and system-byte values are forwarded untouched, together with three
+        /// free-form string parameters that may be null or empty as the caller supplies.
+        /// </summary>
+        private void Fire_GEMSecondaryMsgReceived(int nS, int nF, int nSysbyte, string sParam1, string sParam2, string sParam3)
+        {
+            OnGEMSecondaryMsgReceived handler1 = OnGEMSecondaryMsgReceived;
+            if (handler1 != null)
+            {
+                handler1(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
+            }
+        }
+
+        /// <summary>
+        /// The spool state and its counters are relayed as one call so subscribers see a consistent
+        /// snapshot. No totals are checked or recomputed here.
+        /// </summary>
+        private void Fire_GEMSpoolStateChanged(int nState, int nLoadState, int nUnloadState, string sFullTime, int nMaxTransmit, int nMsgNum, int nTotalNum, int nTransmitFail)
+        {
+            OnGEMSpoolStateChanged handler1 = OnGEMSpoolStateChanged;
+            if (handler1 != null)
+            {
+                handler1(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
+            }
+        }
+
+        private void Fire_GEMTerminalMessage(int nTid, string sMsg)
+        {
+            OnGEMTerminalMessage handler1 = OnGEMTerminalMessage;
+            if (handler1 != null)
+            {
+                handler1(nTid, sMsg);
+            }
+        }
+
+        /// <summary>
+        /// Only identifiers are forwarded, not the message body; any content has to be read through
+        /// the object id.
+        /// </summary>
+        private void Fire_SECSMessageReceived(int nObjectID, int nStream, int nFunction, int nSysbyte)
+        {
+            OnSECSMessageReceived handler1 = OnSECSMessageReceived;
+            if (handler1 != null)
+            {
+                handler1(nObjectID, nStream, nFunction, nSysbyte);
+            }
+        }
+
+        private void Fire_XGEMStateEvent(int nState)
+        {
+            OnXGEMStateEvent handler1 = OnXGEMStateEvent;
+            if (handler1 != null)
+            {
+                handler1(nState);
+            }
+        }
+
+        /// <summary>
+        /// Same as the reported-event notification, with the system byte added so the subscriber
+        /// can correlate it with a specific message.
+        /// </summary>
+        private void Fire_GEMReportedEvent2(int nEventID, int nSysbyte)
+        {
+            OnGEMReportedEvent2 handler1 = OnGEMReportedEvent2;
+            if (handler1 != null)
+            {
+                handler1(nEventID, nSysbyte);
+            }
+        }
+
+        private void Fire_RecvSignal(string sFrom, string sSignal, int nObjectID)
+        {
+            OnRecvSignal handler1 = OnRecvSignal;
+            if (handler1 != null)
+            {
+                handler1(sFrom, sSignal, nObjectID);
+            }
+        }
+
+        /// <summary>
+        /// The enhanced process-program request carries a path, an id, a length and a version, all
+        /// forwarded unchanged and with no consistency check between them.
+        /// </summary>
+        private void Fire_GEMReqEnhancedPPSend(int nMsgId, string sPpPath, string sPpid, int nLength, string sVersion)
+        {
+            OnGEMReqEnhancedPPSend handler1 = OnGEMReqEnhancedPPSend;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpPath, sPpid, nLength, sVersion);
+            }
+        }
+
+        private void Fire_GEMRspEnhancedPPSend(string sPpid, int nResult)
+        {
+            OnGEMRspEnhancedPPSend handler1 = OnGEMRspEnhancedPPSend;
+            if (handler1 != null)
+            {
+                handler1(sPpid, nResult);
+            }
+        }
+
+        private void Fire_GEMReqEnhancedPP(int nMsgId, string sPpid)
+        {
+            OnGEMReqEnhancedPP handler1 = OnGEMReqEnhancedPP;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid);
+            }
+        }
+
+        private void Fire_GEMRspEnhancedPP(int nResult, string sPpPath, string sPpid, int nLength, string sVersion)
+        {
+            OnGEMRspEnhancedPP handler1 = OnGEMRspEnhancedPP;
+            if (handler1 != null)
+            {
+                handler1(nResult, sPpPath, sPpid, nLength, sVersion);
+            }
+        }
+
+        private void Fire_GEMReqEnhancedPPList(int nMsgId)
+        {
+            OnGEMReqEnhancedPPList handler1 = OnGEMReqEnhancedPPList;
+            if (handler1 != null)
+            {
+                handler1(nMsgId);
+            }
+        }
+
+        private void Fire_CMSAccessModeStateChanged(string sLocID, int nState)
+        {
+            OnCMSAccessModeStateChanged handler1 = OnCMSAccessModeStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState);
+            }
+        }
+
+        private void Fire_CMSAssociationStateChanged(string sLocID, int nState)
+        {
+            OnCMSAssociationStateChanged handler1 = OnCMSAssociationStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState);
+            }
+        }
+
+        /// <summary>
+        /// This is the only notification with no arguments; subscribers get no carrier or location
+        /// context from it.
+        /// </summary>
+        private void Fire_CMSCancelAllCarrierOut()
+        {
+            OnCMSCancelAllCarrierOut handler1 = OnCMSCancelAllCarrierOut;
+            if (handler1 != null)
+            {
+                handler1();
+            }
+        }
+
+        private void Fire_CMSCarrierAccessStatusChanged(string sLocID, int nState, string sCarrierID)
+        {
+            OnCMSCarrierAccessStatusChanged handler1 = OnCMSCarrierAccessStatusChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSCarrierDeleted(string sCarrierID)
+        {
+            OnCMSCarrierDeleted handler1 = OnCMSCarrierDeleted;
+            if (handler1 != null)
+            {
+                handler1(sCarrierID);
+            }
+        }
+
+        private void Fire_CMSCarrierIDStatusChanged(string sLocID, int nState, string sCarrierID)
+        {
+            OnCMSCarrierIDStatusChanged handler1 = OnCMSCarrierIDStatusChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSCarrierIDVerifyDisplay(string sLocID, string sCarrierID, int nType, int nResult)
+        {
+            OnCMSCarrierIDVerifyDisplay handler1 = OnCMSCarrierIDVerifyDisplay;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nType, nResult);
+            }
+        }
+
+        private void Fire_CMSCarrierInStart(string sLocID, string sCarrierID)
+        {
+            OnCMSCarrierInStart handler1 = OnCMSCarrierInStart;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSCarrierReCreated(string sLocID, string sCarrierID)
+        {
+            OnCMSCarrierReCreated handler1 = OnCMSCarrierReCreated;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSCarrierVerifyFailed(int nVerifyType, string sLocID, string sCarrierID, int nFailReason)
+        {
+            OnCMSCarrierVerifyFailed handler1 = OnCMSCarrierVerifyFailed;
+            if (handler1 != null)
+            {
+                handler1(nVerifyType, sLocID, sCarrierID, nFailReason);
+            }
+        }
+
+        private void Fire_CMSReqCancelCarrier(int nMsgId, string sLocID, string sCarrierID)
+        {
+            OnCMSReqCancelCarrier handler1 = OnCMSReqCancelCarrier;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSReqCancelCarrierAtPort(int nMsgId, string sLocID)
+        {
+            OnCMSReqCancelCarrierAtPort handler1 = OnCMSReqCancelCarrierAtPort;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID);
+            }
+        }
+
+        private void Fire_CMSReqCancelCarrierOut(int nMsgId, string sCarrierID)
+        {
+            OnCMSReqCancelCarrierOut handler1 = OnCMSReqCancelCarrierOut;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSReqCarrierIn(int nMsgId, string sLocID, string sCarrierID)
+        {
+            OnCMSReqCarrierIn handler1 = OnCMSReqCarrierIn;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSReqCarrierOut(int nMsgId, string sLocID, string sCarrierID)
+        {
+            OnCMSReqCarrierOut handler1 = OnCMSReqCarrierOut;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID);
+            }
+        }
+
+        private void Fire_CMSReqCarrierRelease(int nMsgId, string sLocID, string sCarrierID)
+        {
+            OnCMSReqCarrierRelease handler1 = OnCMSReqCarrierRelease;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID);
+            }
+        }
+
+        /// <summary>
+        /// The tag read request forwards the data segment name and length as received; the length
+        /// is not checked against anything.
+        /// </summary>
+        private void Fire_CMSReqCarrierTagReadData(int nMsgId, string sLocID, string sCarrierID, string sDataSeg, int nLength)
+        {
+            OnCMSReqCarrierTagReadData handler1 = OnCMSReqCarrierTagReadData;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
+            }
+        }
+
+        /// <summary>
+        /// The tag write request carries the data itself alongside its declared length. The two are
+        /// not checked against each other, so the length of sData may differ from nLength.
+        /// </summary>
+        private void Fire_CMSReqCarrierTagWriteData(int nMsgId, string sLocID, string sCarrierID, string sDataSeg, int nLength, string sData)
+        {
+            OnCMSReqCarrierTagWriteData handler1 = OnCMSReqCarrierTagWriteData;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
+            }
+        }
+
+        private void Fire_CMSReqChangeServiceStatus(int nMsgId, string sLocID, int nState)
+        {
+            OnCMSReqChangeServiceStatus handler1 = OnCMSReqChangeServiceStatus;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sLocID, nState);
+            }
+        }
+
+        private void Fire_CMSReservationStateChanged(string sLocID, int nState)
+        {
+            OnCMSReservationStateChanged handler1 = OnCMSReservationStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState);
+            }
+        }
+
+        private void Fire_CMSRspBind(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspBind handler1 = OnCMSRspBind;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspCancelBind(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspCancelBind handler1 = OnCMSRspCancelBind;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspCancelCarrier(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspCancelCarrier handler1 = OnCMSRspCancelCarrier;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspCarrierIn(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspCarrierIn handler1 = OnCMSRspCarrierIn;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspCarrierOut(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspCarrierOut handler1 = OnCMSRspCarrierOut;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspCarrierReCreate(string sLocID, string sCarrierID, int nResult)
+        {
+            OnCMSRspCarrierReCreate handler1 = OnCMSRspCarrierReCreate;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspChangeAccess(int nMode, string sLocID, int nResult)
+        {
+            OnCMSRspChangeAccess handler1 = OnCMSRspChangeAccess;
+            if (handler1 != null)
+            {
+                handler1(nMode, sLocID, nResult);
+            }
+        }
+
+        private void Fire_CMSRspChangeServiceStatus(string sLocID, int nState, int nResult)
+        {
+            OnCMSRspChangeServiceStatus handler1 = OnCMSRspChangeServiceStatus;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState, nResult);
+            }
+        }
+
+        private void Fire_CMSSlotMapStatusChanged(string sLocID, int nState, string sCarrierID)
+        {
+            OnCMSSlotMapStatusChanged handler1 = OnCMSSlotMapStatusChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState, sCarrierID);
+            }
+        }
+
+        /// <summary>
+        /// Both the expected slot map and the one read are passed so the subscriber can compare
+        /// them; nResult is forwarded as given.
+        /// </summary>
+        private void Fire_CMSSlotMapVerifyDisplay(string sLocID, string sCarrierID, int nType, string sSlotMap, string sRealMap, int nResult)
+        {
+            OnCMSSlotMapVerifyDisplay handler1 = OnCMSSlotMapVerifyDisplay;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
+            }
+        }
+
+        /// <summary>
+        /// This method raises OnCMSSubstrateCountChanged; the count is passed through without a
+        /// range check.
+        /// </summary>
+        private void Fire_CMSSuIntPtrateCountChanged(string sCarrierID, int nSubstCount)
+        {
+            OnCMSSubstrateCountChanged handler1 = OnCMSSubstrateCountChanged;
+            if (handler1 != null)
+            {
+                handler1(sCarrierID, nSubstCount);
+            }
+        }
+
+        private void Fire_CMSTransferStateChanged(string sLocID, int nState)
+        {
+            OnCMSTransferStateChanged handler1 = OnCMSTransferStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sLocID, nState);
+            }
+        }
+
+        private void Fire_CMSUsageChanged(string sCarrierID, string sUsage)
+        {
+            OnCMSUsageChanged handler1 = OnCMSUsageChanged;
+            if (handler1 != null)
+            {
+                handler1(sCarrierID, sUsage);
+            }
+        }
+
+        private void Fire_PJDeleted(string sPJobID)
+        {
+            OnPJDeleted handler1 = OnPJDeleted;
+            if (handler1 != null)
+            {
+                handler1(sPJobID);
+            }
+        }
+
+        private void Fire_PJManualStartDisplay(string sPJobID)
+        {
+            OnPJManualStartDisplay handler1 = OnPJManualStartDisplay;
+            if (handler1 != null)
+            {
+                handler1(sPJobID);
+            }
+        }
+
+        private void Fire_PJReqCommand(int nMsgId, string sPJobID, int nCommand)
+        {
+            OnPJReqCommand handler1 = OnPJReqCommand;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPJobID, nCommand);
+            }
+        }
+
+        private void Fire_PJReqSetMtrlOrder(int nMsgId, int nMtrlOrder)
+        {
+            OnPJReqSetMtrlOrder handler1 = OnPJReqSetMtrlOrder;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nMtrlOrder);
+            }
+        }
+
+        private void Fire_PJRspCommand(string sPRJobID, int nCommand, int nResult)
+        {
+            OnPJRspCommand handler1 = OnPJRspCommand;
+            if (handler1 != null)
+            {
+                handler1(sPRJobID, nCommand, nResult);
+            }
+        }
+
+        private void Fire_PJRspCreate(string sPJobID, int nResult)
+        {
+            OnPJRspCreate handler1 = OnPJRspCreate;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nResult);
+            }
+        }
+
+        private void Fire_PJSettingUpStart(string sPJobID)
+        {
+            OnPJSettingUpStart handler1 = OnPJSettingUpStart;
+            if (handler1 != null)
+            {
+                handler1(sPJobID);
+            }
+        }
+
+        private void Fire_PJStateChanged(string sPJobID, int nState)
+        {
+            OnPJStateChanged handler1 = OnPJStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nState);
+            }
+        }
+
+        private void Fire_CJDeleted(string sCJobID)
+        {
+            OnCJDeleted handler1 = OnCJDeleted;
+            if (handler1 != null)
+            {
+                handler1(sCJobID);
+            }
+        }
+
+        private void Fire_CJGetHOQJob(string sCJobID)
+        {
+            OnCJGetHOQJob handler1 = OnCJGetHOQJob;
+            if (handler1 != null)
+            {
+                handler1(sCJobID);
+            }
+        }
+
+        private void Fire_CJHOQJobChanged(string sCJobID)
+        {
+            OnCJHOQJobChanged handler1 = OnCJHOQJobChanged;
+            if (handler1 != null)
+            {
+                handler1(sCJobID);
+            }
+        }
+
+        private void Fire_CJManualStartDisplay(string sCJobID)
+        {
+            OnCJManualStartDisplay handler1 = OnCJManualStartDisplay;
+            if (handler1 != null)
+            {
+                handler1(sCJobID);
+            }
+        }
+
+        /// <summary>
+        /// The command parameter name and value are forwarded as a single pair, as received.
+        /// </summary>
+        private void Fire_CJReqCommand(int nMsgId, string sCJobID, int nCommand, string sCPName, string sCPVal)
+        {
+            OnCJReqCommand handler1 = OnCJReqCommand;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
+            }
+        }
+
+        private void Fire_CJRspCommand(string sCJobID, int nCommand, int nResult)
+        {
+            OnCJRspCommand handler1 = OnCJRspCommand;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nCommand, nResult);
+            }
+        }
+
+        private void Fire_CJRspCreate(string sCJobID, int nResult)
+        {
+            OnCJRspCreate handler1 = OnCJRspCreate;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nResult);
+            }
+        }
+
+        private void Fire_CJRspHOQJob(string sCJobID, int nResult)
+        {
+            OnCJRspHOQJob handler1 = OnCJRspHOQJob;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nResult);
+            }
+        }
+
+        private void Fire_CJRspSelect(string sCJobID, int nResult)
+        {
+            OnCJRspSelect handler1 = OnCJRspSelect;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nResult);
+            }
+        }
+
+        private void Fire_CJStateChanged(string sCJobID, int nState)
+        {
+            OnCJStateChanged handler1 = OnCJStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nState);
+            }
+        }
+
+        private void Fire_STSBatchLocStateChanged(string sBatchLocID, int nState)
+        {
+            OnSTSBatchLocStateChanged handler1 = OnSTSBatchLocStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sBatchLocID, nState);
+            }
+        }
+
+        /// <summary>
+        /// The expected substrate id and the id read are both passed so the subscriber can show or
+        /// compare them.
+        /// </summary>
+        private void Fire_STSConfirmDisplay(string sSubstLocID, string sSuIntPtrateID, string sReadSubstID)
+        {
+            OnSTSConfirmDisplay handler1 = OnSTSConfirmDisplay;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, sReadSubstID);
+            }
+        }
+
+        private void Fire_STSConfirmFailed(string sSubstLocID, string sSuIntPtrateID)
+        {
+            OnSTSConfirmFailed handler1 = OnSTSConfirmFailed;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID);
+            }
+        }
+
+        private void Fire_STSConfirmSucceeded(string sSubstLocID, string sSuIntPtrateID, string sReadSubstID)
+        {
+            OnSTSConfirmSucceeded handler1 = OnSTSConfirmSucceeded;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, sReadSubstID);
+            }
+        }
+
+        private void Fire_STSProcessingChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
+        {
+            OnSTSProcessingChanged handler1 = OnSTSProcessingChanged;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nState);
+            }
+        }
+
+        private void Fire_STSReadingChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
+        {
+            OnSTSReadingChanged handler1 = OnSTSReadingChanged;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nState);
+            }
+        }
+
+        private void Fire_STSReqCancelSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
+        {
+            OnSTSReqCancelSubstrate handler1 = OnSTSReqCancelSubstrate;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+            }
+        }
+
+        private void Fire_STSReqCreateSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
+        {
+            OnSTSReqCreateSubstrate handler1 = OnSTSReqCreateSubstrate;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+            }
+        }
+
+        private void Fire_STSReqDeleteSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
+        {
+            OnSTSReqDeleteSubstrate handler1 = OnSTSReqDeleteSubstrate;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+            }
+        }
+
+        /// <summary>
+        /// The substrate type, transport state and processing state are passed through without
+        /// validation.
+        /// </summary>
+        private void Fire_STSReqUpdateSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID, int nSubstType, int nTransportState, int nProcessingState)
+        {
+            OnSTSReqUpdateSubstrate handler1 = OnSTSReqUpdateSubstrate;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
+            }
+        }
+
+        private void Fire_STSRspCancelSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
+        {
+            OnSTSRspCancelSubstrate handler1 = OnSTSRspCancelSubstrate;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+            }
+        }
+
+        private void Fire_STSRspCreateSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
+        {
+            OnSTSRspCreateSubstrate handler1 = OnSTSRspCreateSubstrate;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+            }
+        }
+
+        private void Fire_STSRspDeleteSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
+        {
+            OnSTSRspDeleteSubstrate handler1 = OnSTSRspDeleteSubstrate;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+            }
+        }
+
+        private void Fire_STSSubstLocStateChanged(string sSubstLocID, int nState)
+        {
+            OnSTSSubstLocStateChanged handler1 = OnSTSSubstLocStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, nState);
+            }
+        }
+
+        /// <summary>
+        /// The creation notification carries the full initial state, so subscribers need not query
+        /// it separately.
+        /// </summary>
+        private void Fire_STSSuIntPtrateCreated(string sSubstLocID, string sSuIntPtrateID, int nSubstType, int nTransportState, int nProcessingState)
+        {
+            OnSTSSubstrateCreated handler1 = OnSTSSubstrateCreated;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
+            }
+        }
+
+        private void Fire_STSSuIntPtrateDeleted(string sSuIntPtrateID)
+        {
+            OnSTSSubstrateDeleted handler1 = OnSTSSubstrateDeleted;
+            if (handler1 != null)
+            {
+                handler1(sSuIntPtrateID);
+            }
+        }
+
+        private void Fire_STSTransportChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
+        {
+            OnSTSTransportChanged handler1 = OnSTSTransportChanged;
+            if (handler1 != null)
+            {
+                handler1(sSubstLocID, sSuIntPtrateID, nState);
+            }
+        }
+
+        /// <summary>
+        /// The tracker id, state and task name are forwarded unchanged.
+        /// </summary>
+        private void Fire_EPTStateChanged(string sEPTTrackerID, int nState, string sTaskName)
+        {
+            OnEPTStateChanged handler1 = OnEPTStateChanged;
+            if (handler1 != null)
+            {
+                handler1(sEPTTrackerID, nState, sTaskName);
+            }
+        }
+
+        /// <summary>
+        /// Tears down the native engine and everything tied to it. The engine is deleted first, so
+        /// no native thread can still call back through a handle once the handles below are freed.
+        /// The lock is released next, then the log path buffer, and the pinned callback handles
+        /// come last.
+        /// </summary>
+        private unsafe void DeleteCtrl()
+        {
+            // The critical section is deleted before the engine, so nothing waits on this lock
+            // once the engine is gone. Deleting it only ends its use as a lock; its storage is
+            // released further down.
+            Class40Wrapper.DeleteCriticalSection(this.m_pCrSection);
+            // The engine is destroyed here. From this point no callback may reach the managed
+            // delegates, which is why the handles can be freed after this line and not before.
+            Class40Wrapper.__DeleteXGem300ProWithDialog(this.m_pLib);
+            // Cleared at once so that a later call on this object sees a null engine pointer
+            // instead of one to a deleted object.
+            this.m_pLib = null;
+            // The log path buffer is optional; it stays null when no path was ever set, so it is
+            // freed only when present.
+            if (this.m_pszLogPath != null)
+            {
+                // The buffer is released with free, so it must have come from the C runtime's
+                // malloc family and not from the managed heap.
+                Class40Wrapper.free(this.m_pszLogPath);
+                // Nulled after release so a second teardown does not free the same buffer twice.
+                this.m_pszLogPath = null;
+            }
+            // The lock's storage is released apart from its deletion above, with delete, so it
+            // must have been created with new.
+            if (this.m_pCrSection != null)
+            {
+                Class40Wrapper.delete(this.m_pCrSection);
+                // Nulled so a repeated teardown skips this block instead of deleting the storage
+                // again.
+                this.m_pCrSection = null;
+            }
+            // A collection is forced while the handles are still held. Anything that became
+            // unreachable when the engine went away is reclaimed now, and the delegates behind the
+            // handles stay alive until their handles are freed.
+            GC.Collect();
+            // Every handle freed from here on must have been allocated. GCHandle.Free throws
+            // InvalidOperationException on a handle that was never allocated or was already freed,
+            // and the remaining handles would then stay allocated. Teardown therefore must run
+            // once, after all handles have been set up.
+            this.m_gchGEMCommStateChanged.Free();
+            // Freeing a handle lets the collector reclaim its delegate. Native code must no longer
+            // hold that delegate's function pointer, and the engine deletion above is what makes
+            // that true.
+            this.m_gchGEMControlStateChanged.Free();
+            this.m_gchGEMECVChanged.Free();
+            this.m_gchGEMErrorEvent.Free();
+            this.m_gchGEMNotifyPerformanceWarning.Free();
+            this.m_gchGEMReportedEvent.Free();
+            this.m_gchGEMReqChangeECV.Free();
+            this.m_gchGEMReqDateTime.Free();
+            this.m_gchGEMReqGetDateTime.Free();
+            this.m_gchGEMReqOffline.Free();
+            this.m_gchGEMReqOnline.Free();
+            this.m_gchGEMReqPP.Free();
+            this.m_gchGEMReqPPDelete.Free();
+            this.m_gchGEMReqPPEx.Free();
+            this.m_gchGEMReqPPFmt.Free();
+            this.m_gchGEMReqPPFmtSend.Free();
+            this.m_gchGEMReqPPFmtSend2.Free();
+            this.m_gchGEMReqPPList.Free();
+            this.m_gchGEMReqPPLoadInquire.Free();
+            this.m_gchGEMReqPPSend.Free();
+            this.m_gchGEMReqPPSendEx.Free();
+            this.m_gchGEMReqRemoteCommand.Free();
+            this.m_gchGEMRspAllECInfo.Free();
+            this.m_gchGEMRspGetDateTime.Free();
+            this.m_gchGEMRspLoopback.Free();
+            this.m_gchGEMRspPP.Free();
+            this.m_gchGEMRspPPEx.Free();
+            this.m_gchGEMRspPPFmt.Free();
+            this.m_gchGEMRspPPFmt2.Free();
+            this.m_gchGEMRspPPFmtSend.Free();
+            this.m_gchGEMRspPPFmtVerification.Free();
+            this.m_gchGEMRspPPLoadInquire.Free();
+            this.m_gchGEMRspPPSend.Free();
+            this.m_gchGEMRspPPSendEx.Free();
+            this.m_gchGEMSecondaryMsgReceived.Free();
+            this.m_gchGEMSpoolStateChanged.Free();
+            this.m_gchGEMTerminalMessage.Free();
+            this.m_gchGEMTerminalMultiMessage.Free();
+            this.m_gchSECSMessageReceived.Free();
+            this.m_gchXGEMStateEvent.Free();
+            this.m_gchGEMReportedEvent2.Free();
+            this.m_gchRecvSignal.Free();
+            this.m_gchGEMReqEnhancedPPSend.Free();
+            this.m_gchGEMRspEnhancedPPSend.Free();
+            this.m_gchGEMReqEnhancedPP.Free();
+            this.m_gchGEMRspEnhancedPP.Free();
+            this.m_gchGEMReqEnhancedPPList.Free();
+            this.m_gchGEMReqEnhancedPPDelete.Free();
+            // The carrier handles start here. They follow the same rule as the GEM handles above:
+            // each must be allocated and freed exactly once.
+            this.m_gchCMSAccessModeStateChanged.Free();
+            this.m_gchCMSAssociationStateChanged.Free();
+            this.m_gchCMSCancelAllCarrierOut.Free();
+            this.m_gchCMSCarrierAccessStatusChanged.Free();
+            this.m_gchCMSCarrierDeleted.Free();
+            this.m_gchCMSCarrierIDStatusChanged.Free();
+            this.m_gchCMSCarrierIDVerifyDisplay.Free();
+            this.m_gchCMSCarrierInStart.Free();
+            this.m_gchCMSCarrierReCreated.Free();
+            this.m_gchCMSCarrierVerifyFailed.Free();
+            this.m_gchCMSCarrierVerifySucceeded.Free();
+            this.m_gchCMSReqCancelCarrier.Free();
+            this.m_gchCMSReqCancelCarrierAtPort.Free();
+            this.m_gchCMSReqCancelCarrierOut.Free();
+            this.m_gchCMSReqCarrierIn.Free();
+            this.m_gchCMSReqCarrierOut.Free();
+            this.m_gchCMSReqCarrierRelease.Free();
+            this.m_gchCMSReqCarrierTagReadData.Free();
+            this.m_gchCMSReqCarrierTagWriteData.Free();
+            this.m_gchCMSReqChangeAccess.Free();
+            this.m_gchCMSReqChangeServiceStatus.Free();
+            this.m_gchCMSReservationStateChanged.Free();
+            this.m_gchCMSRspBind.Free();
+            this.m_gchCMSRspCancelBind.Free();
+            this.m_gchCMSRspCancelCarrier.Free();
+            this.m_gchCMSRspCarrierIn.Free();
+            this.m_gchCMSRspCarrierOut.Free();
+            this.m_gchCMSRspCarrierReCreate.Free();
+            this.m_gchCMSRspChangeAccess.Free();
+            this.m_gchCMSRspChangeServiceStatus.Free();
+            this.m_gchCMSRspProceedCarrier.Free();
+            this.m_gchCMSServiceReceived.Free();
+            this.m_gchCMSSlotMapStatusChanged.Free();
+            this.m_gchCMSSlotMapVerifyDisplay.Free();
+            this.m_gchCMSSubstrateCountChanged.Free();
+            this.m_gchCMSTransferStateChanged.Free();
+            this.m_gchCMSUsageChanged.Free();
+            // The process-job handles start here, under the same allocate-once and free-once rule.
+            this.m_gchPJCreated.Free();
+            this.m_gchPJCreatedEx.Free();
+            this.m_gchPJDeleted.Free();
+            this.m_gchPJManualStartDisplay.Free();
+            this.m_gchPJReqCommand.Free();
+            this.m_gchPJReqSetMtrlOrder.Free();
+            this.m_gchPJReqSetRecipeVariable.Free();
+            this.m_gchPJReqSetRecipeVariableEx.Free();
+            this.m_gchPJReqSetStartMethod.Free();
+            this.m_gchPJReqVerify.Free();
+            this.m_gchPJReqVerifyEx.Free();
+            this.m_gchPJRspCommand.Free();
+            this.m_gchPJRspCreate.Free();
+            this.m_gchPJRspGetAllJobID.Free();
+            this.m_gchPJRspGetJob.Free();
+            this.m_gchPJRspGetJobEx.Free();
+            this.m_gchPJSettingUpStart.Free();
+            this.m_gchPJStateChanged.Free();
+            // The control-job handles start here, under the same allocate-once and free-once rule.
+            this.m_gchCJCreated.Free();
+            this.m_gchCJDeleted.Free();
+            this.m_gchCJGetHOQJob.Free();
+            this.m_gchCJHOQJobChanged.Free();
+            this.m_gchCJManualStartDisplay.Free();
+            this.m_gchCJReqCommand.Free();
+            this.m_gchCJReqVerify.Free();
+            this.m_gchCJRspCommand.Free();
+            this.m_gchCJRspCreate.Free();
+            this.m_gchCJRspGetAllJobID.Free();
+            this.m_gchCJRspGetJob.Free();
+            this.m_gchCJRspHOQJob.Free();
+            this.m_gchCJRspSelect.Free();
+            this.m_gchCJStateChanged.Free();
+            // The substrate handles start here, under the same allocate-once and free-once rule.
+            this.m_gchSTSBatchLocStateChanged.Free();
+            this.m_gchSTSConfirmDisplay.Free();
+            this.m_gchSTSConfirmFailed.Free();
+            this.m_gchSTSConfirmSucceeded.Free();
+            this.m_gchSTSProcessingChanged.Free();
+            this.m_gchSTSReadingChanged.Free();
+            this.m_gchSTSReqCancelSubstrate.Free();
+            this.m_gchSTSReqCreateSubstrate.Free();
+            this.m_gchSTSReqDeleteSubstrate.Free();
+            this.m_gchSTSReqUpdateSubstrate.Free();
+            this.m_gchSTSRspCancelSubstrate.Free();
+            this.m_gchSTSRspCreateSubstrate.Free();
+            this.m_gchSTSRspDeleteSubstrate.Free();
+            this.m_gchSTSSubstLocStateChanged.Free();
+            this.m_gchSTSSubstrateCreated.Free();
+            this.m_gchSTSSubstrateDeleted.Free();
+            this.m_gchSTSTransportChanged.Free();
+            // This is the last handle. After it no managed object is kept alive for native code,
+            // and the wrapper holds no native resources.
+            this.m_gchEPTStateChanged.Free();
+        }
+
+        /// <summary>
+        /// The engine pointer starts null. Until something creates the engine, the wrapper has
+        /// nothing native to call or release.
+        /// </summary>
+        public unsafe XGem300ProW()
+        {
+            this.m_pLib = null;
+        }
+    }
+}
