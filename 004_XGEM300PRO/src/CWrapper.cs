@@ -216,3 +216,18 @@ internal delegate void CLR_ON_STS_BATCH_LOC_STATE_CHANGED(string sBatchLocID, in
 /// </summary>
 internal delegate void CLR_ON_STS_CONFIRM_DISPLAY(string sSubstLocID, string sSubstrateID, string sReadSubstID);
 internal delegate void CLR_ON_STS_CONFIRM_FAILED(string sSubstLocID, string sSubstrateID);
+internal delegate void CLR_ON_STS_CONFIRM_SUCCEEDED(string sSubstLocID, string sSubstrateID, string sReadSubstID);
+internal delegate void CLR_ON_STS_PROCESSING_CHANGED(string sSubstLocID, string sSubstrateID, int nState);
+internal delegate void CLR_ON_STS_READING_CHANGED(string sSubstLocID, string sSubstrateID, int nState);
+internal delegate void CLR_ON_STS_REQ_CANCEL_SUBSTRATE(int nMsgId, string sSubstLocID, string sSubstrateID);
+internal delegate void CLR_ON_STS_REQ_CREATE_SUBSTRATE(int nMsgId, string sSubstLocID, string sSubstrateID);
+internal delegate void CLR_ON_STS_REQ_DELETE_SUBSTRATE(int nMsgId, string sSubstLocID, string sSubstrateID);
+internal delegate void CLR_ON_STS_REQ_UPDATE_SUBSTRATE(int nMsgId, string sSubstLocID, string sSubstrateID, int nSubstType, int nTransportState, int nProcessingState);
+internal delegate void CLR_ON_STS_RSP_CANCEL_SUBSTRATE(string sSubstLocID, string sSubstrateID, int nResult);
+internal delegate void CLR_ON_STS_RSP_CREATE_SUBSTRATE(string sSubstLocID, string sSubstrateID, int nResult);
+internal delegate void CLR_ON_STS_RSP_DELETE_SUBSTRATE(string sSubstLocID, string sSubstrateID, int nResult);
+internal delegate void CLR_ON_STS_SUBST_LOC_STATE_CHANGED(string sSubstLocID, int nState);
+internal delegate void CLR_ON_STS_SUBSTRATE_CREATED(string sSubstLocID, string sSubstrateID, int nSubstType, int nTransportState, int nProcessingState);
+internal delegate void CLR_ON_STS_SUBSTRATE_DELETED(string sSubstrateID);
+internal delegate void CLR_ON_STS_TRANSPORT_CHANGED(string sSubstLocID, string sSubstrateID, int nState);
+internal delegate void CLR_ON_XGEM_STATE_EVENT(int nState);

@@ -1,10 +1,11 @@
 namespace XGEM300PRO.Library
 {
     using System;
+    using System.Linq;
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
 
-    public class XGem300ProW
+    public class XGem300ProW : IDisposable
     {
         /// <summary>
         /// The native engine instance. Null before creation and after teardown, and only DeleteCtrl
@@ -1588,6 +1589,365 @@ namespace XGEM300PRO.Library
         }
 
         /// <summary>
+        /// The Fire_ methods of callbacks that carry native arrays copy each array into a managed
+        /// one, reading exactly as many entries as its count gives. The native blocks belong to the
+        /// engine and are valid only during the callback, so nothing keeps a pointer to them.
+        /// </summary>
+        private void Fire_GEMECVChanged(int nCount, nint pnEcIds, nint psVals)
+        {
+            OnGEMECVChanged handler1 = OnGEMECVChanged;
+            if (handler1 != null)
+            {
+                handler1(nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
+            }
+        }
+
+        private void Fire_GEMReqChangeECV(int nMsgId, int nCount, nint pnEcIds, nint psVals)
+        {
+            OnGEMReqChangeECV handler1 = OnGEMReqChangeECV;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
+            }
+        }
+
+        private void Fire_GEMReqPPDelete(int nMsgId, int nCount, nint psPpid)
+        {
+            OnGEMReqPPDelete handler1 = OnGEMReqPPDelete;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nCount, ReadStrings(psPpid, nCount));
+            }
+        }
+
+        /// <summary>
+        /// psParamNames is one array for all codes; entry i of pnParamCount gives how many of its
+        /// names belong to code i, so it holds the sum of the counts.
+        /// </summary>
+        private void Fire_GEMReqPPFmtSend(int nMsgId, string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames)
+        {
+            OnGEMReqPPFmtSend handler1 = OnGEMReqPPFmtSend;
+            if (handler1 != null)
+            {
+                int[] pnCount = ReadInts(pnParamCount, nCount);
+                handler1(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
+            }
+        }
+
+        private void Fire_GEMReqPPFmtSend2(int nMsgId, string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames, nint psParamValues)
+        {
+            OnGEMReqPPFmtSend2 handler1 = OnGEMReqPPFmtSend2;
+            if (handler1 != null)
+            {
+                int[] pnCount = ReadInts(pnParamCount, nCount);
+                handler1(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
+            }
+        }
+
+        /// <summary>
+        /// The recipe body is raw data, read by its length and not as a string.
+        /// </summary>
+        private void Fire_GEMReqPPSend(int nMsgId, string sPpid, int nLength, nint pbBody)
+        {
+            OnGEMReqPPSend handler1 = OnGEMReqPPSend;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPpid, ReadBytes(pbBody, nLength));
+            }
+        }
+
+        private void Fire_GEMReqRemoteCommand(int nMsgId, string sRcmd, int nCount, nint psNames, nint psVals)
+        {
+            OnGEMReqRemoteCommand handler1 = OnGEMReqRemoteCommand;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sRcmd, nCount, ReadStrings(psNames, nCount), ReadStrings(psVals, nCount));
+            }
+        }
+
+        private void Fire_GEMRspAllECInfo(int lCount, nint plVid, nint psName, nint psValue, nint psDefault, nint psMin, nint psMax, nint psUnit)
+        {
+            OnGEMRspAllECInfo handler1 = OnGEMRspAllECInfo;
+            if (handler1 != null)
+            {
+                handler1(lCount, ReadInts(plVid, lCount), ReadStrings(psName, lCount), ReadStrings(psValue, lCount), ReadStrings(psDefault, lCount), ReadStrings(psMin, lCount), ReadStrings(psMax, lCount), ReadStrings(psUnit, lCount));
+            }
+        }
+
+        private void Fire_GEMRspLoopback(int nCount, nint pnAbs)
+        {
+            OnGEMRspLoopback handler1 = OnGEMRspLoopback;
+            if (handler1 != null)
+            {
+                handler1(nCount, ReadInts(pnAbs, nCount));
+            }
+        }
+
+        private void Fire_GEMRspPP(string sPpid, int nLength, nint pbBody)
+        {
+            OnGEMRspPP handler1 = OnGEMRspPP;
+            if (handler1 != null)
+            {
+                handler1(sPpid, ReadBytes(pbBody, nLength));
+            }
+        }
+
+        private void Fire_GEMRspPPFmt(string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames)
+        {
+            OnGEMRspPPFmt handler1 = OnGEMRspPPFmt;
+            if (handler1 != null)
+            {
+                int[] pnCount = ReadInts(pnParamCount, nCount);
+                handler1(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
+            }
+        }
+
+        private void Fire_GEMRspPPFmt2(string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames, nint psParamValues)
+        {
+            OnGEMRspPPFmt2 handler1 = OnGEMRspPPFmt2;
+            if (handler1 != null)
+            {
+                int[] pnCount = ReadInts(pnParamCount, nCount);
+                handler1(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
+            }
+        }
+
+        private void Fire_GEMTerminalMultiMessage(int nTid, int nCount, nint psMsg)
+        {
+            OnGEMTerminalMultiMessage handler1 = OnGEMTerminalMultiMessage;
+            if (handler1 != null)
+            {
+                handler1(nTid, nCount, ReadStrings(psMsg, nCount));
+            }
+        }
+
+        private void Fire_GEMReqEnhancedPPDelete(int nMsgId, int nCount, nint psPpIDs)
+        {
+            OnGEMReqEnhancedPPDelete handler1 = OnGEMReqEnhancedPPDelete;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nCount, ReadStrings(psPpIDs, nCount));
+            }
+        }
+
+        private void Fire_CMSCarrierVerifySucceeded(int nVerifyType, string sLocID, string sCarrierID, string sSlotMap, int nCount, nint psLotID, nint psSubstrateID, string sUsage)
+        {
+            OnCMSCarrierVerifySucceeded handler1 = OnCMSCarrierVerifySucceeded;
+            if (handler1 != null)
+            {
+                handler1(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
+            }
+        }
+
+        private void Fire_CMSReqChangeAccess(int nMsgId, int nMode, int nCount, nint psLocID)
+        {
+            OnCMSReqChangeAccess handler1 = OnCMSReqChangeAccess;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nMode, nCount, ReadStrings(psLocID, nCount));
+            }
+        }
+
+        private void Fire_CMSRspProceedCarrier(string sLocID, string sCarrierID, int nCount, nint psLotID, nint psSubstrateID, string sUsage, int nResult)
+        {
+            OnCMSRspProceedCarrier handler1 = OnCMSRspProceedCarrier;
+            if (handler1 != null)
+            {
+                handler1(sLocID, sCarrierID, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage, nResult);
+            }
+        }
+
+        private void Fire_CMSServiceReceived(int nService, string sLocID, string sCarrierID, string sSlotMap, int nCount, nint psLotID, nint psSubstrateID, string sUsage)
+        {
+            OnCMSServiceReceived handler1 = OnCMSServiceReceived;
+            if (handler1 != null)
+            {
+                handler1(nService, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
+            }
+        }
+
+        private void Fire_PJCreated(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint psRcpParValue)
+        {
+            OnPJCreated handler1 = OnPJCreated;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
+            }
+        }
+
+        private void Fire_PJCreatedEx(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint pnRcpParValue)
+        {
+            OnPJCreatedEx handler1 = OnPJCreatedEx;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
+            }
+        }
+
+        private void Fire_PJReqSetRecipeVariable(int nMsgId, string sPJobID, int nRcpCount, nint psRcpParName, nint psRcpParValue)
+        {
+            OnPJReqSetRecipeVariable handler1 = OnPJReqSetRecipeVariable;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadStrings(psRcpParValue, nRcpCount));
+            }
+        }
+
+        private void Fire_PJReqSetRecipeVariableEx(int nMsgId, string sPJobID, int nRcpCount, nint psRcpParName, nint pnRcpParValue)
+        {
+            OnPJReqSetRecipeVariableEx handler1 = OnPJReqSetRecipeVariableEx;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadInts(pnRcpParValue, nRcpCount));
+            }
+        }
+
+        private void Fire_PJReqSetStartMethod(int nMsgId, int nPJobCount, nint psPJobID, int nProcessStart)
+        {
+            OnPJReqSetStartMethod handler1 = OnPJReqSetStartMethod;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessStart);
+            }
+        }
+
+        /// <summary>
+        /// Every pointer holds one entry per job. Material and recipe-parameter entries are
+        /// themselves arrays, sized by the job's pnMtrlCount and pnRcpParCount entries; they are
+        /// handed on as one array each, job after job.
+        /// </summary>
+        private void Fire_PJReqVerify(int nMsgId, int nPJobCount, nint psPJobID, nint pnMtrlFormat, nint pnAutoStart, nint pnMtrlOrder, nint pnMtrlCount, nint psMtrlID, nint psSlotInfo, nint pnRcpMethod, nint psRcpID, nint pnRcpParCount, nint psRcpParName, nint psRcpParValue)
+        {
+            OnPJReqVerify handler1 = OnPJReqVerify;
+            if (handler1 != null)
+            {
+                int[] pnMtrl = ReadInts(pnMtrlCount, nPJobCount);
+                int[] pnRcpPar = ReadInts(pnRcpParCount, nPJobCount);
+                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadStrings(psRcpParValue, pnRcpPar));
+            }
+        }
+
+        private void Fire_PJReqVerifyEx(int nMsgId, int nPJobCount, nint psPJobID, nint pnMtrlFormat, nint pnAutoStart, nint pnMtrlOrder, nint pnMtrlCount, nint psMtrlID, nint psSlotInfo, nint pnRcpMethod, nint psRcpID, nint pnRcpParCount, nint psRcpParName, nint pnRcpParValue)
+        {
+            OnPJReqVerifyEx handler1 = OnPJReqVerifyEx;
+            if (handler1 != null)
+            {
+                int[] pnMtrl = ReadInts(pnMtrlCount, nPJobCount);
+                int[] pnRcpPar = ReadInts(pnRcpParCount, nPJobCount);
+                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadInts(pnRcpParValue, pnRcpPar));
+            }
+        }
+
+        private void Fire_PJRspGetAllJobID(int nPJobCount, nint psPJobID)
+        {
+            OnPJRspGetAllJobID handler1 = OnPJRspGetAllJobID;
+            if (handler1 != null)
+            {
+                handler1(nPJobCount, ReadStrings(psPJobID, nPJobCount));
+            }
+        }
+
+        private void Fire_PJRspGetJob(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint psRcpParValue)
+        {
+            OnPJRspGetJob handler1 = OnPJRspGetJob;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
+            }
+        }
+
+        private void Fire_PJRspGetJobEx(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint pnRcpParValue)
+        {
+            OnPJRspGetJobEx handler1 = OnPJRspGetJobEx;
+            if (handler1 != null)
+            {
+                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
+            }
+        }
+
+        private void Fire_CJCreated(string sCJobID, int nStartMethod, int nCountPRJob, nint psPRJobID)
+        {
+            OnCJCreated handler1 = OnCJCreated;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob));
+            }
+        }
+
+        /// <summary>
+        /// The carrier and process-job arrays are read each by its own count.
+        /// </summary>
+        private void Fire_CJReqVerify(int nMsgId, string sCJobID, int nCarrierCount, nint psCarrierID, int nPJobCount, nint psPJobID, int nProcessOrderMgmt, int nStartMethod)
+        {
+            OnCJReqVerify handler1 = OnCJReqVerify;
+            if (handler1 != null)
+            {
+                handler1(nMsgId, sCJobID, nCarrierCount, ReadStrings(psCarrierID, nCarrierCount), nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessOrderMgmt, nStartMethod);
+            }
+        }
+
+        private void Fire_CJRspGetAllJobID(int nCountCJob, nint psCJobID)
+        {
+            OnCJRspGetAllJobID handler1 = OnCJRspGetAllJobID;
+            if (handler1 != null)
+            {
+                handler1(nCountCJob, ReadStrings(psCJobID, nCountCJob));
+            }
+        }
+
+        private void Fire_CJRspGetJob(string sCJobID, int nStartMethod, int nCountPRJob, nint psPRJobID, int nResult)
+        {
+            OnCJRspGetJob handler1 = OnCJRspGetJob;
+            if (handler1 != null)
+            {
+                handler1(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob), nResult);
+            }
+        }
+
+        private static int[] ReadInts(nint pn, int nCount)
+        {
+            int[] pnValues = new int[nCount];
+            for (int i = 0; i < nCount; i++)
+            {
+                pnValues[i] = Marshal.ReadInt32(pn, i * 4);
+            }
+            return pnValues;
+        }
+
+        private static string[] ReadStrings(nint ps, int nCount)
+        {
+            string[] psValues = new string[nCount];
+            for (int i = 0; i < nCount; i++)
+            {
+                psValues[i] = Marshal.PtrToStringAnsi(Marshal.ReadIntPtr(ps, i * IntPtr.Size));
+            }
+            return psValues;
+        }
+
+        private static byte[] ReadBytes(nint pb, int nLength)
+        {
+            byte[] baValues = new byte[nLength];
+            for (int i = 0; i < nLength; i++)
+            {
+                baValues[i] = Marshal.ReadByte(pb, i);
+            }
+            return baValues;
+        }
+
+        /// <summary>
+        /// Reads one array per job, job i holding pnCount[i] entries, into one array in job order.
+        /// </summary>
+        private static string[] ReadStrings(nint ps, int[] pnCount)
+        {
+            return pnCount.SelectMany((nCount, i) => ReadStrings(Marshal.ReadIntPtr(ps, i * IntPtr.Size), nCount)).ToArray();
+        }
+
+        private static int[] ReadInts(nint pn, int[] pnCount)
+        {
+            return pnCount.SelectMany((nCount, i) => ReadInts(Marshal.ReadIntPtr(pn, i * IntPtr.Size), nCount)).ToArray();
+        }
+
+        /// <summary>
         /// Tears down the native engine and everything tied to it. The engine is deleted first, so
         /// no native thread can still call back through a handle once the handles below are freed.
         /// The lock is released next, then the log path buffer, and the pinned callback handles
@@ -1780,12 +2140,317 @@ namespace XGEM300PRO.Library
         }
 
         /// <summary>
-        /// The engine pointer starts null. Until something creates the engine, the wrapper has
-        /// nothing native to call or release.
+        /// Creates the native engine and its lock, then sets every m_cb delegate to its Fire_
+        /// method and hands it to the engine. DeleteCtrl undoes all of it.
+        /// </summary>
+        private unsafe void CreateCtrl()
+        {
+            this.m_pCrSection = (_RTL_CRITICAL_SECTION*)Class40Wrapper.@new((ulong)sizeof(_RTL_CRITICAL_SECTION));
+            Class40Wrapper.InitializeCriticalSection(this.m_pCrSection);
+            this.m_pLib = Class40Wrapper.__CreateXGem300Pro();
+            this.m_cbGEMCommStateChanged = new CLR_ON_GEM_COMM_STATE_CHANGED(this.Fire_GEMCommStateChanged);
+            this.m_gchGEMCommStateChanged = this.SetCallback(this.m_cbGEMCommStateChanged);
+            this.m_cbGEMControlStateChanged = new CLR_ON_GEM_CONTROL_STATE_CHANGED(this.Fire_GEMControlStateChanged);
+            this.m_gchGEMControlStateChanged = this.SetCallback(this.m_cbGEMControlStateChanged);
+            this.m_cbGEMECVChanged = new CLR_ON_GEM_ECV_CHANGED(this.Fire_GEMECVChanged);
+            this.m_gchGEMECVChanged = this.SetCallback(this.m_cbGEMECVChanged);
+            this.m_cbGEMErrorEvent = new CLR_ON_GEM_ERROR_EVENT(this.Fire_GEMErrorEvent);
+            this.m_gchGEMErrorEvent = this.SetCallback(this.m_cbGEMErrorEvent);
+            this.m_cbGEMNotifyPerformanceWarning = new CLR_ON_GEM_NOTIFY_PERFORMANCE_WARNING(this.Fire_GEMNotifyPerformanceWarning);
+            this.m_gchGEMNotifyPerformanceWarning = this.SetCallback(this.m_cbGEMNotifyPerformanceWarning);
+            this.m_cbGEMReportedEvent = new CLR_ON_GEM_REPORTED_EVENT(this.Fire_GEMReportedEvent);
+            this.m_gchGEMReportedEvent = this.SetCallback(this.m_cbGEMReportedEvent);
+            this.m_cbGEMReqChangeECV = new CLR_ON_GEM_REQ_CHANGE_ECV(this.Fire_GEMReqChangeECV);
+            this.m_gchGEMReqChangeECV = this.SetCallback(this.m_cbGEMReqChangeECV);
+            this.m_cbGEMReqDateTime = new CLR_ON_GEM_REQ_DATE_TIME(this.Fire_GEMReqDateTime);
+            this.m_gchGEMReqDateTime = this.SetCallback(this.m_cbGEMReqDateTime);
+            this.m_cbGEMReqGetDateTime = new CLR_ON_GEM_REQ_GET_DATE_TIME(this.Fire_GEMReqGetDateTime);
+            this.m_gchGEMReqGetDateTime = this.SetCallback(this.m_cbGEMReqGetDateTime);
+            this.m_cbGEMReqOffline = new CLR_ON_GEM_REQ_OFFLINE(this.Fire_GEMReqOffline);
+            this.m_gchGEMReqOffline = this.SetCallback(this.m_cbGEMReqOffline);
+            this.m_cbGEMReqOnline = new CLR_ON_GEM_REQ_ONLINE(this.Fire_GEMReqOnline);
+            this.m_gchGEMReqOnline = this.SetCallback(this.m_cbGEMReqOnline);
+            this.m_cbGEMReqPP = new CLR_ON_GEM_REQ_PP(this.Fire_GEMReqPP);
+            this.m_gchGEMReqPP = this.SetCallback(this.m_cbGEMReqPP);
+            this.m_cbGEMReqPPDelete = new CLR_ON_GEM_REQ_PP_DELETE(this.Fire_GEMReqPPDelete);
+            this.m_gchGEMReqPPDelete = this.SetCallback(this.m_cbGEMReqPPDelete);
+            this.m_cbGEMReqPPEx = new CLR_ON_GEM_REQ_PP_EX(this.Fire_GEMReqPPEx);
+            this.m_gchGEMReqPPEx = this.SetCallback(this.m_cbGEMReqPPEx);
+            this.m_cbGEMReqPPFmt = new CLR_ON_GEM_REQ_PP_FMT(this.Fire_GEMReqPPFmt);
+            this.m_gchGEMReqPPFmt = this.SetCallback(this.m_cbGEMReqPPFmt);
+            this.m_cbGEMReqPPFmtSend = new CLR_ON_GEM_REQ_PP_FMT_SEND(this.Fire_GEMReqPPFmtSend);
+            this.m_gchGEMReqPPFmtSend = this.SetCallback(this.m_cbGEMReqPPFmtSend);
+            this.m_cbGEMReqPPFmtSend2 = new CLR_ON_GEM_REQ_PP_FMT_SEND2(this.Fire_GEMReqPPFmtSend2);
+            this.m_gchGEMReqPPFmtSend2 = this.SetCallback(this.m_cbGEMReqPPFmtSend2);
+            this.m_cbGEMReqPPList = new CLR_ON_GEM_REQ_PP_LIST(this.Fire_GEMReqPPList);
+            this.m_gchGEMReqPPList = this.SetCallback(this.m_cbGEMReqPPList);
+            this.m_cbGEMReqPPLoadInquire = new CLR_ON_GEM_REQ_PP_LOAD_INQUIRE(this.Fire_GEMReqPPLoadInquire);
+            this.m_gchGEMReqPPLoadInquire = this.SetCallback(this.m_cbGEMReqPPLoadInquire);
+            this.m_cbGEMReqPPSend = new CLR_ON_GEM_REQ_PP_SEND(this.Fire_GEMReqPPSend);
+            this.m_gchGEMReqPPSend = this.SetCallback(this.m_cbGEMReqPPSend);
+            this.m_cbGEMReqPPSendEx = new CLR_ON_GEM_REQ_PP_SEND_EX(this.Fire_GEMReqPPSendEx);
+            this.m_gchGEMReqPPSendEx = this.SetCallback(this.m_cbGEMReqPPSendEx);
+            this.m_cbGEMReqRemoteCommand = new CLR_ON_GEM_REQ_REMOTE_COMMAND(this.Fire_GEMReqRemoteCommand);
+            this.m_gchGEMReqRemoteCommand = this.SetCallback(this.m_cbGEMReqRemoteCommand);
+            this.m_cbGEMRspAllECInfo = new CLR_ON_GEM_RSP_ALL_EC_INFO(this.Fire_GEMRspAllECInfo);
+            this.m_gchGEMRspAllECInfo = this.SetCallback(this.m_cbGEMRspAllECInfo);
+            this.m_cbGEMRspGetDateTime = new CLR_ON_GEM_RSP_GET_DATE_TIME(this.Fire_GEMRspGetDateTime);
+            this.m_gchGEMRspGetDateTime = this.SetCallback(this.m_cbGEMRspGetDateTime);
+            this.m_cbGEMRspLoopback = new CLR_ON_GEM_RSP_LOOPBACK(this.Fire_GEMRspLoopback);
+            this.m_gchGEMRspLoopback = this.SetCallback(this.m_cbGEMRspLoopback);
+            this.m_cbGEMRspPP = new CLR_ON_GEM_RSP_PP(this.Fire_GEMRspPP);
+            this.m_gchGEMRspPP = this.SetCallback(this.m_cbGEMRspPP);
+            this.m_cbGEMRspPPEx = new CLR_ON_GEM_RSP_PP_EX(this.Fire_GEMRspPPEx);
+            this.m_gchGEMRspPPEx = this.SetCallback(this.m_cbGEMRspPPEx);
+            this.m_cbGEMRspPPFmt = new CLR_ON_GEM_RSP_PP_FMT(this.Fire_GEMRspPPFmt);
+            this.m_gchGEMRspPPFmt = this.SetCallback(this.m_cbGEMRspPPFmt);
+            this.m_cbGEMRspPPFmt2 = new CLR_ON_GEM_RSP_PP_FMT2(this.Fire_GEMRspPPFmt2);
+            this.m_gchGEMRspPPFmt2 = this.SetCallback(this.m_cbGEMRspPPFmt2);
+            this.m_cbGEMRspPPFmtSend = new CLR_ON_GEM_RSP_PP_FMT_SEND(this.Fire_GEMRspPPFmtSend);
+            this.m_gchGEMRspPPFmtSend = this.SetCallback(this.m_cbGEMRspPPFmtSend);
+            this.m_cbGEMRspPPFmtVerification = new CLR_ON_GEM_RSP_PP_FMT_VERIFICATION(this.Fire_GEMRspPPFmtVerification);
+            this.m_gchGEMRspPPFmtVerification = this.SetCallback(this.m_cbGEMRspPPFmtVerification);
+            this.m_cbGEMRspPPLoadInquire = new CLR_ON_GEM_RSP_PP_LOAD_INQUIRE(this.Fire_GEMRspPPLoadInquire);
+            this.m_gchGEMRspPPLoadInquire = this.SetCallback(this.m_cbGEMRspPPLoadInquire);
+            this.m_cbGEMRspPPSend = new CLR_ON_GEM_RSP_PP_SEND(this.Fire_GEMRspPPSend);
+            this.m_gchGEMRspPPSend = this.SetCallback(this.m_cbGEMRspPPSend);
+            this.m_cbGEMRspPPSendEx = new CLR_ON_GEM_RSP_PP_SEND_EX(this.Fire_GEMRspPPSendEx);
+            this.m_gchGEMRspPPSendEx = this.SetCallback(this.m_cbGEMRspPPSendEx);
+            this.m_cbGEMSecondaryMsgReceived = new CLR_ON_GEM_SECONDARY_MSG_RECEIVED(this.Fire_GEMSecondaryMsgReceived);
+            this.m_gchGEMSecondaryMsgReceived = this.SetCallback(this.m_cbGEMSecondaryMsgReceived);
+            this.m_cbGEMSpoolStateChanged = new CLR_ON_GEM_SPOOL_STATE_CHANGED(this.Fire_GEMSpoolStateChanged);
+            this.m_gchGEMSpoolStateChanged = this.SetCallback(this.m_cbGEMSpoolStateChanged);
+            this.m_cbGEMTerminalMessage = new CLR_ON_GEM_TERMINAL_MESSAGE(this.Fire_GEMTerminalMessage);
+            this.m_gchGEMTerminalMessage = this.SetCallback(this.m_cbGEMTerminalMessage);
+            this.m_cbGEMTerminalMultiMessage = new CLR_ON_GEM_TERMINAL_MULTI_MESSAGE(this.Fire_GEMTerminalMultiMessage);
+            this.m_gchGEMTerminalMultiMessage = this.SetCallback(this.m_cbGEMTerminalMultiMessage);
+            this.m_cbSECSMessageReceived = new CLR_ON_SECS_MESSAGE_RECEIVED(this.Fire_SECSMessageReceived);
+            this.m_gchSECSMessageReceived = this.SetCallback(this.m_cbSECSMessageReceived);
+            this.m_cbXGEMStateEvent = new CLR_ON_XGEM_STATE_EVENT(this.Fire_XGEMStateEvent);
+            this.m_gchXGEMStateEvent = this.SetCallback(this.m_cbXGEMStateEvent);
+            this.m_cbGEMReportedEvent2 = new CLR_ON_GEM_REPORTED_EVENT2(this.Fire_GEMReportedEvent2);
+            this.m_gchGEMReportedEvent2 = this.SetCallback(this.m_cbGEMReportedEvent2);
+            this.m_cbRecvSignal = new CLR_ON_RECV_SIGNAL(this.Fire_RecvSignal);
+            this.m_gchRecvSignal = this.SetCallback(this.m_cbRecvSignal);
+            this.m_cbGEMReqEnhancedPPSend = new CLR_ON_GEM_REQ_ENHANCED_PP_SEND(this.Fire_GEMReqEnhancedPPSend);
+            this.m_gchGEMReqEnhancedPPSend = this.SetCallback(this.m_cbGEMReqEnhancedPPSend);
+            this.m_cbGEMRspEnhancedPPSend = new CLR_ON_GEM_RSP_ENHANCED_PP_SEND(this.Fire_GEMRspEnhancedPPSend);
+            this.m_gchGEMRspEnhancedPPSend = this.SetCallback(this.m_cbGEMRspEnhancedPPSend);
+            this.m_cbGEMReqEnhancedPP = new CLR_ON_GEM_REQ_ENHANCED_PP(this.Fire_GEMReqEnhancedPP);
+            this.m_gchGEMReqEnhancedPP = this.SetCallback(this.m_cbGEMReqEnhancedPP);
+            this.m_cbGEMRspEnhancedPP = new CLR_ON_GEM_RSP_ENHANCED_PP(this.Fire_GEMRspEnhancedPP);
+            this.m_gchGEMRspEnhancedPP = this.SetCallback(this.m_cbGEMRspEnhancedPP);
+            this.m_cbGEMReqEnhancedPPList = new CLR_ON_GEM_REQ_ENHANCED_PP_LIST(this.Fire_GEMReqEnhancedPPList);
+            this.m_gchGEMReqEnhancedPPList = this.SetCallback(this.m_cbGEMReqEnhancedPPList);
+            this.m_cbGEMReqEnhancedPPDelete = new CLR_ON_GEM_REQ_ENHANCED_PP_DELETE(this.Fire_GEMReqEnhancedPPDelete);
+            this.m_gchGEMReqEnhancedPPDelete = this.SetCallback(this.m_cbGEMReqEnhancedPPDelete);
+            this.m_cbCMSAccessModeStateChanged = new CLR_ON_CMS_ACCESS_MODE_STATE_CHANGED(this.Fire_CMSAccessModeStateChanged);
+            this.m_gchCMSAccessModeStateChanged = this.SetCallback(this.m_cbCMSAccessModeStateChanged);
+            this.m_cbCMSAssociationStateChanged = new CLR_ON_CMS_ASSOCIATION_STATE_CHANGED(this.Fire_CMSAssociationStateChanged);
+            this.m_gchCMSAssociationStateChanged = this.SetCallback(this.m_cbCMSAssociationStateChanged);
+            this.m_cbCMSCancelAllCarrierOut = new CLR_ON_CMS_CANCEL_ALL_CARRIER_OUT(this.Fire_CMSCancelAllCarrierOut);
+            this.m_gchCMSCancelAllCarrierOut = this.SetCallback(this.m_cbCMSCancelAllCarrierOut);
+            this.m_cbCMSCarrierAccessStatusChanged = new CLR_ON_CMS_CARRIER_ACCESS_STATUS_CHANGED(this.Fire_CMSCarrierAccessStatusChanged);
+            this.m_gchCMSCarrierAccessStatusChanged = this.SetCallback(this.m_cbCMSCarrierAccessStatusChanged);
+            this.m_cbCMSCarrierDeleted = new CLR_ON_CMS_CARRIER_DELETED(this.Fire_CMSCarrierDeleted);
+            this.m_gchCMSCarrierDeleted = this.SetCallback(this.m_cbCMSCarrierDeleted);
+            this.m_cbCMSCarrierIDStatusChanged = new CLR_ON_CMS_CARRIER_ID_STATUS_CHANGED(this.Fire_CMSCarrierIDStatusChanged);
+            this.m_gchCMSCarrierIDStatusChanged = this.SetCallback(this.m_cbCMSCarrierIDStatusChanged);
+            this.m_cbCMSCarrierIDVerifyDisplay = new CLR_ON_CMS_CARRIER_ID_VERIFY_DISPLAY(this.Fire_CMSCarrierIDVerifyDisplay);
+            this.m_gchCMSCarrierIDVerifyDisplay = this.SetCallback(this.m_cbCMSCarrierIDVerifyDisplay);
+            this.m_cbCMSCarrierInStart = new CLR_ON_CMS_CARRIER_IN_START(this.Fire_CMSCarrierInStart);
+            this.m_gchCMSCarrierInStart = this.SetCallback(this.m_cbCMSCarrierInStart);
+            this.m_cbCMSCarrierReCreated = new CLR_ON_CMS_CARRIER_RE_CREATED(this.Fire_CMSCarrierReCreated);
+            this.m_gchCMSCarrierReCreated = this.SetCallback(this.m_cbCMSCarrierReCreated);
+            this.m_cbCMSCarrierVerifyFailed = new CLR_ON_CMS_CARRIER_VERIFY_FAILED(this.Fire_CMSCarrierVerifyFailed);
+            this.m_gchCMSCarrierVerifyFailed = this.SetCallback(this.m_cbCMSCarrierVerifyFailed);
+            this.m_cbCMSCarrierVerifySucceeded = new CLR_ON_CMS_CARRIER_VERIFY_SUCCEEDED(this.Fire_CMSCarrierVerifySucceeded);
+            this.m_gchCMSCarrierVerifySucceeded = this.SetCallback(this.m_cbCMSCarrierVerifySucceeded);
+            this.m_cbCMSReqCancelCarrier = new CLR_ON_CMS_REQ_CANCEL_CARRIER(this.Fire_CMSReqCancelCarrier);
+            this.m_gchCMSReqCancelCarrier = this.SetCallback(this.m_cbCMSReqCancelCarrier);
+            this.m_cbCMSReqCancelCarrierAtPort = new CLR_ON_CMS_REQ_CANCEL_CARRIER_AT_PORT(this.Fire_CMSReqCancelCarrierAtPort);
+            this.m_gchCMSReqCancelCarrierAtPort = this.SetCallback(this.m_cbCMSReqCancelCarrierAtPort);
+            this.m_cbCMSReqCancelCarrierOut = new CLR_ON_CMS_REQ_CANCEL_CARRIER_OUT(this.Fire_CMSReqCancelCarrierOut);
+            this.m_gchCMSReqCancelCarrierOut = this.SetCallback(this.m_cbCMSReqCancelCarrierOut);
+            this.m_cbCMSReqCarrierIn = new CLR_ON_CMS_REQ_CARRIER_IN(this.Fire_CMSReqCarrierIn);
+            this.m_gchCMSReqCarrierIn = this.SetCallback(this.m_cbCMSReqCarrierIn);
+            this.m_cbCMSReqCarrierOut = new CLR_ON_CMS_REQ_CARRIER_OUT(this.Fire_CMSReqCarrierOut);
+            this.m_gchCMSReqCarrierOut = this.SetCallback(this.m_cbCMSReqCarrierOut);
+            this.m_cbCMSReqCarrierRelease = new CLR_ON_CMS_REQ_CARRIER_RELEASE(this.Fire_CMSReqCarrierRelease);
+            this.m_gchCMSReqCarrierRelease = this.SetCallback(this.m_cbCMSReqCarrierRelease);
+            this.m_cbCMSReqCarrierTagReadData = new CLR_ON_CMS_REQ_CARRIER_TAG_READ_DATA(this.Fire_CMSReqCarrierTagReadData);
+            this.m_gchCMSReqCarrierTagReadData = this.SetCallback(this.m_cbCMSReqCarrierTagReadData);
+            this.m_cbCMSReqCarrierTagWriteData = new CLR_ON_CMS_REQ_CARRIER_TAG_WRITE_DATA(this.Fire_CMSReqCarrierTagWriteData);
+            this.m_gchCMSReqCarrierTagWriteData = this.SetCallback(this.m_cbCMSReqCarrierTagWriteData);
+            this.m_cbCMSReqChangeAccess = new CLR_ON_CMS_REQ_CHANGE_ACCESS(this.Fire_CMSReqChangeAccess);
+            this.m_gchCMSReqChangeAccess = this.SetCallback(this.m_cbCMSReqChangeAccess);
+            this.m_cbCMSReqChangeServiceStatus = new CLR_ON_CMS_REQ_CHANGE_SERVICE_STATUS(this.Fire_CMSReqChangeServiceStatus);
+            this.m_gchCMSReqChangeServiceStatus = this.SetCallback(this.m_cbCMSReqChangeServiceStatus);
+            this.m_cbCMSReservationStateChanged = new CLR_ON_CMS_RESERVATION_STATE_CHANGED(this.Fire_CMSReservationStateChanged);
+            this.m_gchCMSReservationStateChanged = this.SetCallback(this.m_cbCMSReservationStateChanged);
+            this.m_cbCMSRspBind = new CLR_ON_CMS_RSP_BIND(this.Fire_CMSRspBind);
+            this.m_gchCMSRspBind = this.SetCallback(this.m_cbCMSRspBind);
+            this.m_cbCMSRspCancelBind = new CLR_ON_CMS_RSP_CANCEL_BIND(this.Fire_CMSRspCancelBind);
+            this.m_gchCMSRspCancelBind = this.SetCallback(this.m_cbCMSRspCancelBind);
+            this.m_cbCMSRspCancelCarrier = new CLR_ON_CMS_RSP_CANCEL_CARRIER(this.Fire_CMSRspCancelCarrier);
+            this.m_gchCMSRspCancelCarrier = this.SetCallback(this.m_cbCMSRspCancelCarrier);
+            this.m_cbCMSRspCarrierIn = new CLR_ON_CMS_RSP_CARRIER_IN(this.Fire_CMSRspCarrierIn);
+            this.m_gchCMSRspCarrierIn = this.SetCallback(this.m_cbCMSRspCarrierIn);
+            this.m_cbCMSRspCarrierOut = new CLR_ON_CMS_RSP_CARRIER_OUT(this.Fire_CMSRspCarrierOut);
+            this.m_gchCMSRspCarrierOut = this.SetCallback(this.m_cbCMSRspCarrierOut);
+            this.m_cbCMSRspCarrierReCreate = new CLR_ON_CMS_RSP_CARRIER_RE_CREATE(this.Fire_CMSRspCarrierReCreate);
+            this.m_gchCMSRspCarrierReCreate = this.SetCallback(this.m_cbCMSRspCarrierReCreate);
+            this.m_cbCMSRspChangeAccess = new CLR_ON_CMS_RSP_CHANGE_ACCESS(this.Fire_CMSRspChangeAccess);
+            this.m_gchCMSRspChangeAccess = this.SetCallback(this.m_cbCMSRspChangeAccess);
+            this.m_cbCMSRspChangeServiceStatus = new CLR_ON_CMS_RSP_CHANGE_SERVICE_STATUS(this.Fire_CMSRspChangeServiceStatus);
+            this.m_gchCMSRspChangeServiceStatus = this.SetCallback(this.m_cbCMSRspChangeServiceStatus);
+            this.m_cbCMSRspProceedCarrier = new CLR_ON_CMS_RSP_PROCEED_CARRIER(this.Fire_CMSRspProceedCarrier);
+            this.m_gchCMSRspProceedCarrier = this.SetCallback(this.m_cbCMSRspProceedCarrier);
+            this.m_cbCMSServiceReceived = new CLR_ON_CMS_SERVICE_RECEIVED(this.Fire_CMSServiceReceived);
+            this.m_gchCMSServiceReceived = this.SetCallback(this.m_cbCMSServiceReceived);
+            this.m_cbCMSSlotMapStatusChanged = new CLR_ON_CMS_SLOT_MAP_STATUS_CHANGED(this.Fire_CMSSlotMapStatusChanged);
+            this.m_gchCMSSlotMapStatusChanged = this.SetCallback(this.m_cbCMSSlotMapStatusChanged);
+            this.m_cbCMSSlotMapVerifyDisplay = new CLR_ON_CMS_SLOT_MAP_VERIFY_DISPLAY(this.Fire_CMSSlotMapVerifyDisplay);
+            this.m_gchCMSSlotMapVerifyDisplay = this.SetCallback(this.m_cbCMSSlotMapVerifyDisplay);
+            this.m_cbCMSSubstrateCountChanged = new CLR_ON_CMS_SUBSTRATE_COUNT_CHANGED(this.Fire_CMSSuIntPtrateCountChanged);
+            this.m_gchCMSSubstrateCountChanged = this.SetCallback(this.m_cbCMSSubstrateCountChanged);
+            this.m_cbCMSTransferStateChanged = new CLR_ON_CMS_TRANSFER_STATE_CHANGED(this.Fire_CMSTransferStateChanged);
+            this.m_gchCMSTransferStateChanged = this.SetCallback(this.m_cbCMSTransferStateChanged);
+            this.m_cbCMSUsageChanged = new CLR_ON_CMS_USAGE_CHANGED(this.Fire_CMSUsageChanged);
+            this.m_gchCMSUsageChanged = this.SetCallback(this.m_cbCMSUsageChanged);
+            this.m_cbPJCreated = new CLR_ON_PJ_CREATED(this.Fire_PJCreated);
+            this.m_gchPJCreated = this.SetCallback(this.m_cbPJCreated);
+            this.m_cbPJCreatedEx = new CLR_ON_PJ_CREATED_EX(this.Fire_PJCreatedEx);
+            this.m_gchPJCreatedEx = this.SetCallback(this.m_cbPJCreatedEx);
+            this.m_cbPJDeleted = new CLR_ON_PJ_DELETED(this.Fire_PJDeleted);
+            this.m_gchPJDeleted = this.SetCallback(this.m_cbPJDeleted);
+            this.m_cbPJManualStartDisplay = new CLR_ON_PJ_MANUAL_START_DISPLAY(this.Fire_PJManualStartDisplay);
+            this.m_gchPJManualStartDisplay = this.SetCallback(this.m_cbPJManualStartDisplay);
+            this.m_cbPJReqCommand = new CLR_ON_PJ_REQ_COMMAND(this.Fire_PJReqCommand);
+            this.m_gchPJReqCommand = this.SetCallback(this.m_cbPJReqCommand);
+            this.m_cbPJReqSetMtrlOrder = new CLR_ON_PJ_REQ_SET_MTRL_ORDER(this.Fire_PJReqSetMtrlOrder);
+            this.m_gchPJReqSetMtrlOrder = this.SetCallback(this.m_cbPJReqSetMtrlOrder);
+            this.m_cbPJReqSetRecipeVariable = new CLR_ON_PJ_REQ_SET_RECIPE_VARIABLE(this.Fire_PJReqSetRecipeVariable);
+            this.m_gchPJReqSetRecipeVariable = this.SetCallback(this.m_cbPJReqSetRecipeVariable);
+            this.m_cbPJReqSetRecipeVariableEx = new CLR_ON_PJ_REQ_SET_RECIPE_VARIABLE_EX(this.Fire_PJReqSetRecipeVariableEx);
+            this.m_gchPJReqSetRecipeVariableEx = this.SetCallback(this.m_cbPJReqSetRecipeVariableEx);
+            this.m_cbPJReqSetStartMethod = new CLR_ON_PJ_REQ_SET_START_METHOD(this.Fire_PJReqSetStartMethod);
+            this.m_gchPJReqSetStartMethod = this.SetCallback(this.m_cbPJReqSetStartMethod);
+            this.m_cbPJReqVerify = new CLR_ON_PJ_REQ_VERIFY(this.Fire_PJReqVerify);
+            this.m_gchPJReqVerify = this.SetCallback(this.m_cbPJReqVerify);
+            this.m_cbPJReqVerifyEx = new CLR_ON_PJ_REQ_VERIFY_EX(this.Fire_PJReqVerifyEx);
+            this.m_gchPJReqVerifyEx = this.SetCallback(this.m_cbPJReqVerifyEx);
+            this.m_cbPJRspCommand = new CLR_ON_PJ_RSP_COMMAND(this.Fire_PJRspCommand);
+            this.m_gchPJRspCommand = this.SetCallback(this.m_cbPJRspCommand);
+            this.m_cbPJRspCreate = new CLR_ON_PJ_RSP_CREATE(this.Fire_PJRspCreate);
+            this.m_gchPJRspCreate = this.SetCallback(this.m_cbPJRspCreate);
+            this.m_cbPJRspGetAllJobID = new CLR_ON_PJ_RSP_GET_ALL_JOB_ID(this.Fire_PJRspGetAllJobID);
+            this.m_gchPJRspGetAllJobID = this.SetCallback(this.m_cbPJRspGetAllJobID);
+            this.m_cbPJRspGetJob = new CLR_ON_PJ_RSP_GET_JOB(this.Fire_PJRspGetJob);
+            this.m_gchPJRspGetJob = this.SetCallback(this.m_cbPJRspGetJob);
+            this.m_cbPJRspGetJobEx = new CLR_ON_PJ_RSP_GET_JOB_EX(this.Fire_PJRspGetJobEx);
+            this.m_gchPJRspGetJobEx = this.SetCallback(this.m_cbPJRspGetJobEx);
+            this.m_cbPJSettingUpStart = new CLR_ON_PJ_SETTING_UP_START(this.Fire_PJSettingUpStart);
+            this.m_gchPJSettingUpStart = this.SetCallback(this.m_cbPJSettingUpStart);
+            this.m_cbPJStateChanged = new CLR_ON_PJ_STATE_CHANGED(this.Fire_PJStateChanged);
+            this.m_gchPJStateChanged = this.SetCallback(this.m_cbPJStateChanged);
+            this.m_cbCJCreated = new CLR_ON_CJ_CREATED(this.Fire_CJCreated);
+            this.m_gchCJCreated = this.SetCallback(this.m_cbCJCreated);
+            this.m_cbCJDeleted = new CLR_ON_CJ_DELETED(this.Fire_CJDeleted);
+            this.m_gchCJDeleted = this.SetCallback(this.m_cbCJDeleted);
+            this.m_cbCJGetHOQJob = new CLR_ON_CJ_GET_HOQ_JOB(this.Fire_CJGetHOQJob);
+            this.m_gchCJGetHOQJob = this.SetCallback(this.m_cbCJGetHOQJob);
+            this.m_cbCJHOQJobChanged = new CLR_ON_CJ_HOQ_JOB_CHANGED(this.Fire_CJHOQJobChanged);
+            this.m_gchCJHOQJobChanged = this.SetCallback(this.m_cbCJHOQJobChanged);
+            this.m_cbCJManualStartDisplay = new CLR_ON_CJ_MANUAL_START_DISPLAY(this.Fire_CJManualStartDisplay);
+            this.m_gchCJManualStartDisplay = this.SetCallback(this.m_cbCJManualStartDisplay);
+            this.m_cbCJReqCommand = new CLR_ON_CJ_REQ_COMMAND(this.Fire_CJReqCommand);
+            this.m_gchCJReqCommand = this.SetCallback(this.m_cbCJReqCommand);
+            this.m_cbCJReqVerify = new CLR_ON_CJ_REQ_VERIFY(this.Fire_CJReqVerify);
+            this.m_gchCJReqVerify = this.SetCallback(this.m_cbCJReqVerify);
+            this.m_cbCJRspCommand = new CLR_ON_CJ_RSP_COMMAND(this.Fire_CJRspCommand);
+            this.m_gchCJRspCommand = this.SetCallback(this.m_cbCJRspCommand);
+            this.m_cbCJRspCreate = new CLR_ON_CJ_RSP_CREATE(this.Fire_CJRspCreate);
+            this.m_gchCJRspCreate = this.SetCallback(this.m_cbCJRspCreate);
+            this.m_cbCJRspGetAllJobID = new CLR_ON_CJ_RSP_GET_ALL_JOB_ID(this.Fire_CJRspGetAllJobID);
+            this.m_gchCJRspGetAllJobID = this.SetCallback(this.m_cbCJRspGetAllJobID);
+            this.m_cbCJRspGetJob = new CLR_ON_CJ_RSP_GET_JOB(this.Fire_CJRspGetJob);
+            this.m_gchCJRspGetJob = this.SetCallback(this.m_cbCJRspGetJob);
+            this.m_cbCJRspHOQJob = new CLR_ON_CJ_RSP_HOQ_JOB(this.Fire_CJRspHOQJob);
+            this.m_gchCJRspHOQJob = this.SetCallback(this.m_cbCJRspHOQJob);
+            this.m_cbCJRspSelect = new CLR_ON_CJ_RSP_SELECT(this.Fire_CJRspSelect);
+            this.m_gchCJRspSelect = this.SetCallback(this.m_cbCJRspSelect);
+            this.m_cbCJStateChanged = new CLR_ON_CJ_STATE_CHANGED(this.Fire_CJStateChanged);
+            this.m_gchCJStateChanged = this.SetCallback(this.m_cbCJStateChanged);
+            this.m_cbSTSBatchLocStateChanged = new CLR_ON_STS_BATCH_LOC_STATE_CHANGED(this.Fire_STSBatchLocStateChanged);
+            this.m_gchSTSBatchLocStateChanged = this.SetCallback(this.m_cbSTSBatchLocStateChanged);
+            this.m_cbSTSConfirmDisplay = new CLR_ON_STS_CONFIRM_DISPLAY(this.Fire_STSConfirmDisplay);
+            this.m_gchSTSConfirmDisplay = this.SetCallback(this.m_cbSTSConfirmDisplay);
+            this.m_cbSTSConfirmFailed = new CLR_ON_STS_CONFIRM_FAILED(this.Fire_STSConfirmFailed);
+            this.m_gchSTSConfirmFailed = this.SetCallback(this.m_cbSTSConfirmFailed);
+            this.m_cbSTSConfirmSucceeded = new CLR_ON_STS_CONFIRM_SUCCEEDED(this.Fire_STSConfirmSucceeded);
+            this.m_gchSTSConfirmSucceeded = this.SetCallback(this.m_cbSTSConfirmSucceeded);
+            this.m_cbSTSProcessingChanged = new CLR_ON_STS_PROCESSING_CHANGED(this.Fire_STSProcessingChanged);
+            this.m_gchSTSProcessingChanged = this.SetCallback(this.m_cbSTSProcessingChanged);
+            this.m_cbSTSReadingChanged = new CLR_ON_STS_READING_CHANGED(this.Fire_STSReadingChanged);
+            this.m_gchSTSReadingChanged = this.SetCallback(this.m_cbSTSReadingChanged);
+            this.m_cbSTSReqCancelSubstrate = new CLR_ON_STS_REQ_CANCEL_SUBSTRATE(this.Fire_STSReqCancelSuIntPtrate);
+            this.m_gchSTSReqCancelSubstrate = this.SetCallback(this.m_cbSTSReqCancelSubstrate);
+            this.m_cbSTSReqCreateSubstrate = new CLR_ON_STS_REQ_CREATE_SUBSTRATE(this.Fire_STSReqCreateSuIntPtrate);
+            this.m_gchSTSReqCreateSubstrate = this.SetCallback(this.m_cbSTSReqCreateSubstrate);
+            this.m_cbSTSReqDeleteSubstrate = new CLR_ON_STS_REQ_DELETE_SUBSTRATE(this.Fire_STSReqDeleteSuIntPtrate);
+            this.m_gchSTSReqDeleteSubstrate = this.SetCallback(this.m_cbSTSReqDeleteSubstrate);
+            this.m_cbSTSReqUpdateSubstrate = new CLR_ON_STS_REQ_UPDATE_SUBSTRATE(this.Fire_STSReqUpdateSuIntPtrate);
+            this.m_gchSTSReqUpdateSubstrate = this.SetCallback(this.m_cbSTSReqUpdateSubstrate);
+            this.m_cbSTSRspCancelSubstrate = new CLR_ON_STS_RSP_CANCEL_SUBSTRATE(this.Fire_STSRspCancelSuIntPtrate);
+            this.m_gchSTSRspCancelSubstrate = this.SetCallback(this.m_cbSTSRspCancelSubstrate);
+            this.m_cbSTSRspCreateSubstrate = new CLR_ON_STS_RSP_CREATE_SUBSTRATE(this.Fire_STSRspCreateSuIntPtrate);
+            this.m_gchSTSRspCreateSubstrate = this.SetCallback(this.m_cbSTSRspCreateSubstrate);
+            this.m_cbSTSRspDeleteSubstrate = new CLR_ON_STS_RSP_DELETE_SUBSTRATE(this.Fire_STSRspDeleteSuIntPtrate);
+            this.m_gchSTSRspDeleteSubstrate = this.SetCallback(this.m_cbSTSRspDeleteSubstrate);
+            this.m_cbSTSSubstLocStateChanged = new CLR_ON_STS_SUBST_LOC_STATE_CHANGED(this.Fire_STSSubstLocStateChanged);
+            this.m_gchSTSSubstLocStateChanged = this.SetCallback(this.m_cbSTSSubstLocStateChanged);
+            this.m_cbSTSSubstrateCreated = new CLR_ON_STS_SUBSTRATE_CREATED(this.Fire_STSSuIntPtrateCreated);
+            this.m_gchSTSSubstrateCreated = this.SetCallback(this.m_cbSTSSubstrateCreated);
+            this.m_cbSTSSubstrateDeleted = new CLR_ON_STS_SUBSTRATE_DELETED(this.Fire_STSSuIntPtrateDeleted);
+            this.m_gchSTSSubstrateDeleted = this.SetCallback(this.m_cbSTSSubstrateDeleted);
+            this.m_cbSTSTransportChanged = new CLR_ON_STS_TRANSPORT_CHANGED(this.Fire_STSTransportChanged);
+            this.m_gchSTSTransportChanged = this.SetCallback(this.m_cbSTSTransportChanged);
+            this.m_cbEPTStateChanged = new CLR_ON_EPT_STATE_CHANGED(this.Fire_EPTStateChanged);
+            this.m_gchEPTStateChanged = this.SetCallback(this.m_cbEPTStateChanged);
+        }
+
+        /// <summary>
+        /// Allocates the handle that keeps the delegate alive before native code gets its function
+        /// pointer. The engine knows each callback by the name of its delegate type.
+        /// </summary>
+        private unsafe GCHandle SetCallback<T>(T cb) where T : Delegate
+        {
+            GCHandle gch = GCHandle.Alloc(cb);
+            this.m_pLib->SetCallback(typeof(T).Name, Marshal.GetFunctionPointerForDelegate(cb));
+            return gch;
+        }
+
+        /// <summary>
+        /// The engine pointer starts null until CreateCtrl creates the engine and registers the
+        /// callbacks.
         /// </summary>
         public unsafe XGem300ProW()
         {
             this.m_pLib = null;
+            this.CreateCtrl();
+        }
+
+        /// <summary>
+        /// Tears the engine down through DeleteCtrl, once: DeleteCtrl leaves the engine pointer
+        /// null, and a later call then does nothing.
+        /// </summary>
+        public unsafe void Dispose()
+        {
+            if (this.m_pLib != null)
+            {
+                this.DeleteCtrl();
+            }
         }
     }
 }
