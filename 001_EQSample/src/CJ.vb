@@ -1,4 +1,4 @@
-Imports XGem300Pro_Net40_01_64
+Imports GEM_XGem300Pro
 
 ''' <summary>
 ''' Test form for control-job operations. Each button sends one request through m_MainForm.m_XGem

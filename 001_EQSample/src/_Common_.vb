@@ -16,3 +16,7 @@ Public Enum _eValidationCommand
     ValidationCommand_CancelCarrier = 1
 
 End Enum
+Public Enum CMS_COMMAND
+    REQ_PROCEED_COMMAND = 0
+    REQ_CANCEL_COMMAND = 1
+End Enum

@@ -1,6 +1,5 @@
 using System;
 using XSecsMsg_C40_02;
-using XSm_C40_01;
 
 namespace GEM_XGem300Pro
 {
@@ -74,6 +73,7 @@ namespace GEM_XGem300Pro
 	/// A single command parameter is passed as one name and one value string, not as arrays.
 	/// </summary>
 	public delegate void OnCJReqCommand(Int64 nMsgId, string sCJobID, Int64 nCommand, string sCPName, string sCPVal);
+	public delegate void OnCJReqVerify(Int64 nMsgId, string sCJobID, Int64 nCarrierCount, string[] psCarrId, Int64 nCountPRJob, string[] psPRJobID, Int64 nProcessOrderMgmt, Int64 nStartMethod);
 	public delegate void OnCJRspCommand(string sCJobID, Int64 nCommand, Int64 nResult);
 	public delegate void OnCJRspCreate(string sCJobID, Int64 nResult);
 	public delegate void OnCJRspGetAllJobID(Int64 nCountCJob, string[] psCJobID);
@@ -109,6 +109,8 @@ namespace GEM_XGem300Pro
 	public delegate void OnGEMReqPPDelete(Int64 nMsgId, Int64 nCount, string[] psPpid);
 	public delegate void OnGEMReqPPEx(Int64 nMsgId, string sPpid, string sRecipePath);
 	public delegate void OnGEMReqPPFmt(Int64 nMsgId, string sPpid);
+	public delegate void OnGEMReqPPFmtSend(Int64 nMsgId, string sPpid, string sMdln, string sSoftRev, Int64 nCount, string[] psCCode, Int64[] pnParamCount, string[] psParamNames);
+	public delegate void OnGEMReqPPFmtSend2(Int64 nMsgId, string sPpid, string sMdln, string sSoftRev, Int64 nCount, string[] psCCode, Int64[] pnParamCount, string[] psParamNames, string[] psParamValues);
 	public delegate void OnGEMReqPPList(Int64 nMsgId);
 	public delegate void OnGEMReqPPLoadInquire(Int64 nMsgId, string sPpid, Int64 nLength);
 	/// <summary>
@@ -120,12 +122,15 @@ namespace GEM_XGem300Pro
 	/// psNames and psVals are parallel, and nCount entries are used from each.
 	/// </summary>
 	public delegate void OnGEMReqRemoteCommand(Int64 nMsgId, string sRcmd, Int64 nCount, string[] psNames, string[] psVals);
+	public delegate void OnGEMRspAllECInfo(Int64 lCount, Int64[] plVid, string[] psName, string[] psValue, string[] psDefault, string[] psMin, string[] psMax, string[] psUnit);
 	public delegate void OnGEMRspEnhancedPP(Int64 nResult, string sPpPath, string sPpid, Int64 nLength, string sVersion);
 	public delegate void OnGEMRspEnhancedPPSend(string sPpid, Int64 nResult);
 	public delegate void OnGEMRspGetDateTime(string sSystemTime);
 	public delegate void OnGEMRspLoopback(Int64 nCount, Int64[] pnAbs);
 	public delegate void OnGEMRspPP(string sPpid, byte[] baBody);
 	public delegate void OnGEMRspPPEx(string sPpid, string sRecipePath);
+	public delegate void OnGEMRspPPFmt(string sPpid, string sMdln, string sSoftRev, Int64 nCount, string[] psCCode, Int64[] pnParamCount, string[] psParamNames);
+	public delegate void OnGEMRspPPFmt2(string sPpid, string sMdln, string sSoftRev, Int64 nCount, string[] psCCode, Int64[] pnParamCount, string[] psParamNames, string[] psParamValues);
 	public delegate void OnGEMRspPPFmtSend(string sPpid, Int64 nResult);
 	public delegate void OnGEMRspPPFmtVerification(string sPpid, Int64 nResult);
 	public delegate void OnGEMRspPPLoadInquire(string sPpid, Int64 nResult);
@@ -136,11 +141,16 @@ namespace GEM_XGem300Pro
 	/// system byte.
 	/// </summary>
 	public delegate void OnGEMSecondaryMsgReceived(Int64 nS, Int64 nF, Int64 nSysbyte, string sParam1, string sParam2, string sParam3);
+	public delegate void OnGEMSpoolStateChanged(Int64 nState, Int64 nLoadState, Int64 nUnloadState, string sFullTime, Int64 nMaxTransmit, Int64 nMsgNum, Int64 nTotalNum, Int64 nTransmitFail);
 	public delegate void OnGEMTerminalMessage(Int64 nTid, string sMsg);
 	public delegate void OnGEMTerminalMultiMessage(Int64 nTid, Int64 nCount, string[] psMsg);
+	public delegate void OnPJCreated(string sPJobID, Int64 nMtrlFormat, Int64 nAutoStart, Int64 nMtrlOrder, Int64 nMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64 nRcpMethod, string sRcpID, Int64 nRcpParCount, string[] psRcpParName, string[] psRcpParValue);
+	public delegate void OnPJCreatedEx(string sPJobID, Int64 nMtrlFormat, Int64 nAutoStart, Int64 nMtrlOrder, Int64 nMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64 nRcpMethod, string sRcpID, Int64 nRcpParCount, string[] psRcpParName, Int64[] pnRcpParValue);
 	public delegate void OnPJDeleted(string sPJobID);
 	public delegate void OnPJManualStartDisplay(string sPJobID);
 	public delegate void OnPJReqCommand(Int64 nMsgID, string sPJobID, Int64 nCommand);
+	public delegate void OnPJReqVerify(Int64 nMsgID, Int64 nPJobCount, string[] psPJobID, Int64[] pnMtrlFormat, Int64[] pnAutoStart, Int64[] pnMtrlOrder, Int64[] pnMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64[] pnRcpMethod, string[] psRcpID, Int64[] pnRcpParCount, string[] psRcpParName, string[] psRcpParValue);
+	public delegate void OnPJReqVerifyEx(Int64 nMsgID, Int64 nPJobCount, string[] psPJobID, Int64[] pnMtrlFormat, Int64[] pnAutoStart, Int64[] pnMtrlOrder, Int64[] pnMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64[] pnRcpMethod, string[] psRcpID, Int64[] pnRcpParCount, string[] psRcpParName, Int64[] pnRcpParValue);
 	public delegate void OnPJReqSetMtrlOrder(Int64 nMsgID, Int64 nMtrlOrder);
 	public delegate void OnPJReqSetRecipeVariable(Int64 nMsgID, string sPJobID, Int64 nRcpCount, string[] psRcpParName, string[] psRcpParValue);
 	/// <summary>
@@ -151,6 +161,8 @@ namespace GEM_XGem300Pro
 	public delegate void OnPJRspCommand(string sPJobID, Int64 nCommand, Int64 nResult);
 	public delegate void OnPJRspCreate(string sPJobID, Int64 nResult);
 	public delegate void OnPJRspGetAllJobID(Int64 nPJobCount, string[] psPJobID);
+	public delegate void OnPJRspGetJob(string sPJobID, Int64 nMtrlFormat, Int64 nAutoStart, Int64 nMtrlOrder, Int64 nMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64 nRcpMethod, string sRcpID, Int64 nRcpParCount, string[] psRcpParName, string[] psRcpParValue);
+	public delegate void OnPJRspGetJobEx(string sPJobID, Int64 nMtrlFormat, Int64 nAutoStart, Int64 nMtrlOrder, Int64 nMtrlCount, string[] psMtrlID, string[] psSlotInfo, Int64 nRcpMethod, string sRcpID, Int64 nRcpParCount, string[] psRcpParName, Int64[] pnRcpParValue);
 	public delegate void OnPJSettingUpStart(string sPJobID);
 	public delegate void OnPJStateChanged(string sPJobID, Int64 nState);
 	public delegate void OnSECSMessageReceived(Int64 nObjectID, Int64 nStream, Int64 nFunction, Int64 nSysbyte);
@@ -186,6 +198,7 @@ namespace GEM_XGem300Pro
 	public delegate void OnCMSCarrierInStart(string sLocID, string sCarrierID);
 	public delegate void OnCMSCarrierReCreated(string sLocID, string sCarrierID);
 	public delegate void OnCMSCarrierVerifyFailed(Int64 nVerifyType, string sLocID, string sCarrierID, Int64 nFailReason);
+	public delegate void OnCMSCarrierVerifySucceeded(Int64 nVerifyType, string sLocID, string sCarrierID, string sSlotMap, Int64 nCount, string[] psLotID, string[] psSubstrateID, string sUsage);
 	public delegate void OnCMSReqCancelCarrier(Int64 nMsgId, string sLocID, string sCarrierID);
 	public delegate void OnCMSReqCancelCarrierAtPort(Int64 nMsgId, string sLocID);
 	public delegate void OnCMSReqCancelCarrierOut(Int64 nMsgId, string sCarrierID);

@@ -3,7 +3,6 @@ namespace GEM_XGem300Pro
     using System;
 
     using XSecsMsg_C40_02;
-    using XSmNet_C40_01;
 
     /// <summary>
     /// Builds the outgoing messages for the communication engine. Each method writes into the

@@ -2,7 +2,6 @@ using System;
 using System.Net.Sockets;
 
 using XSecsMsg_C40_02;
-using XSmNet_C40_01;
 
 namespace GEM_XGem300Pro
 {

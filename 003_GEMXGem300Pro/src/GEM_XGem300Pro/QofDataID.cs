@@ -168,8 +168,8 @@ namespace GEM_XGem300Pro
         }
 
         /// <summary>
-        /// After this the list is null and the static constructor does not run again, so any later
-        /// call that locks or iterates the list throws.
+        /// After this the list is null until CreateInstance makes it again; a call that locks or
+        /// iterates the list in between throws.
         /// </summary>
         public static void DeleteInstance()
         {
@@ -180,9 +180,15 @@ namespace GEM_XGem300Pro
             }
         }
 
+        /// <summary>
+        /// Makes the list again after DeleteInstance, so a link set up anew can record identifiers.
+        /// </summary>
         public static void CreateInstance()
         {
-
+            if (m_plstDataID == null)
+            {
+                m_plstDataID = new List<LDataID>();
+            }
         }
 
     }

@@ -1,9 +1,6 @@
 using System;
 using System.Threading;
 
-using XSecsM;
-using XSecsStd;
-
 namespace GEM_XGem300Pro
 {
     /******************************************************************

@@ -788,24 +788,24 @@ namespace GEM_XGem300Pro
         internal void FireeSECSMessageReceived(long nObjectID, long nStream, long nFunction, long nSysbyte)
         {
             // Every Fire method below follows the same rule. If an event handler object is
-            // registered, only that handler gets the event, and the matching g_ delegate is
+            // registered, only that handler gets the event, and the event's own delegate is
             // skipped. The delegate is called only when no handler object is set. With neither
             // set, the event is dropped without any notice. The handler runs on the calling
             // thread, and the lock from AccessData is not taken here.
             if (null != m_eventHandler) m_eventHandler.OnSECSMessageReceived(nObjectID, nStream, nFunction, nSysbyte);
-            else if (null != g_SECSMessageReceived) g_SECSMessageReceived.Invoke(nObjectID, nStream, nFunction, nSysbyte);
+            else if (null != m_onSECSMessageReceived) m_onSECSMessageReceived.Invoke(nObjectID, nStream, nFunction, nSysbyte);
         }
 
         internal void FireeGEMCommStateChanged(long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMCommStateChanged(nState);
-            else if (null != g_GEMCommStateChanged) g_GEMCommStateChanged.Invoke(nState);
+            else if (null != m_onGEMCommStateChanged) m_onGEMCommStateChanged.Invoke(nState);
         }
 
         internal void FireeGEMControlStateChanged(long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMControlStateChanged(nState);
-            else if (null != g_GEMControlStateChanged) g_GEMControlStateChanged.Invoke(nState);
+            else if (null != m_onGEMControlStateChanged) m_onGEMControlStateChanged.Invoke(nState);
         }
 
         /// <summary>
@@ -815,91 +815,91 @@ namespace GEM_XGem300Pro
         internal void FireeGEMReqChangeECV(long nMsgId, long nCount, long[] pnEcids, string[] psValues)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqChangeECV(nMsgId, nCount, pnEcids, psValues);
-            else if (null != g_GEMReqChangeECV) g_GEMReqChangeECV.Invoke(nMsgId, nCount, pnEcids, psValues);
+            else if (null != m_onGEMReqChangeECV) m_onGEMReqChangeECV.Invoke(nMsgId, nCount, pnEcids, psValues);
         }
 
         internal void FireeGEMECVChanged(long nCount, long[] pnEcids, string[] psValues)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMECVChanged(nCount, pnEcids, psValues);
-            else if (null != g_GEMECVChanged) g_GEMECVChanged.Invoke(nCount, pnEcids, psValues);
+            else if (null != m_onGEMECVChanged) m_onGEMECVChanged.Invoke(nCount, pnEcids, psValues);
         }
 
         internal void FireeGEMReqGetDateTime(long nMsgId)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqGetDateTime(nMsgId);
-            else if (null != g_GEMReqGetDateTime) g_GEMReqGetDateTime.Invoke(nMsgId);
+            else if (null != m_onGEMReqGetDateTime) m_onGEMReqGetDateTime.Invoke(nMsgId);
         }
 
         internal void FireeGEMRspGetDateTime(string sSystemTime)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspGetDateTime(sSystemTime);
-            else if (null != g_GEMRspGetDateTime) g_GEMRspGetDateTime.Invoke(sSystemTime);
+            else if (null != m_onGEMRspGetDateTime) m_onGEMRspGetDateTime.Invoke(sSystemTime);
         }
 
         internal void FireeGEMReqDateTime(long nMsgId, string sSystemTime)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqDateTime(nMsgId, sSystemTime);
-            else if (null != g_GEMReqDateTime) g_GEMReqDateTime.Invoke(nMsgId, sSystemTime);
+            else if (null != m_onGEMReqDateTime) m_onGEMReqDateTime.Invoke(nMsgId, sSystemTime);
         }
 
         internal void FireeGEMErrorEvent(string sErrorName, long nErrorCode)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMErrorEvent(sErrorName, nErrorCode);
-            else if (null != g_GEMErrorEvent) g_GEMErrorEvent.Invoke(sErrorName, nErrorCode);
+            else if (null != m_onGEMErrorEvent) m_onGEMErrorEvent.Invoke(sErrorName, nErrorCode);
         }
 
         internal void FireeGEMReqRemoteCommand(long nMsgId, string sRcmd, long nCount, string[] psNames, string[] psValues)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqRemoteCommand(nMsgId, sRcmd, nCount, psNames, psValues);
-            else if (null != g_GEMReqRemoteCommand) g_GEMReqRemoteCommand.Invoke(nMsgId, sRcmd, nCount, psNames, psValues);
+            else if (null != m_onGEMReqRemoteCommand) m_onGEMReqRemoteCommand.Invoke(nMsgId, sRcmd, nCount, psNames, psValues);
         }
 
         internal void FireeGEMReqPPLoadInquire(long nMsgId, string sPPID, long nLength)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPLoadInquire(nMsgId, sPPID, nLength);
-            else if (null != g_GEMReqPPLoadInquire) g_GEMReqPPLoadInquire.Invoke(nMsgId, sPPID, nLength);
+            else if (null != m_onGEMReqPPLoadInquire) m_onGEMReqPPLoadInquire.Invoke(nMsgId, sPPID, nLength);
         }
 
         internal void FireeGEMRspPPLoadInquire(string sPPID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPLoadInquire(sPPID, nResult);
-            else if (null != g_GEMRspPPLoadInquire) g_GEMRspPPLoadInquire.Invoke(sPPID, nResult);
+            else if (null != m_onGEMRspPPLoadInquire) m_onGEMRspPPLoadInquire.Invoke(sPPID, nResult);
         }
 
         internal void FireeGEMReqPPSend(long nMsgId, string sPPID, byte[] baBody)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPSend(nMsgId, sPPID, baBody);
-            else if (null != g_GEMReqPPSend) g_GEMReqPPSend.Invoke(nMsgId, sPPID, baBody);
+            else if (null != m_onGEMReqPPSend) m_onGEMReqPPSend.Invoke(nMsgId, sPPID, baBody);
         }
 
         internal void FireeGEMRspPPSend(string sPPID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPSend(sPPID, nResult);
-            else if (null != g_GEMRspPPSend) g_GEMRspPPSend.Invoke(sPPID, nResult);
+            else if (null != m_onGEMRspPPSend) m_onGEMRspPPSend.Invoke(sPPID, nResult);
         }
 
         internal void FireeGEMReqPP(long nMsgId, string sPPID)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPP(nMsgId, sPPID);
-            else if (null != g_GEMReqPP) g_GEMReqPP.Invoke(nMsgId, sPPID);
+            else if (null != m_onGEMReqPP) m_onGEMReqPP.Invoke(nMsgId, sPPID);
         }
 
         internal void FireeGEMRspPP(string sPPID, byte[] baBody)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPP(sPPID, baBody);
-            else if (null != g_GEMRspPP) g_GEMRspPP.Invoke(sPPID, baBody);
+            else if (null != m_onGEMRspPP) m_onGEMRspPP.Invoke(sPPID, baBody);
         }
 
         internal void FireeGEMReqPPDelete(long nMsgId, long nCount, string[] psPPID)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPDelete(nMsgId, nCount, psPPID);
-            else if (null != g_GEMReqPPDelete) g_GEMReqPPDelete.Invoke(nMsgId, nCount, psPPID);
+            else if (null != m_onGEMReqPPDelete) m_onGEMReqPPDelete.Invoke(nMsgId, nCount, psPPID);
         }
 
         internal void FireeGEMReqPPList(long nMsgId)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPList(nMsgId);
-            else if (null != g_GEMReqPPList) g_GEMReqPPList.Invoke(nMsgId);
+            else if (null != m_onGEMReqPPList) m_onGEMReqPPList.Invoke(nMsgId);
         }
 
         /// <summary>
@@ -910,43 +910,43 @@ namespace GEM_XGem300Pro
         internal void FireeGEMReqPPFmtSend(long nMsgId, string sPPID, string sMdln, string sSoftRev, long nCCount, string[] psCCode, long[] pnParamCount, string[] psParam)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPFmtSend(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
-            else if (null != g_GEMReqPPFmtSend) g_GEMReqPPFmtSend.Invoke(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
+            else if (null != m_onGEMReqPPFmtSend) m_onGEMReqPPFmtSend.Invoke(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
         }
 
         internal void FireeGEMRspPPFmtSend(string sPPID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPFmtSend(sPPID, nResult);
-            else if (null != g_GEMRspPPFmtSend) g_GEMRspPPFmtSend.Invoke(sPPID, nResult);
+            else if (null != m_onGEMRspPPFmtSend) m_onGEMRspPPFmtSend.Invoke(sPPID, nResult);
         }
 
         internal void FireeGEMReqPPFmt(long nMsgId, string sPPID)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPFmt(nMsgId, sPPID);
-            else if (null != g_GEMReqPPFmt) g_GEMReqPPFmt.Invoke(nMsgId, sPPID);
+            else if (null != m_onGEMReqPPFmt) m_onGEMReqPPFmt.Invoke(nMsgId, sPPID);
         }
 
         internal void FireeGEMRspPPFmt(string sPPID, string sMdln, string sSoftRev, long nCCount, string[] psCCode, long[] pnParamCount, string[] psParam)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPFmt(sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
-            else if (null != g_GEMRspPPFmt) g_GEMRspPPFmt.Invoke(sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
+            else if (null != m_onGEMRspPPFmt) m_onGEMRspPPFmt.Invoke(sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam);
         }
 
         internal void FireeGEMRspPPFmtVerification(string sPpid, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPFmtVerification(sPpid, nResult);
-            else if (null != g_GEMRspPPFmtVerification) g_GEMRspPPFmtVerification.Invoke(sPpid, nResult);
+            else if (null != m_onGEMRspPPFmtVerification) m_onGEMRspPPFmtVerification.Invoke(sPpid, nResult);
         }
 
         internal void FireeGEMTerminalMessage(long nTid, string sMsg)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMTerminalMessage(nTid, sMsg);
-            else if (null != g_GEMTerminalMessage) g_GEMTerminalMessage.Invoke(nTid, sMsg);
+            else if (null != m_onGEMTerminalMessage) m_onGEMTerminalMessage.Invoke(nTid, sMsg);
         }
 
         internal void FireeGEMTerminalMultiMessage(long nTid, long nCount, string[] psMsg)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMTerminalMultiMessage(nTid, nCount, psMsg);
-            else if (null != g_GEMTerminalMultiMessage) g_GEMTerminalMultiMessage.Invoke(nTid, nCount, psMsg);
+            else if (null != ak) ak.Invoke(nTid, nCount, psMsg);
         }
 
         /// <summary>
@@ -957,83 +957,83 @@ namespace GEM_XGem300Pro
                                                      long nMaxTransmit, long nMsgNum, long nTotalNum, long nTransmitFail)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMSpoolStateChanged(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
-            else if (null != g_GEMSpoolStateChanged) g_GEMSpoolStateChanged.Invoke(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
+            else if (null != al) al.Invoke(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
         }
 
         internal void FireeXGEMStateEvent(long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnXGEMStateEvent(nState);
-            else if (null != g_XGEMStateEvent) g_XGEMStateEvent.Invoke(nState);
+            else if (null != am) am.Invoke(nState);
         }
 
         internal void FireeGEMRspAllECInfo(long lCount, long[] plVid, string[] psName, string[] psValue, string[] psDefault, string[] psMin, string[] psMax, string[] psUnit)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspAllECInfo(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
-            else if (null != g_GEMRspAllECInfo) g_GEMRspAllECInfo.Invoke(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
+            else if (null != an) an.Invoke(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
         }
 
         internal void FireeGEMReqPPSendEx(long nMsgId, string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPSendEx(nMsgId, sPpid, sRecipePath);
-            else if (null != g_GEMReqPPSendEx) g_GEMReqPPSendEx.Invoke(nMsgId, sPpid, sRecipePath);
+            else if (null != ao) ao.Invoke(nMsgId, sPpid, sRecipePath);
         }
 
         internal void FireeGEMRspPPEx(string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPEx(sPpid, sRecipePath);
-            else if (null != g_GEMRspPPEx) g_GEMRspPPEx.Invoke(sPpid, sRecipePath);
+            else if (null != ap) ap.Invoke(sPpid, sRecipePath);
         }
 
         internal void FireeGEMReqPPEx(long nMsgId, string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPEx(nMsgId, sPpid, sRecipePath);
-            else if (null != g_GEMReqPPEx) g_GEMReqPPEx.Invoke(nMsgId, sPpid, sRecipePath);
+            else if (null != aq) aq.Invoke(nMsgId, sPpid, sRecipePath);
         }
 
         internal void FireeGEMRspPPSendEx(string sPpid, string sRecipePath, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPSendEx(sPpid, sRecipePath, nResult);
-            else if (null != g_GEMRspPPSendEx) g_GEMRspPPSendEx.Invoke(sPpid, sRecipePath, nResult);
+            else if (null != at) at.Invoke(sPpid, sRecipePath, nResult);
         }
 
         internal void FireeGEMReportedEvent(long nEventID)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReportedEvent(nEventID);
-            else if (null != g_GEMReportedEvent) g_GEMReportedEvent.Invoke(nEventID);
+            else if (null != au) au.Invoke(nEventID);
         }
 
         internal void FireeGEMReportedEvent2(long nEventID, long nSysbyte)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReportedEvent2(nEventID, nSysbyte);
-            else if (null != g_GEMReportedEvent2) g_GEMReportedEvent2.Invoke(nEventID, nSysbyte);
+            else if (null != av) av.Invoke(nEventID, nSysbyte);
         }
 
         internal void FireeGEMRspLoopback(long nCount, long[] pnAbs)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspLoopback(nCount, pnAbs);
-            else if (null != g_GEMRspLoopback) g_GEMRspLoopback.Invoke(nCount, pnAbs);
+            else if (null != aw) aw.Invoke(nCount, pnAbs);
         }
 
         internal void FireeGEMNotifyPerformanceWarning(long nLevel)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMNotifyPerformanceWarning(nLevel);
-            else if (null != g_GEMNotifyPerformanceWarning) g_GEMNotifyPerformanceWarning.Invoke(nLevel);
+            else if (null != az) az.Invoke(nLevel);
         }
 
         internal void FireeGEMSecondaryMsgReceived(long nS, long nF, long nSysbyte, string sParam1, string sParam2, string sParam3)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMSecondaryMsgReceived(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
-            else if (null != g_GEMSecondaryMsgReceived) g_GEMSecondaryMsgReceived.Invoke(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
+            else if (null != ba) ba.Invoke(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
         }
 
         /// <summary>
         /// This is the one place where the Fire name and the handler name differ:
-        /// FireeRecvUserMessage calls OnGEMRecvUserMessage and g_GEMRecvUserMessage.
+        /// FireeRecvUserMessage calls the handler's OnGEMRecvUserMessage or the OnGEMRecvUserMessage event.
         /// </summary>
         internal void FireeRecvUserMessage(long nObjectID, string sCommand, long nTransId)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRecvUserMessage(nObjectID, sCommand, nTransId);
-            else if (null != g_GEMRecvUserMessage) g_GEMRecvUserMessage.Invoke(nObjectID, sCommand, nTransId);
+            else if (null != bb) bb.Invoke(nObjectID, sCommand, nTransId);
         }
 
         /// <summary>
@@ -1043,133 +1043,133 @@ namespace GEM_XGem300Pro
         internal void FireeGEMReqPPFmtSend2(long nMsgId, string sPPID, string sMdln, string sSoftRev, long nCCount, string[] psCCode, long[] pnParamCount, string[] psParam, string[] psValue)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPFmtSend2(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam, psValue);
-            else if (null != g_GEMReqPPFmtSend2) g_GEMReqPPFmtSend2.Invoke(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam, psValue);
+            else if (null != m_onGEMReqPPFmtSend2) m_onGEMReqPPFmtSend2.Invoke(nMsgId, sPPID, sMdln, sSoftRev, nCCount, psCCode, pnParamCount, psParam, psValue);
         }
 
         internal void FireeGEMRspPPFmt2(string sPpid, string sMdln, string sSoftRev, long nCCount, string[] psCCode, long[] pnPCount, string[] psParam, string[] psValue)
         {
             if (null !=m_eventHandler) m_eventHandler.OnGEMRspPPFmt2(sPpid, sMdln, sSoftRev, nCCount, psCCode, pnPCount, psParam, psValue);
-            else if (null !=g_GEMRspPPFmt2) g_GEMRspPPFmt2.Invoke(sPpid, sMdln, sSoftRev, nCCount, psCCode, pnPCount, psParam, psValue);
+            else if (null !=m_onGEMRspPPFmt2) m_onGEMRspPPFmt2.Invoke(sPpid, sMdln, sSoftRev, nCCount, psCCode, pnPCount, psParam, psValue);
         }
 
         internal void FireeGEMReqEnhancedPPSend(long nMsgId, string sPpPath, string sPpid, long nLength, string sVersion)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPSend(nMsgId, sPpPath, sPpid, nLength, sVersion);
-            else if(null != g_GEMReqEnhancedPPSend) g_GEMReqEnhancedPPSend.Invoke(nMsgId, sPpPath, sPpid, nLength, sVersion);
+            else if(null != bc) bc.Invoke(nMsgId, sPpPath, sPpid, nLength, sVersion);
         }
 
         internal void FireeGEMRspEnhancedPPSend(string sPpid, long nResult)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMRspEnhancedPPSend(sPpid, nResult);
-            else if(null != g_GEMRspEnhancedPPSend) g_GEMRspEnhancedPPSend.Invoke(sPpid, nResult);
+            else if(null != bd) bd.Invoke(sPpid, nResult);
         }
 
         internal void FireeGEMReqEnhancedPP(long nMsgId, string sPpid)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPP(nMsgId, sPpid);
-            else if(null != g_GEMReqEnhancedPP) g_GEMReqEnhancedPP.Invoke(nMsgId, sPpid);
+            else if(null != be) be.Invoke(nMsgId, sPpid);
         }
 
         internal void FireeGEMRspEnhancedPP(long nResult, string sPpPath, string sPpid, long nLength, string sVersion)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMRspEnhancedPP(nResult, sPpPath, sPpid, nLength, sVersion);
-            else if(null != g_GEMRspEnhancedPP) g_GEMRspEnhancedPP.Invoke(nResult, sPpPath, sPpid, nLength, sVersion);
+            else if(null != bf) bf.Invoke(nResult, sPpPath, sPpid, nLength, sVersion);
         }
 
         internal void FireeGEMReqEnhancedPPList(long nMsgId)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPList(nMsgId);
-            else if(null != g_GEMReqEnhancedPPList) g_GEMReqEnhancedPPList.Invoke(nMsgId);
+            else if(null != bg) bg.Invoke(nMsgId);
         }
 
         internal void FireeGEMReqEnhancedPPDelete(long nMsgId, long nCount, string[] psPpIDs)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPDelete(nMsgId, nCount, psPpIDs);
-            else if(null != g_GEMReqEnhancedPPDelete) g_GEMReqEnhancedPPDelete.Invoke(nMsgId, nCount, psPpIDs);
+            else if(null != bh) bh.Invoke(nMsgId, nCount, psPpIDs);
         }
 
         internal void FireeCMSTransferStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSTransferStateChanged(sLocID, nState);
-            else if (null != g_CMSTransferStateChanged) g_CMSTransferStateChanged.Invoke(sLocID, nState);
+            else if (null != bi) bi.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSCarrierDeleted(string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierDeleted(sCarrierID);
-            else if (null != g_CMSCarrierDeleted) g_CMSCarrierDeleted.Invoke(sCarrierID);
+            else if (null != bj) bj.Invoke(sCarrierID);
         }
 
         internal void FireeCMSCarrierInStart(string sLocID, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierInStart(sLocID, sCarrierID);
-            else if (null != g_CMSCarrierInStart) g_CMSCarrierInStart.Invoke(sLocID, sCarrierID);
+            else if (null != bk) bk.Invoke(sLocID, sCarrierID);
         }
 
         internal void FireeCMSReservationStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReservationStateChanged(sLocID, nState);
-            else if (null != g_CMSReservationStateChanged) g_CMSReservationStateChanged.Invoke(sLocID, nState);
+            else if (null != bl) bl.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSAssociationStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSAssociationStateChanged(sLocID, nState);
-            else if (null != g_CMSAssociationStateChanged) g_CMSAssociationStateChanged.Invoke(sLocID, nState);
+            else if (null != bm) bm.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSCarrierIDStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierIDStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != g_CMSCarrierIDStatusChanged) g_CMSCarrierIDStatusChanged.Invoke(sLocID, nState, sCarrierID);
+            else if (null != bn) bn.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSSlotMapStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSSlotMapStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != g_CMSSlotMapStatusChanged) g_CMSSlotMapStatusChanged.Invoke(sLocID, nState, sCarrierID);
+            else if (null != bo) bo.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSCarrierAccessStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierAccessStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != g_CMSCarrierAccessStatusChanged) g_CMSCarrierAccessStatusChanged.Invoke(sLocID, nState, sCarrierID);
+            else if (null != bp) bp.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSSlotMapVerifyDisplay(string sLocID, string sCarrierID, long nType, string sSlotMap, string sRealMap, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSSlotMapVerifyDisplay(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
-            else if (null != g_CMSSlotMapVerifyDisplay) g_CMSSlotMapVerifyDisplay.Invoke(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
+            else if (null != bq) bq.Invoke(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
         }
 
         internal void FireeCMSRspBind(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspBind(sLocID, sCarrierID, nResult);
-            else if (null != g_CMSRspBind) g_CMSRspBind.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != br) br.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSRspCancelBind(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspCancelBind(sLocID, sCarrierID, nResult);
-            else if (null != g_CMSRspCancelBind) g_CMSRspCancelBind.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != bs) bs.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSReqCancelCarrier(long nMsgId, string sLocID, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReqCancelCarrier(nMsgId, sLocID, sCarrierID);
-            else if (null != g_CMSReqCancelCarrier) g_CMSReqCancelCarrier.Invoke(nMsgId, sLocID, sCarrierID);
+            else if (null != bt) bt.Invoke(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSRspCancelCarrier(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspCancelCarrier(sLocID, sCarrierID, nResult);
-            else if (null != g_CMSRspCancelCarrier) g_CMSRspCancelCarrier.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != bu) bu.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSReqCancelCarrierAtPort(long nMsgId, string sLocID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReqCancelCarrierAtPort(nMsgId, sLocID);
-            else if (null != g_CMSReqCancelCarrierAtPort) g_CMSReqCancelCarrierAtPort.Invoke(nMsgId, sLocID);
+            else if (null != bv) bv.Invoke(nMsgId, sLocID);
         }
 #endregion
     }//end of class XGem300ProNet

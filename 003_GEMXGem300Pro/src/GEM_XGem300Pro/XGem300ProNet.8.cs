@@ -26,8 +26,8 @@ namespace GEM_XGem300Pro
             }
             // The null test avoids a NullReferenceException when nothing is subscribed. In that
             // case the event is simply lost.
-            if (eCMSRspCarrierIn != null)
-                eCMSRspCarrierIn(sLocID, sCarrierID, nResult);
+            if (bw != null)
+                bw(sLocID, sCarrierID, nResult);
         }
 
         /// <summary>
@@ -41,8 +41,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspProceedCarrier(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
                 return;
             }
-            if (eCMSRspProceedCarrier != null)
-                eCMSRspProceedCarrier(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
+            if (bx != null)
+                bx(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
         }
 
         internal void FireeCMSRspChangeServiceStatus(string sLocID, long nState, long nResult)
@@ -52,8 +52,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspChangeServiceStatus(sLocID, nState, nResult);
                 return;
             }
-            if (eCMSRspChangeServiceStatus != null)
-                eCMSRspChangeServiceStatus(sLocID, nState, nResult);
+            if (bz != null)
+                bz(sLocID, nState, nResult);
         }
 
         /// <summary>
@@ -67,8 +67,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierOut(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (eCMSReqCarrierOut != null)
-                eCMSReqCarrierOut(nMsgId, sLocID, sCarrierID);
+            if (ca != null)
+                ca(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSRspCarrierOut(string sLocID, string sCarrierID, long nResult)
@@ -78,8 +78,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspCarrierOut(sLocID, sCarrierID, nResult);
                 return;
             }
-            if (eCMSRspCarrierOut != null)
-                eCMSRspCarrierOut(sLocID, sCarrierID, nResult);
+            if (cb != null)
+                cb(sLocID, sCarrierID, nResult);
         }
 
         /// <summary>
@@ -93,8 +93,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierVerifySucceeded(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
                 return;
             }
-            if (eCMSCarrierVerifySucceeded != null)
-                eCMSCarrierVerifySucceeded(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
+            if (cc != null)
+                cc(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
         }
 
         internal void FireeCMSCarrierVerifyFailed(long nVerifyType, string sLocID, string sCarrierID, long nFailReason)
@@ -104,8 +104,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierVerifyFailed(nVerifyType, sLocID, sCarrierID, nFailReason);
                 return;
             }
-            if (eCMSCarrierVerifyFailed != null)
-                eCMSCarrierVerifyFailed(nVerifyType, sLocID, sCarrierID, nFailReason);
+            if (cd != null)
+                cd(nVerifyType, sLocID, sCarrierID, nFailReason);
         }
 
         internal void FireeCMSRspChangeAccess(long nMode, string sLocID, long nResult)
@@ -115,8 +115,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspChangeAccess(nMode, sLocID, nResult);
                 return;
             }
-            if (eCMSRspChangeAccess != null)
-                eCMSRspChangeAccess(nMode, sLocID, nResult);
+            if (ce != null)
+                ce(nMode, sLocID, nResult);
         }
 
         /// <summary>
@@ -130,8 +130,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqChangeAccess(nMsgId, nMode, nCount, psLocID);
                 return;
             }
-            if (eCMSReqChangeAccess != null)
-                eCMSReqChangeAccess(nMsgId, nMode, nCount, psLocID);
+            if (cf != null)
+                cf(nMsgId, nMode, nCount, psLocID);
         }
 
         internal void FireeCMSReqChangeServiceStatus(long nMsgId, string sLocID, long nState)
@@ -141,8 +141,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqChangeServiceStatus(nMsgId, sLocID, nState);
                 return;
             }
-            if (eCMSReqChangeServiceStatus != null)
-                eCMSReqChangeServiceStatus(nMsgId, sLocID, nState);
+            if (cg != null)
+                cg(nMsgId, sLocID, nState);
         }
 
         internal void FireeCMSAccessModeStateChanged(string sLocID, long nState)
@@ -152,8 +152,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSAccessModeStateChanged(sLocID, nState);
                 return;
             }
-            if (eCMSAccessModeStateChanged != null)
-                eCMSAccessModeStateChanged(sLocID, nState);
+            if (ch != null)
+                ch(sLocID, nState);
         }
 
         internal void FireeCMSRspCarrierReCreate(string sLocID, string sCarrierID, long nResult)
@@ -163,8 +163,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspCarrierReCreate(sLocID, sCarrierID, nResult);
                 return;
             }
-            if (eCMSRspCarrierReCreate != null)
-                eCMSRspCarrierReCreate(sLocID, sCarrierID, nResult);
+            if (ci != null)
+                ci(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSCarrierReCreated(string sLocID, string sCarrierID)
@@ -174,8 +174,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierReCreated(sLocID, sCarrierID);
                 return;
             }
-            if (eCMSCarrierReCreated != null)
-                eCMSCarrierReCreated(sLocID, sCarrierID);
+            if (cj != null)
+                cj(sLocID, sCarrierID);
         }
 
         /// <summary>
@@ -188,8 +188,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierTagReadData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
                 return;
             }
-            if (eCMSReqCarrierTagReadData != null)
-                eCMSReqCarrierTagReadData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
+            if (ck != null)
+                ck(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
         }
 
         /// <summary>
@@ -202,8 +202,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierTagWriteData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
                 return;
             }
-            if (eCMSReqCarrierTagWriteData != null)
-                eCMSReqCarrierTagWriteData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
+            if (cl != null)
+                cl(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
         }
 
         internal void FireeCMSReqCarrierRelease(long nMsgId, string sLocID, string sCarrierID)
@@ -213,8 +213,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierRelease(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (eCMSReqCarrierRelease != null)
-                eCMSReqCarrierRelease(nMsgId, sLocID, sCarrierID);
+            if (cm != null)
+                cm(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSReqCarrierIn(long nMsgId, string sLocID, string sCarrierID)
@@ -224,8 +224,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierIn(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (eCMSReqCarrierIn != null)
-                eCMSReqCarrierIn(nMsgId, sLocID, sCarrierID);
+            if (cn != null)
+                cn(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSSubstrateCountChanged(string sCarrierID, long nSubstCount)
@@ -235,8 +235,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSSubstrateCountChanged(sCarrierID, nSubstCount);
                 return;
             }
-            if (eCMSSubstrateCountChanged != null)
-                eCMSSubstrateCountChanged(sCarrierID, nSubstCount);
+            if (co != null)
+                co(sCarrierID, nSubstCount);
         }
 
         internal void FireeCMSUsageChanged(string sCarrierID, string sUsage)
@@ -246,8 +246,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSUsageChanged(sCarrierID, sUsage);
                 return;
             }
-            if (eCMSUsageChanged != null)
-                eCMSUsageChanged(sCarrierID, sUsage);
+            if (cp != null)
+                cp(sCarrierID, sUsage);
         }
 
         internal void FireeCMSReqCancelCarrierOut(long nMsgId, string sCarrierID)
@@ -257,8 +257,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCancelCarrierOut(nMsgId, sCarrierID);
                 return;
             }
-            if (eCMSReqCancelCarrierOut != null)
-                eCMSReqCancelCarrierOut(nMsgId, sCarrierID);
+            if (cq != null)
+                cq(nMsgId, sCarrierID);
         }
 
         /// <summary>
@@ -271,8 +271,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCancelAllCarrierOut();
                 return;
             }
-            if (eCMSCancelAllCarrierOut != null)
-                eCMSCancelAllCarrierOut();
+            if (cr != null)
+                cr();
         }
 
         /// <summary>
@@ -286,8 +286,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSServiceReceived(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
                 return;
             }
-            if (eCMSServiceReceived != null)
-                eCMSServiceReceived(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
+            if (cs != null)
+                cs(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
         }
 
         internal void FireeCMSCarrierIDVerifyDisplay(string sLocID, string sCarrierID, long nType, long nResult)
@@ -297,8 +297,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierIDVerifyDisplay(sLocID, sCarrierID, nType, nResult);
                 return;
             }
-            if (eCMSCarrierIDVerifyDisplay != null)
-                eCMSCarrierIDVerifyDisplay(sLocID, sCarrierID, nType, nResult);
+            if (ct != null)
+                ct(sLocID, sCarrierID, nType, nResult);
         }
 
         internal void FireePJRspCommand(string sPJobID, long nCommand, long nResult)
@@ -308,8 +308,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspCommand(sPJobID, nCommand, nResult);
                 return;
             }
-            if (ePJRspCommand != null)
-                ePJRspCommand(sPJobID, nCommand, nResult);
+            if (cu != null)
+                cu(sPJobID, nCommand, nResult);
         }
 
         /// <summary>
@@ -323,8 +323,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetJob(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (ePJRspGetJob != null)
-                ePJRspGetJob(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
+            if (cv != null)
+                cv(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
         }
 
         internal void FireePJRspGetAllJobID(long nPJobCount, string[] psPJobID)
@@ -334,8 +334,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetAllJobID(nPJobCount, psPJobID);
                 return;
             }
-            if (ePJRspGetAllJobID != null)
-                ePJRspGetAllJobID(nPJobCount, psPJobID);
+            if (cw != null)
+                cw(nPJobCount, psPJobID);
         }
 
         internal void FireePJRspCreate(string sPJobID, long nResult)
@@ -345,8 +345,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspCreate(sPJobID, nResult);
                 return;
             }
-            if (ePJRspCreate != null)
-                ePJRspCreate(sPJobID, nResult);
+            if (cx != null)
+                cx(sPJobID, nResult);
         }
 
         /// <summary>
@@ -362,8 +362,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqVerify(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (ePJReqVerify != null)
-                ePJReqVerify(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
+            if (cy != null)
+                cy(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
         }
 
         /// <summary>
@@ -377,8 +377,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJCreated(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (ePJCreated != null)
-                ePJCreated(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
+            if (OnPJCreated != null)
+                OnPJCreated(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
         }
 
         internal void FireePJStateChanged(string sPJobID, long nState)
@@ -388,8 +388,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJStateChanged(sPJobID, nState);
                 return;
             }
-            if (ePJStateChanged != null)
-                ePJStateChanged(sPJobID, nState);
+            if (OnPJStateChanged != null)
+                OnPJStateChanged(sPJobID, nState);
         }
 
         internal void FireePJReqCommand(long nMsgID, string sPJobID, long nCommand)
@@ -399,8 +399,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqCommand(nMsgID, sPJobID, nCommand);
                 return;
             }
-            if (ePJReqCommand != null)
-                ePJReqCommand(nMsgID, sPJobID, nCommand);
+            if (OnPJReqCommand != null)
+                OnPJReqCommand(nMsgID, sPJobID, nCommand);
         }
 
         internal void FireePJManualStartDisplay(string sPJobID)
@@ -410,8 +410,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJManualStartDisplay(sPJobID);
                 return;
             }
-            if (ePJManualStartDisplay != null)
-                ePJManualStartDisplay(sPJobID);
+            if (OnPJManualStartDisplay != null)
+                OnPJManualStartDisplay(sPJobID);
         }
 
         internal void FireePJSettingUpStart(string sPJobID)
@@ -421,8 +421,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJSettingUpStart(sPJobID);
                 return;
             }
-            if (ePJSettingUpStart != null)
-                ePJSettingUpStart(sPJobID);
+            if (OnPJSettingUpStart != null)
+                OnPJSettingUpStart(sPJobID);
         }
 
         internal void FireePJDeleted(string sPJobID)
@@ -432,8 +432,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJDeleted(sPJobID);
                 return;
             }
-            if (ePJDeleted != null)
-                ePJDeleted(sPJobID);
+            if (OnPJDeleted != null)
+                OnPJDeleted(sPJobID);
         }
 
         /// <summary>
@@ -446,8 +446,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqSetRecipeVariable(nMsgID, sPJobID, nRcpCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (ePJReqSetRecipeVariable != null)
-                ePJReqSetRecipeVariable(nMsgID, sPJobID, nRcpCount, psRcpParName, psRcpParValue);
+            if (OnPJReqSetRecipeVariable != null)
+                OnPJReqSetRecipeVariable(nMsgID, sPJobID, nRcpCount, psRcpParName, psRcpParValue);
         }
 
         /// <summary>
@@ -460,8 +460,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqSetStartMethod(nMsgID, nPJobCount, psPJobID, nProcessStart);
                 return;
             }
-            if (ePJReqSetStartMethod != null)
-                ePJReqSetStartMethod(nMsgID, nPJobCount, psPJobID, nProcessStart);
+            if (OnPJReqSetStartMethod != null)
+                OnPJReqSetStartMethod(nMsgID, nPJobCount, psPJobID, nProcessStart);
         }
 
         internal void FireePJReqSetMtrlOrder(long nMsgID, long nMtrlOrder)
@@ -471,8 +471,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqSetMtrlOrder(nMsgID, nMtrlOrder);
                 return;
             }
-            if (ePJReqSetMtrlOrder != null)
-                ePJReqSetMtrlOrder(nMsgID, nMtrlOrder);
+            if (OnPJReqSetMtrlOrder != null)
+                OnPJReqSetMtrlOrder(nMsgID, nMtrlOrder);
         }
 
         internal void FireeCJRspCommand(string sCJobID, long nCommand, long nResult)
@@ -482,8 +482,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspCommand(sCJobID, nCommand, nResult);
                 return;
             }
-            if (eCJRspCommand != null)
-                eCJRspCommand(sCJobID, nCommand, nResult);
+            if (OnCJRspCommand != null)
+                OnCJRspCommand(sCJobID, nCommand, nResult);
         }
 
         /// <summary>
@@ -496,8 +496,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspGetJob(sCJobID, nStartMethod, nCountPRJob, psPRJobID, nResult);
                 return;
             }
-            if (eCJRspGetJob != null)
-                eCJRspGetJob(sCJobID, nStartMethod, nCountPRJob, psPRJobID, nResult);
+            if (OnCJRspGetJob != null)
+                OnCJRspGetJob(sCJobID, nStartMethod, nCountPRJob, psPRJobID, nResult);
         }
 
         internal void FireeCJRspGetAllJobID(long nCountCJob, string[] psCJobID)
@@ -507,8 +507,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspGetAllJobID(nCountCJob, psCJobID);
                 return;
             }
-            if (eCJRspGetAllJobID != null)
-                eCJRspGetAllJobID(nCountCJob, psCJobID);
+            if (OnCJRspGetAllJobID != null)
+                OnCJRspGetAllJobID(nCountCJob, psCJobID);
         }
 
         internal void FireeCJRspCreate(string sCJobID, long nResult)
@@ -518,8 +518,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspCreate(sCJobID, nResult);
                 return;
             }
-            if (eCJRspCreate != null)
-                eCJRspCreate(sCJobID, nResult);
+            if (OnCJRspCreate != null)
+                OnCJRspCreate(sCJobID, nResult);
         }
 
         internal void FireeCJCreated(string sCJobID, long nStartMethod, long nCountPRJob, string[] psPRJobID)
@@ -529,8 +529,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJCreated(sCJobID, nStartMethod, nCountPRJob, psPRJobID);
                 return;
             }
-            if (eCJCreated != null)
-                eCJCreated(sCJobID, nStartMethod, nCountPRJob, psPRJobID);
+            if (OnCJCreated != null)
+                OnCJCreated(sCJobID, nStartMethod, nCountPRJob, psPRJobID);
         }
 
         internal void FireeCJStateChanged(string sCJobID, long nState)
@@ -540,8 +540,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJStateChanged(sCJobID, nState);
                 return;
             }
-            if (eCJStateChanged != null)
-                eCJStateChanged(sCJobID, nState);
+            if (OnCJStateChanged != null)
+                OnCJStateChanged(sCJobID, nState);
         }
 
         internal void FireeCJManualStartDisplay(string sCJobID)
@@ -551,8 +551,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJManualStartDisplay(sCJobID);
                 return;
             }
-            if (eCJManualStartDisplay != null)
-                eCJManualStartDisplay(sCJobID);
+            if (OnCJManualStartDisplay != null)
+                OnCJManualStartDisplay(sCJobID);
         }
 
         internal void FireeCJRspSelect(string sCJobID, long nResult)
@@ -562,8 +562,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspSelect(sCJobID, nResult);
                 return;
             }
-            if (eCJRspSelect != null)
-                eCJRspSelect(sCJobID, nResult);
+            if (OnCJRspSelect != null)
+                OnCJRspSelect(sCJobID, nResult);
         }
 
         internal void FireeCJDeleted(string sCJobID)
@@ -573,8 +573,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJDeleted(sCJobID);
                 return;
             }
-            if (eCJDeleted != null)
-                eCJDeleted(sCJobID);
+            if (OnCJDeleted != null)
+                OnCJDeleted(sCJobID);
         }
 
         internal void FireeCJRspHOQJob(string sCJobID, long nResult)
@@ -584,8 +584,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJRspHOQJob(sCJobID, nResult);
                 return;
             }
-            if (eCJRspHOQJob != null)
-                eCJRspHOQJob(sCJobID, nResult);
+            if (OnCJRspHOQJob != null)
+                OnCJRspHOQJob(sCJobID, nResult);
         }
 
         internal void FireeCJGetHOQJob(string sCJobID)
@@ -595,8 +595,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJGetHOQJob(sCJobID);
                 return;
             }
-            if (eCJGetHOQJob != null)
-                eCJGetHOQJob(sCJobID);
+            if (OnCJGetHOQJob != null)
+                OnCJGetHOQJob(sCJobID);
         }
 
         internal void FireeCJHOQJobChanged(string sCJobID)
@@ -606,8 +606,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJHOQJobChanged(sCJobID);
                 return;
             }
-            if (eCJHOQJobChanged != null)
-                eCJHOQJobChanged(sCJobID);
+            if (OnCJHOQJobChanged != null)
+                OnCJHOQJobChanged(sCJobID);
         }
 
         /// <summary>
@@ -621,8 +621,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJReqVerify(nMsgId, sCJobID, nCarrierCount, psCarrId, nCountPRJob, psPRJobID, nProcessOrderMgmt, nStartMethod);
                 return;
             }
-            if (eCJReqVerify != null)
-                eCJReqVerify(nMsgId, sCJobID, nCarrierCount, psCarrId, nCountPRJob, psPRJobID, nProcessOrderMgmt, nStartMethod);
+            if (OnCJReqVerify != null)
+                OnCJReqVerify(nMsgId, sCJobID, nCarrierCount, psCarrId, nCountPRJob, psPRJobID, nProcessOrderMgmt, nStartMethod);
         }
 
         /// <summary>
@@ -635,8 +635,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCJReqCommand(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
                 return;
             }
-            if (eCJReqCommand != null)
-                eCJReqCommand(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
+            if (OnCJReqCommand != null)
+                OnCJReqCommand(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
         }
 
         internal void FireeSTSSubstLocStateChanged(string sSubstLocID, long nState)
@@ -646,8 +646,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSSubstLocStateChanged(sSubstLocID, nState);
                 return;
             }
-            if (eSTSSubstLocStateChanged != null)
-                eSTSSubstLocStateChanged(sSubstLocID, nState);
+            if (OnSTSSubstLocStateChanged != null)
+                OnSTSSubstLocStateChanged(sSubstLocID, nState);
         }
 
         internal void FireeSTSBatchLocStateChanged(string sBatchLocID, long nState)
@@ -657,8 +657,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSBatchLocStateChanged(sBatchLocID, nState);
                 return;
             }
-            if (eSTSBatchLocStateChanged != null)
-                eSTSBatchLocStateChanged(sBatchLocID, nState);
+            if (OnSTSBatchLocStateChanged != null)
+                OnSTSBatchLocStateChanged(sBatchLocID, nState);
         }
 
         internal void FireeSTSTransportChanged(string sSubstLocID, string sSubstrateID, long nState)
@@ -668,8 +668,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSTransportChanged(sSubstLocID, sSubstrateID, nState);
                 return;
             }
-            if (eSTSTransportChanged != null)
-                eSTSTransportChanged(sSubstLocID, sSubstrateID, nState);
+            if (OnSTSTransportChanged != null)
+                OnSTSTransportChanged(sSubstLocID, sSubstrateID, nState);
         }
 
         internal void FireeSTSProcessingChanged(string sSubstLocID, string sSubstrateID, long nState)
@@ -679,8 +679,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSProcessingChanged(sSubstLocID, sSubstrateID, nState);
                 return;
             }
-            if (eSTSProcessingChanged != null)
-                eSTSProcessingChanged(sSubstLocID, sSubstrateID, nState);
+            if (OnSTSProcessingChanged != null)
+                OnSTSProcessingChanged(sSubstLocID, sSubstrateID, nState);
         }
 
         internal void FireeSTSReadingChanged(string sSubstLocID, string sSubstrateID, long nState)
@@ -690,8 +690,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSReadingChanged(sSubstLocID, sSubstrateID, nState);
                 return;
             }
-            if (eSTSReadingChanged != null)
-                eSTSReadingChanged(sSubstLocID, sSubstrateID, nState);
+            if (OnSTSReadingChanged != null)
+                OnSTSReadingChanged(sSubstLocID, sSubstrateID, nState);
         }
 
         internal void FireeSTSReqCreateSubstrate(long nMsgID, string sSubstLocID, string sSubstrateID)
@@ -701,8 +701,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSReqCreateSubstrate(nMsgID, sSubstLocID, sSubstrateID);
                 return;
             }
-            if (eSTSReqCreateSubstrate != null)
-                eSTSReqCreateSubstrate(nMsgID, sSubstLocID, sSubstrateID);
+            if (OnSTSReqCreateSubstrate != null)
+                OnSTSReqCreateSubstrate(nMsgID, sSubstLocID, sSubstrateID);
         }
 
         internal void FireeSTSRspCreateSubstrate(string sSubstLocID, string sSubstrateID, long nResult)
@@ -712,8 +712,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSRspCreateSubstrate(sSubstLocID, sSubstrateID, nResult);
                 return;
             }
-            if (eSTSRspCreateSubstrate != null)
-                eSTSRspCreateSubstrate(sSubstLocID, sSubstrateID, nResult);
+            if (OnSTSRspCreateSubstrate != null)
+                OnSTSRspCreateSubstrate(sSubstLocID, sSubstrateID, nResult);
         }
 
         internal void FireeSTSReqCancelSubstrate(long nMsgID, string sSubstLocID, string sSubstrateID)
@@ -723,8 +723,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSReqCancelSubstrate(nMsgID, sSubstLocID, sSubstrateID);
                 return;
             }
-            if (eSTSReqCancelSubstrate != null)
-                eSTSReqCancelSubstrate(nMsgID, sSubstLocID, sSubstrateID);
+            if (OnSTSReqCancelSubstrate != null)
+                OnSTSReqCancelSubstrate(nMsgID, sSubstLocID, sSubstrateID);
         }
 
         internal void FireeSTSRspCancelSubstrate(string sSubstLocID, string sSubstrateID, long nResult)
@@ -734,8 +734,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSRspCancelSubstrate(sSubstLocID, sSubstrateID, nResult);
                 return;
             }
-            if (eSTSRspCancelSubstrate != null)
-                eSTSRspCancelSubstrate(sSubstLocID, sSubstrateID, nResult);
+            if (OnSTSRspCancelSubstrate != null)
+                OnSTSRspCancelSubstrate(sSubstLocID, sSubstrateID, nResult);
         }
 
         internal void FireeSTSReqUpdateSubstrate(long nMsgID, string sSubstLocID, string sSubstrateID, long nSubstType, long nTransportState, long nProcessingState)
@@ -745,8 +745,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSReqUpdateSubstrate(nMsgID, sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
                 return;
             }
-            if (eSTSReqUpdateSubstrate != null)
-                eSTSReqUpdateSubstrate(nMsgID, sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
+            if (OnSTSReqUpdateSubstrate != null)
+                OnSTSReqUpdateSubstrate(nMsgID, sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
         }
 
         internal void FireeSTSReqDeleteSubstrate(long nMsgID, string sSubstLocID, string sSubstrateID)
@@ -756,8 +756,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSReqDeleteSubstrate(nMsgID, sSubstLocID, sSubstrateID);
                 return;
             }
-            if (eSTSReqDeleteSubstrate != null)
-                eSTSReqDeleteSubstrate(nMsgID, sSubstLocID, sSubstrateID);
+            if (OnSTSReqDeleteSubstrate != null)
+                OnSTSReqDeleteSubstrate(nMsgID, sSubstLocID, sSubstrateID);
         }
 
         internal void FireeSTSRspDeleteSubstrate(string sSubstLocID, string sSubstrateID, long nResult)
@@ -767,8 +767,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSRspDeleteSubstrate(sSubstLocID, sSubstrateID, nResult);
                 return;
             }
-            if (eSTSRspDeleteSubstrate != null)
-                eSTSRspDeleteSubstrate(sSubstLocID, sSubstrateID, nResult);
+            if (ej != null)
+                ej(sSubstLocID, sSubstrateID, nResult);
         }
 
         internal void FireeSTSSubstrateCreated(string sSubstLocID, string sSubstrateID, long nSubstType, long nTransportState, long nProcessingState)
@@ -778,8 +778,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSSubstrateCreated(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
                 return;
             }
-            if (eSTSSubstrateCreated != null)
-                eSTSSubstrateCreated(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
+            if (ek != null)
+                ek(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
         }
 
         internal void FireeSTSSubstrateDeleted(string sSubstrateID)
@@ -789,8 +789,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSSubstrateDeleted(sSubstrateID);
                 return;
             }
-            if (eSTSSubstrateDeleted != null)
-                eSTSSubstrateDeleted(sSubstrateID);
+            if (el != null)
+                el(sSubstrateID);
         }
 
         internal void FireeSTSConfirmSucceeded(string sSubstLocID, string sSubstrateID, string sReadSubstID)
@@ -800,8 +800,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmSucceeded(sSubstLocID, sSubstrateID, sReadSubstID);
                 return;
             }
-            if (eSTSConfirmSucceeded != null)
-                eSTSConfirmSucceeded(sSubstLocID, sSubstrateID, sReadSubstID);
+            if (em != null)
+                em(sSubstLocID, sSubstrateID, sReadSubstID);
         }
 
         internal void FireeSTSConfirmFailed(string sSubstLocID, string sSubstrateID)
@@ -811,8 +811,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmFailed(sSubstLocID, sSubstrateID);
                 return;
             }
-            if (eSTSConfirmFailed != null)
-                eSTSConfirmFailed(sSubstLocID, sSubstrateID);
+            if (en != null)
+                en(sSubstLocID, sSubstrateID);
         }
 
         internal void FireeSTSConfirmDisplay(string sSubstLocID, string sSubstrateID, string sReadSubstID)
@@ -822,8 +822,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmDisplay(sSubstLocID, sSubstrateID, sReadSubstID);
                 return;
             }
-            if (eSTSConfirmDisplay != null)
-                eSTSConfirmDisplay(sSubstLocID, sSubstrateID, sReadSubstID);
+            if (eo != null)
+                eo(sSubstLocID, sSubstrateID, sReadSubstID);
         }
 
         /// <summary>
@@ -838,8 +838,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetJobEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (ePJRspGetJobEx != null)
-                ePJRspGetJobEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
+            if (ep != null)
+                ep(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -853,8 +853,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqVerifyEx(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (ePJReqVerifyEx != null)
-                ePJReqVerifyEx(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
+            if (eq != null)
+                eq(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         internal void FireePJCreatedEx(string sPJobID, long nMtrlFormat, long nAutoStart, long nMtrlOrder, long nMtrlCount, string[] psMtrlID, string[] psSlotInfo, long nRcpMethod, string sRcpID, long nRcpParCount, string[] psRcpParName, long[] pnRcpParValue)
@@ -864,8 +864,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJCreatedEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (ePJCreatedEx != null)
-                ePJCreatedEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
+            if (er != null)
+                er(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -878,8 +878,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqSetRecipeVariableEx(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (ePJReqSetRecipeVariableEx != null)
-                ePJReqSetRecipeVariableEx(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
+            if (es != null)
+                es(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -893,8 +893,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnEPTStateChanged(sEPTTrackerID, nState, sTaskName);
                 return;
             }
-            if (eEPTStateChanged != null)
-                eEPTStateChanged(sEPTTrackerID, nState, sTaskName);
+            if (et != null)
+                et(sEPTTrackerID, nState, sTaskName);
         }
 
         #endregion

@@ -1,6 +1,7 @@
 using System;
 using System.Net;
 using System.Net.Sockets;
+using GEM_XGem300Pro;
 
 namespace XGemPro_XSock
 {

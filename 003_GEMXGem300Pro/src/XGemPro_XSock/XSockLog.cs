@@ -6,6 +6,14 @@ namespace XGemPro_XSock
     /// </summary>
     class XSockLog
     {
+        /// <summary>
+        /// Time stamp written in front of each log line: TIME gives the time of day only.
+        /// </summary>
+        public enum LogTimeFormat
+        {
+            TIME = 0
+        }
+
         private XSockLogEx m_log = new XSockLogEx();
         public XSockLog()
         {

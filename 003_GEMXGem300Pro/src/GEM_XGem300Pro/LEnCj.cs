@@ -1,0 +1,96 @@
+using System;
+using XSecsMsg_C40_02;
+
+namespace GEM_XGem300Pro
+{
+    /// <summary>
+    /// Builds control job messages in the manner of LEnPj: each method writes the header (message
+    /// id, type, name) and then the body items in a fixed order, which the receiver reads by
+    /// position. Every item call overwrites result, so only the status of the last item is
+    /// returned.
+    /// </summary>
+    class LEnCj
+    {
+
+        /// <summary>
+        /// Body: L,4 &lt;A CJobID&gt; &lt;U1 Command&gt; &lt;A CPName&gt; &lt;A CPVal&gt;. The command is
+        /// narrowed through Covert_Byte.
+        /// </summary>
+        public Int32 MakeCj_CJReqCommand(string sCJobID, long nCommand, string sCPName, string sCPVal, ref XSecsMsg sendmsg)
+        {
+            Int32 result = 0;
+            byte[] buff = new byte[1];
+            sendmsg.SetMsgId4Header(0);
+            sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_REQ);
+            sendmsg.SetMsgName4Header("CJReqCommand");
+
+            result = sendmsg.SetListItem(4);
+            result = sendmsg.SetAsciiItem(sCJobID);
+            buff[0] = Global.Covert_Byte(nCommand);
+            result = sendmsg.SetU1Item(buff);
+            result = sendmsg.SetAsciiItem(sCPName);
+            result = sendmsg.SetAsciiItem(sCPVal);
+            return result;
+        }
+
+        public Int32 MakeCj_CJReqGetJob(string sCJobID, ref XSecsMsg sendmsg)
+        {
+            Int32 result = 0;
+            sendmsg.SetMsgId4Header(0);
+            sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_REQ);
+            sendmsg.SetMsgName4Header("CJReqGetJob");
+
+            // <A CJobID>
+            result = sendmsg.SetAsciiItem(sCJobID);
+            return result;
+        }
+
+        public Int32 MakeCj_CJReqGetAllJobID(ref XSecsMsg sendmsg)
+        {
+            Int32 result = 0;
+            sendmsg.SetMsgId4Header(0);
+            sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_REQ);
+            sendmsg.SetMsgName4Header("CJReqGetAllJobID");
+
+            return result;
+        }
+
+        /// <summary>
+        /// Body: L,3 &lt;A CJobID&gt; &lt;U1 StartMethod&gt; L,n &lt;A PRJobID&gt;. psPRJobID needs at least
+        /// nCountPRJob elements; the count is cast to short.
+        /// </summary>
+        public Int32 MakeCj_CJReqCreate(string sCJobID, long nStartMethod, long nCountPRJob, string[] psPRJobID, ref XSecsMsg sendmsg)
+        {
+            Int32 result = 0;
+            Int32 i = 0;
+            byte[] buff = new byte[1];
+            sendmsg.SetMsgId4Header(0);
+            sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_REQ);
+            sendmsg.SetMsgName4Header("CJReqCreate");
+
+            result = sendmsg.SetListItem(3);
+            result = sendmsg.SetAsciiItem(sCJobID);
+            buff[0] = Global.Covert_Byte(nStartMethod);
+            result = sendmsg.SetU1Item(buff);
+
+            result = sendmsg.SetListItem((short)nCountPRJob);
+            for (; i < nCountPRJob; i++)
+            {
+                result = sendmsg.SetAsciiItem(psPRJobID[i]);
+            }
+            return result;
+        }
+
+        public Int32 MakeCj_CJReqSelect(string sCJobID, ref XSecsMsg sendmsg)
+        {
+            Int32 result = 0;
+            sendmsg.SetMsgId4Header(0);
+            sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_REQ);
+            sendmsg.SetMsgName4Header("CJReqSelect");
+
+            // <A CJobID>
+            result = sendmsg.SetAsciiItem(sCJobID);
+            return result;
+        }
+    }
+}
