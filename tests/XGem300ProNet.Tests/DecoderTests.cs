@@ -162,4 +162,19 @@ public class DecoderTests : IClassFixture<DecoderTests.Engine>
 
         Assert.Equal(new object[] { "CJ1", 1L, 2L, new[] { "PJ1", "PJ2" }, -3L }, args);
     }
+
+    [Fact]
+    public void StsStateChangeHandsTheLocationFirst()
+    {
+        object[] args = null;
+        m_engine.XGem.OnSTSTransportChanged += (sSubstLocID, sSubstrateID, nState) => { args = new object[] { sSubstLocID, sSubstrateID, nState }; m_fired.Set(); };
+        XSecsMsg msg = Engine.Msg("STSTransportStateChanged", 0, 3);
+        msg.SetAsciiItem("WAFER1");
+        msg.SetAsciiItem("SLOT1");
+        msg.SetU1Item(new byte[] { 2 });
+
+        SendAndWait(msg);
+
+        Assert.Equal(new object[] { "SLOT1", "WAFER1", 2L }, args);
+    }
 }

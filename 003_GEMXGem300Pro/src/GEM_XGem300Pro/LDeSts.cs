@@ -212,7 +212,7 @@ namespace GEM_XGem300Pro
             rc = XSecsMsg.GetU1Item(tempValue, ref pos);  //UTSTATE
             iTransportState = tempValue[0];
 
-            this.m_pXGemCtrl.FireeSTSTransportChanged(sSubstId, sSubstLocId, iTransportState);
+            this.m_pXGemCtrl.FireeSTSTransportChanged(sSubstLocId, sSubstId, iTransportState);
 
             return rc;
         }
@@ -246,7 +246,7 @@ namespace GEM_XGem300Pro
             rc = XSecsMsg.GetU1Item(tempValue, ref pos);  //UPSTATE
             iProcessState = tempValue[0];
 
-            this.m_pXGemCtrl.FireeSTSProcessingChanged(sSubstId, sSubstLocId, iProcessState);
+            this.m_pXGemCtrl.FireeSTSProcessingChanged(sSubstLocId, sSubstId, iProcessState);
 
             return rc;
         }
@@ -280,7 +280,7 @@ namespace GEM_XGem300Pro
             rc = XSecsMsg.GetU1Item(tempValue, ref pos);  //URDSTATE
             iReadState = tempValue[0];
 
-            this.m_pXGemCtrl.FireeSTSReadingChanged(sSubstId, sSubstLocId, iReadState);
+            this.m_pXGemCtrl.FireeSTSReadingChanged(sSubstLocId, sSubstId, iReadState);
 
             return rc;
         }
