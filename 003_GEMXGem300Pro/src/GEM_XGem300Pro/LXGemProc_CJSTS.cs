@@ -64,7 +64,7 @@ namespace GEM_XGem300Pro
 
             if (lRes == 0)
             {
-                new LEnCjSts().MakeCj_CJReqHOQJob(sCJobID, ref cSxFy);
+                new LEnCj().MakeCj_CJReqHOQJob(sCJobID, ref cSxFy);
                 lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
             return LogCjSts(lRes, "CJReqHOQJob", string.Format("CJobID={0}", sCJobID));
@@ -81,7 +81,7 @@ namespace GEM_XGem300Pro
 
             if (lRes == 0)
             {
-                new LEnCjSts().MakeCj_CJSetJobInfo(sCJobID, nState, nStartMethod, nCountPRJob, psPRJobID, ref cSxFy);
+                new LEnCj().MakeCj_CJSetJobInfo(sCJobID, nState, nStartMethod, nCountPRJob, psPRJobID, ref cSxFy);
                 lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
             return LogCjSts(lRes, "CJSetJobInfo", string.Format("CJobID={0}, State={1}, StartMethod={2}, CountPRJob={3}", sCJobID, nState, nStartMethod, nCountPRJob));
@@ -94,7 +94,7 @@ namespace GEM_XGem300Pro
 
             if (lRes == 0)
             {
-                new LEnCjSts().MakeCj_CJDelJobInfo(sCJobID, ref cSxFy);
+                new LEnCj().MakeCj_CJDelJobInfo(sCJobID, ref cSxFy);
                 lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
             return LogCjSts(lRes, "CJDelJobInfo", string.Format("CJobID={0}", sCJobID));
@@ -107,7 +107,7 @@ namespace GEM_XGem300Pro
 
             if (lRes == 0)
             {
-                new LEnCjSts().MakeCj_CJDelAllJobInfo(ref cSxFy);
+                new LEnCj().MakeCj_CJDelAllJobInfo(ref cSxFy);
                 lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
             return LogCjSts(lRes, "CJDelAllJobInfo", "");
@@ -124,7 +124,7 @@ namespace GEM_XGem300Pro
 
             if (lRes == 0)
             {
-                new LEnCjSts().MakeCj_CJGetHOQJob(ref cSxFy);
+                new LEnCj().MakeCj_CJGetHOQJob(ref cSxFy);
                 lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
             return LogCjSts(lRes, "CJGetHOQJob", "");
@@ -144,7 +144,7 @@ namespace GEM_XGem300Pro
             if (lRes == 0)
             {
                 lDataID = QofDataID.GetDataID();
-                new LEnCjSts().MakeCj_CJGetAllJobInfo(lDataID, ref cSxFy);
+                new LEnCj().MakeCj_CJGetAllJobInfo(lDataID, ref cSxFy);
                 lRes = QueryCjSts(cSxFy, _eRecvMessageName.CJGetAllJobInfo);
                 if (lRes == 0)
                 {
