@@ -668,8 +668,8 @@ namespace GEM_XGem300Pro
             Int16 ret = 0;
             if (m_eRcvdMsgName == GetRecvMsgName(pszMsgHeaderName))
             {
-                m_hRcvdEvent.Set();
                 m_eRcvdMsgName = _eRecvMessageName.None;
+                m_hRcvdEvent.Set();
             }
 
             return ret;
