@@ -330,8 +330,8 @@ Partial Public Class CMS
     End Sub
 
     ''' <summary>
-    ''' Opens carrier "CARRIER01" as a GEM object and logs its attributes. Each value is read from
-    ''' the item returned by GetAttrData, using the reader that matches its type.
+    ''' Opens the carrier typed in txtCarrierID as a GEM object and logs its attributes. Each value
+    ''' is read from the item returned by GetAttrData, using the reader that matches its type.
     ''' </summary>
     Private Sub btnGetAttribute_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetAttribute.Click
         ' Only element 0 is read.
@@ -347,7 +347,7 @@ Partial Public Class CMS
 
         nValue(0) = 0
         nUValue(0) = 0
-        nResult = m_MainForm.m_XGem.OpenGEMObject(nObjID, "Carrier", "CARRIER01")
+        nResult = m_MainForm.m_XGem.OpenGEMObject(nObjID, "Carrier", txtCarrierID.Text)
         ' Success here is any non-negative result, unlike the zero check in the other handlers.
         If nResult >= 0 Then
             m_MainForm.m_XGem.GetAttrData(nAttrID, nObjID, "Capacity")

@@ -177,7 +177,8 @@ Public Class EQSample
         AddHandler m_XGem.OnSTSTransportChanged, Sub(sSubstLocID, sSubstrateID, nState) _
             OnUI(Sub() m_STS.Event_STSTransportChanged(sSubstLocID, sSubstrateID, nState))
 
-        nErr = m_XGem.Initialize(System.IO.Path.Combine(Application.StartupPath, "XGem.cfg"))
+        ' The folder of this program's assembly, also when another program (a test runner) shows the form.
+        nErr = m_XGem.Initialize(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(GetType(EQSample).Assembly.Location), "XGem.cfg"))
         If nErr = 0 Then
             AddMessage("[EQ ==> XGEM] Initialize successfully")
         Else

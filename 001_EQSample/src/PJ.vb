@@ -708,7 +708,7 @@ Public Class PJ
             Call AddMessage("List " & List2)
             For i = 0 To List2 - 1
                 Call m_MainForm.m_XGem.GetUint4Item(AttrData, nUintVal)
-                Call AddMessage("  EventID " & nUintVal(i))
+                Call AddMessage("  EventID " & nUintVal(0))
             Next i
             Call m_MainForm.m_XGem.GetAttrData(AttrData, List1, "PRJobState")
             Call m_MainForm.m_XGem.GetUint1Item(AttrData, nVal)

@@ -33,6 +33,9 @@ namespace GemEngine
         // L[7], control jobs (CJSetJobInfo body), substrates (STSSetSubstrateInfo body, keyed by item 1).
         private readonly List<Item> m_carriers = new List<Item>(), m_pjobs = new List<Item>(), m_cjobs = new List<Item>(), m_substs = new List<Item>();
         private readonly Dictionary<string, string> m_batchLocs = new Dictionary<string, string>();
+        // Substrate ID -> ID read (STSSetSubstrateID); carrier ID -> substrate count (CMSSetSubstrateCount).
+        private readonly Dictionary<string, string> m_acquiredIds = new Dictionary<string, string>();
+        private readonly Dictionary<string, long> m_substCounts = new Dictionary<string, long>();
         // Messages typed on the standard input, by id, for the library's answers.
         private readonly Dictionary<int, Msg> m_pending = new Dictionary<int, Msg>();
 
@@ -170,7 +173,7 @@ namespace GemEngine
             On("CMSSetSlotMapStatus", m => CarrierState(m.B[0].Text, 3, m.B[1].N(), "CMSSlotMapStatusChanged"));
             On("CMSSetCarrierAccessing", m => { Carrier(m.B[2].Text, m.B[0].Text); CarrierState(m.B[2].Text, 4, m.B[1].N(), "CMSCarrierAccessStatusChanged"); });
             On("CMSSetUsage", m => { Carrier(m.B[0].Text).Items[6] = m.B[1]; Event("CMSUsageChanged", m.B[0], m.B[1]); });
-            On("CMSSetSubstrateCount", m => Event("CMSSubstrateCountChanged", m.B[0], I4(m.B[1].N())));
+            On("CMSSetSubstrateCount", m => { m_substCounts[m.B[0].Text] = m.B[1].N(); Event("CMSSubstrateCountChanged", m.B[0], I4(m.B[1].N())); });
             On("CMSSetLPInfo", m => { for (int i = 0; i < 4; i++) PortState(m.B[0].Text, i, m.B[i + 1].N()); });
             On("CMSSetReadyToLoad", m => PortState(m.B.Text, 0, 2));
             On("CMSSetReadyToUnload", m => PortState(m.B.Text, 0, 3));
@@ -241,6 +244,7 @@ namespace GemEngine
             On("STSSetSubstrateID", m =>
             {
                 bool fOk = m.B[3].N() == 0 && m.B[2].Text == m.B[1].Text;
+                m_acquiredIds[m.B[1].Text] = m.B[2].Text;
                 SubstState(m.B[0].Text, m.B[1].Text, 4, fOk ? 2 : 3);
                 if (fOk) Event("STSConfirmSucceeded", m.B[0], m.B[1], m.B[2]);
                 else Event("STSConfirmFailed", m.B[0], m.B[1]);
@@ -433,7 +437,8 @@ namespace GemEngine
             if (sType == "Carrier" && (r = Find(m_carriers, sId, 0)) != null)
                 return new[] { at("ObjID", r[0]), at("Capacity", U1(r[5].Text.Length)), at("CarrierIDStatus", r[2]), at("SlotMapStatus", r[3]),
                                at("CarrierAccessingStatus", r[4]), at("ContentMap", r[7]), at("LocationID", r[1]),
-                               at("SlotMap", L(r[5].Text.Select(c => U1(c - '0')))), at("SubstrateCount", U1(r[7].Items.Count(c => c[1].Text != ""))),
+                               at("SlotMap", L(r[5].Text.Select(c => U1(c - '0')))),
+                               at("SubstrateCount", U1(m_substCounts.TryGetValue(sId, out long nCount) ? nCount : r[7].Items.Count(c => c[1].Text != ""))),
                                at("Usage", r[6]) };
             if (sType == "ProcessJob" && (r = Find(m_pjobs, sId, 0)) != null)
                 return new[] { at("ObjID", r[0]), at("PRJobState", r[1]), at("PRMtlType", r[2]), at("PRProcessStart", r[3]),
@@ -442,10 +447,17 @@ namespace GemEngine
                                at("RecVariableList", L(r[6][2].Items.Select(x => L(x[0], A(x[1].Text))))), at("PauseEvent", L()) };
             if (sType == "ControlJob" && (r = Find(m_cjobs, sId, 0)) != null)
                 return new[] { at("ObjID", r[0]), at("State", r[1]), at("StartMethod", r[2]), at("CurrentPRJob", r[3]),
-                               at("PRJobStatusList", L(r[3].Items.Select(p => L(p, U1(Find(m_pjobs, p.Text, 0)?[1].N() ?? 0))))) };
+                               at("PRJobStatusList", L(r[3].Items.Select(p => L(p, U1(Find(m_pjobs, p.Text, 0)?[1].N() ?? 0))))),
+                               // What no call sets: no plan, input carriers, output specs or pause events.
+                               at("DataCollectionPlan", A("")), at("CarrierInputSpec", L()), at("MtrlOutSpec", L()), at("MtrlOutByStatus", L()),
+                               at("PauseEvent", L()), at("ProcessingCtrlSpec", L(r[3].Items.Select(p => L(p, L(), L())))), at("ProcessOrderMgmt", U1(0)) };
             if (sType == "Substrate" && (r = Find(m_substs, sId, 1)) != null)
                 return new[] { at("ObjID", r[1]), at("SubstLocID", r[0]), at("SubstState", r[2]), at("SubstProcState", r[3]), at("SubstIDStatus", r[4]),
-                               at("BatchLocID", A(m_batchLocs.TryGetValue(sId, out string sBatch) ? sBatch : "")) };
+                               at("BatchLocID", A(m_batchLocs.TryGetValue(sId, out string sBatch) ? sBatch : "")),
+                               at("AcquiredID", A(m_acquiredIds.TryGetValue(sId, out string sRead) ? sRead : "")),
+                               // What no call sets: lot, source and destination, history, position, type and usage.
+                               at("LotID", A("")), at("MaterialStatus", U1(0)), at("SubstSource", A("")), at("SubstDestination", A("")),
+                               at("SubstHistory", L()), at("SubstPosInBatch", U1(0)), at("SubstType", U1(0)), at("SubstUsage", U1(0)) };
             return null;
         }
     }

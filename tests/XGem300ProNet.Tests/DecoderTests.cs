@@ -34,7 +34,12 @@ public class DecoderTests : IClassFixture<DecoderTests.Engine>
             // The engine reports Execute; the object calls of the SECS message test need it.
             XSecsMsg msg = Msg("XGEMStateEvent", 0, 1);
             msg.SetU1Item(new byte[] { 4 });
+            ManualResetEventSlim execute = new ManualResetEventSlim(false);
+            OnXGEMStateEvent onState = nState => { if (nState == 4) execute.Set(); };
+            XGem.OnXGEMStateEvent += onState;
             Send(msg);
+            Assert.True(execute.Wait(10000), "no Execute");
+            XGem.OnXGEMStateEvent -= onState;
         }
 
         public static XSecsMsg Msg(string sName, int nId, int nItems)
