@@ -21,12 +21,12 @@ namespace GEM_XGem300Pro
 		    // publish it only if the field still holds what was read. CompareExchange returns the
 		    // value it found; if that differs from the snapshot, another thread changed the list
 		    // in between, and the loop retries with a fresh read so neither change is lost.
-		    add    { OnGEMTerminalMultiMessage gemEvent;   do {   gemEvent = ak;    }while((object)Interlocked.CompareExchange(ref ak, (OnGEMTerminalMultiMessage)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMTerminalMultiMessage gemEvent;   do {   gemEvent = m_onGEMTerminalMultiMessage;    }while((object)Interlocked.CompareExchange(ref m_onGEMTerminalMultiMessage, (OnGEMTerminalMultiMessage)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Remove mirrors add. Delegate.Remove drops the last occurrence of the handler's
 		    // invocation list and returns the snapshot unchanged when the handler is absent, so
 		    // removing an unknown handler is a harmless no-op. Removing the only handler stores
 		    // null.
-		    remove { OnGEMTerminalMultiMessage gemEvent;   do {   gemEvent = ak;    }while((object)Interlocked.CompareExchange(ref ak, (OnGEMTerminalMultiMessage)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMTerminalMultiMessage gemEvent;   do {   gemEvent = m_onGEMTerminalMultiMessage;    }while((object)Interlocked.CompareExchange(ref m_onGEMTerminalMultiMessage, (OnGEMTerminalMultiMessage)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -37,10 +37,10 @@ namespace GEM_XGem300Pro
 		    // The casts to object force a reference comparison. Delegate equality compares targets
 		    // and methods, so two different lists could still compare equal, and CompareExchange
 		    // itself also succeeds only on the same reference.
-		    add    { OnGEMSpoolStateChanged gemEvent;   do {   gemEvent = al;    }while((object)Interlocked.CompareExchange(ref al, (OnGEMSpoolStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMSpoolStateChanged gemEvent;   do {   gemEvent = m_onGEMSpoolStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onGEMSpoolStateChanged, (OnGEMSpoolStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Each attempt allocates a new immutable delegate, so a raiser that has already copied
 		    // the field keeps invoking the list it read, unaffected by this removal.
-		    remove { OnGEMSpoolStateChanged gemEvent;   do {   gemEvent = al;    }while((object)Interlocked.CompareExchange(ref al, (OnGEMSpoolStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMSpoolStateChanged gemEvent;   do {   gemEvent = m_onGEMSpoolStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onGEMSpoolStateChanged, (OnGEMSpoolStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -50,10 +50,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Adding a null handler is allowed: Combine returns the snapshot itself, so the
 		    // exchange writes back the same reference and succeeds with no visible change.
-		    add    { OnXGEMStateEvent gemEvent;   do {   gemEvent = am;    }while((object)Interlocked.CompareExchange(ref am, (OnXGEMStateEvent)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnXGEMStateEvent gemEvent;   do {   gemEvent = m_onXGEMStateEvent;    }while((object)Interlocked.CompareExchange(ref m_onXGEMStateEvent, (OnXGEMStateEvent)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // The loop has no retry limit, but each failed exchange means another thread's add or
 		    // remove succeeded, so the group as a whole always makes progress.
-		    remove { OnXGEMStateEvent gemEvent;   do {   gemEvent = am;    }while((object)Interlocked.CompareExchange(ref am, (OnXGEMStateEvent)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnXGEMStateEvent gemEvent;   do {   gemEvent = m_onXGEMStateEvent;    }while((object)Interlocked.CompareExchange(ref m_onXGEMStateEvent, (OnXGEMStateEvent)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -63,10 +63,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // The first subscriber starts from a null field; Combine(null, value) yields value
 		    // itself, so the field then holds the caller's delegate directly.
-		    add    { OnGEMRspAllECInfo gemEvent;   do {   gemEvent = an;    }while((object)Interlocked.CompareExchange(ref an, (OnGEMRspAllECInfo)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspAllECInfo gemEvent;   do {   gemEvent = m_onGEMRspAllECInfo;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspAllECInfo, (OnGEMRspAllECInfo)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Handlers must be removed with the same delegate they were added with. A second add
 		    // of the same handler makes it run twice, and each remove takes away one copy.
-		    remove { OnGEMRspAllECInfo gemEvent;   do {   gemEvent = an;    }while((object)Interlocked.CompareExchange(ref an, (OnGEMRspAllECInfo)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspAllECInfo gemEvent;   do {   gemEvent = m_onGEMRspAllECInfo;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspAllECInfo, (OnGEMRspAllECInfo)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -76,10 +76,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // The snapshot is re-read at the top of every pass, never reused, because a stale
 		    // snapshot would overwrite a concurrent subscriber's change.
-		    add    { OnGEMReqPPSendEx gemEvent;   do {   gemEvent = ao;    }while((object)Interlocked.CompareExchange(ref ao, (OnGEMReqPPSendEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqPPSendEx gemEvent;   do {   gemEvent = m_onGEMReqPPSendEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqPPSendEx, (OnGEMReqPPSendEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Remove works on the whole invocation list of value. A multicast value is removed
 		    // only where it appears as a contiguous run in the current list.
-		    remove { OnGEMReqPPSendEx gemEvent;   do {   gemEvent = ao;    }while((object)Interlocked.CompareExchange(ref ao, (OnGEMReqPPSendEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqPPSendEx gemEvent;   do {   gemEvent = m_onGEMReqPPSendEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqPPSendEx, (OnGEMReqPPSendEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -90,10 +90,10 @@ namespace GEM_XGem300Pro
 		    // Same compare-and-swap pattern: read, combine, and publish only if the field is
 		    // unchanged. No lock is taken, so subscribing from inside a handler cannot deadlock
 		    // against this accessor.
-		    add    { OnGEMRspPPEx gemEvent;   do {   gemEvent = ap;    }while((object)Interlocked.CompareExchange(ref ap, (OnGEMRspPPEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspPPEx gemEvent;   do {   gemEvent = m_onGEMRspPPEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspPPEx, (OnGEMRspPPEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // When the last handler is removed the field returns to null, so whoever raises this
 		    // event must treat null as meaning no subscribers.
-		    remove { OnGEMRspPPEx gemEvent;   do {   gemEvent = ap;    }while((object)Interlocked.CompareExchange(ref ap, (OnGEMRspPPEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspPPEx gemEvent;   do {   gemEvent = m_onGEMRspPPEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspPPEx, (OnGEMRspPPEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -105,10 +105,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Combine appends value after the handlers already present, so handlers run in the
 		    // order they were subscribed.
-		    add    { OnGEMReqPPEx gemEvent;   do {   gemEvent = aq;    }while((object)Interlocked.CompareExchange(ref aq, (OnGEMReqPPEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqPPEx gemEvent;   do {   gemEvent = m_onGEMReqPPEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqPPEx, (OnGEMReqPPEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // A failed exchange leaves the field untouched. Retrying with the freshly read list is
 		    // what keeps concurrent removes from restoring handlers that were just removed.
-		    remove { OnGEMReqPPEx gemEvent;   do {   gemEvent = aq;    }while((object)Interlocked.CompareExchange(ref aq, (OnGEMReqPPEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqPPEx gemEvent;   do {   gemEvent = m_onGEMReqPPEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqPPEx, (OnGEMReqPPEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -118,10 +118,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap pattern as the other events; the cast back to OnGEMRspPPSendEx
 		    // holds because Combine is given two delegates of this one type.
-		    add    { OnGEMRspPPSendEx gemEvent;   do {   gemEvent = at;    }while((object)Interlocked.CompareExchange(ref at, (OnGEMRspPPSendEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspPPSendEx gemEvent;   do {   gemEvent = m_onGEMRspPPSendEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspPPSendEx, (OnGEMRspPPSendEx)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // A remove that races with an add of the same handler ends in whichever order the
 		    // exchanges succeed, and each operation is applied exactly once.
-		    remove { OnGEMRspPPSendEx gemEvent;   do {   gemEvent = at;    }while((object)Interlocked.CompareExchange(ref at, (OnGEMRspPPSendEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspPPSendEx gemEvent;   do {   gemEvent = m_onGEMRspPPSendEx;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspPPSendEx, (OnGEMRspPPSendEx)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -133,10 +133,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add. Subscription order becomes invocation order for this
 		    // event.
-		    add    { OnGEMReportedEvent gemEvent;   do {   gemEvent = au;    }while((object)Interlocked.CompareExchange(ref au, (OnGEMReportedEvent)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReportedEvent gemEvent;   do {   gemEvent = m_onGEMReportedEvent;    }while((object)Interlocked.CompareExchange(ref m_onGEMReportedEvent, (OnGEMReportedEvent)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove. A handler that was never added leaves the list
 		    // unchanged.
-		    remove { OnGEMReportedEvent gemEvent;   do {   gemEvent = au;    }while((object)Interlocked.CompareExchange(ref au, (OnGEMReportedEvent)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReportedEvent gemEvent;   do {   gemEvent = m_onGEMReportedEvent;    }while((object)Interlocked.CompareExchange(ref m_onGEMReportedEvent, (OnGEMReportedEvent)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -146,10 +146,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add. OnGEMReportedEvent2 keeps its own handler list, separate
 		    // from OnGEMReportedEvent's.
-		    add    { OnGEMReportedEvent2 gemEvent;   do {   gemEvent = av;    }while((object)Interlocked.CompareExchange(ref av, (OnGEMReportedEvent2)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReportedEvent2 gemEvent;   do {   gemEvent = m_onGEMReportedEvent2;    }while((object)Interlocked.CompareExchange(ref m_onGEMReportedEvent2, (OnGEMReportedEvent2)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove. The exchange compares references, not delegate
 		    // equality.
-		    remove { OnGEMReportedEvent2 gemEvent;   do {   gemEvent = av;    }while((object)Interlocked.CompareExchange(ref av, (OnGEMReportedEvent2)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReportedEvent2 gemEvent;   do {   gemEvent = m_onGEMReportedEvent2;    }while((object)Interlocked.CompareExchange(ref m_onGEMReportedEvent2, (OnGEMReportedEvent2)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 		/// <summary>
@@ -159,9 +159,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMRspLoopback OnGEMRspLoopback
 	    {
 		    // Same compare-and-swap add. A null value leaves the list as it is.
-		    add    { OnGEMRspLoopback gemEvent;   do {   gemEvent = aw;    }while((object)Interlocked.CompareExchange(ref aw, (OnGEMRspLoopback)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspLoopback gemEvent;   do {   gemEvent = m_onGEMRspLoopback;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspLoopback, (OnGEMRspLoopback)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove. The last removal leaves the field null.
-		    remove { OnGEMRspLoopback gemEvent;   do {   gemEvent = aw;    }while((object)Interlocked.CompareExchange(ref aw, (OnGEMRspLoopback)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspLoopback gemEvent;   do {   gemEvent = m_onGEMRspLoopback;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspLoopback, (OnGEMRspLoopback)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -172,10 +172,10 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add, retried until no other thread has changed the list in
 		    // between.
-		    add    { OnGEMReqOnline gemEvent;   do {   gemEvent = ax;    }while((object)Interlocked.CompareExchange(ref ax, (OnGEMReqOnline)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqOnline gemEvent;   do {   gemEvent = m_onGEMReqOnline;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqOnline, (OnGEMReqOnline)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove. Only one occurrence of a duplicated handler is removed
 		    // per call.
-		    remove { OnGEMReqOnline gemEvent;   do {   gemEvent = ax;    }while((object)Interlocked.CompareExchange(ref ax, (OnGEMReqOnline)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqOnline gemEvent;   do {   gemEvent = m_onGEMReqOnline;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqOnline, (OnGEMReqOnline)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 	    
 	    /// <summary>
@@ -184,9 +184,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMReqOffline OnGEMReqOffline 
 	    {
 		    // Same compare-and-swap add for the offline notification's handler list.
-		    add    { OnGEMReqOffline gemEvent;   do {   gemEvent = ay;    }while((object)Interlocked.CompareExchange(ref ay, (OnGEMReqOffline)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqOffline gemEvent;   do {   gemEvent = m_onGEMReqOffline;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqOffline, (OnGEMReqOffline)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove for the offline notification's handler list.
-		    remove { OnGEMReqOffline gemEvent;   do {   gemEvent = ay;    }while((object)Interlocked.CompareExchange(ref ay, (OnGEMReqOffline)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqOffline gemEvent;   do {   gemEvent = m_onGEMReqOffline;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqOffline, (OnGEMReqOffline)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -196,9 +196,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMNotifyPerformanceWarning OnGEMNotifyPerformanceWarning 
 	    {
 		    // Same compare-and-swap add; the new handler runs after those already subscribed.
-		    add    { OnGEMNotifyPerformanceWarning gemEvent;   do {   gemEvent = az;    }while((object)Interlocked.CompareExchange(ref az, (OnGEMNotifyPerformanceWarning)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMNotifyPerformanceWarning gemEvent;   do {   gemEvent = m_onGEMNotifyPerformanceWarning;    }while((object)Interlocked.CompareExchange(ref m_onGEMNotifyPerformanceWarning, (OnGEMNotifyPerformanceWarning)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove; removing an absent handler has no effect.
-		    remove { OnGEMNotifyPerformanceWarning gemEvent;   do {   gemEvent = az;    }while((object)Interlocked.CompareExchange(ref az, (OnGEMNotifyPerformanceWarning)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMNotifyPerformanceWarning gemEvent;   do {   gemEvent = m_onGEMNotifyPerformanceWarning;    }while((object)Interlocked.CompareExchange(ref m_onGEMNotifyPerformanceWarning, (OnGEMNotifyPerformanceWarning)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 	    
 	    /// <summary>
@@ -207,9 +207,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMSecondaryMsgReceived OnGEMSecondaryMsgReceived
 	    {
 		    // Same compare-and-swap add for secondary-message notifications.
-		    add    {OnGEMSecondaryMsgReceived gemEvent;   do {   gemEvent = ba;    }while((object)Interlocked.CompareExchange(ref ba, (OnGEMSecondaryMsgReceived)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    {OnGEMSecondaryMsgReceived gemEvent;   do {   gemEvent = m_onGEMSecondaryMsgReceived;    }while((object)Interlocked.CompareExchange(ref m_onGEMSecondaryMsgReceived, (OnGEMSecondaryMsgReceived)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove for secondary-message notifications.
-		    remove {OnGEMSecondaryMsgReceived gemEvent;   do {   gemEvent = ba;    }while((object)Interlocked.CompareExchange(ref ba, (OnGEMSecondaryMsgReceived)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove {OnGEMSecondaryMsgReceived gemEvent;   do {   gemEvent = m_onGEMSecondaryMsgReceived;    }while((object)Interlocked.CompareExchange(ref m_onGEMSecondaryMsgReceived, (OnGEMSecondaryMsgReceived)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 	    
 	    /// <summary>
@@ -219,9 +219,9 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add. Adding a handler twice makes it run twice for each
 		    // received user message.
-		    add    {OnGEMRecvUserMessage gemEvent;   do {   gemEvent = bb;    }while((object)Interlocked.CompareExchange(ref bb, (OnGEMRecvUserMessage)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    {OnGEMRecvUserMessage gemEvent;   do {   gemEvent = m_onGEMRecvUserMessage;    }while((object)Interlocked.CompareExchange(ref m_onGEMRecvUserMessage, (OnGEMRecvUserMessage)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove, one occurrence per call.
-		    remove {OnGEMRecvUserMessage gemEvent;   do {   gemEvent = bb;    }while((object)Interlocked.CompareExchange(ref bb, (OnGEMRecvUserMessage)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove {OnGEMRecvUserMessage gemEvent;   do {   gemEvent = m_onGEMRecvUserMessage;    }while((object)Interlocked.CompareExchange(ref m_onGEMRecvUserMessage, (OnGEMRecvUserMessage)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -230,9 +230,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMReqEnhancedPPSend OnGEMReqEnhancedPPSend
 	    {
 		    // Same compare-and-swap add for enhanced process-program send requests.
-		    add    { OnGEMReqEnhancedPPSend gemEvent;   do {   gemEvent = bc;    }while((object)Interlocked.CompareExchange(ref bc, (OnGEMReqEnhancedPPSend)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqEnhancedPPSend gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPSend;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPSend, (OnGEMReqEnhancedPPSend)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove for enhanced process-program send requests.
-		    remove { OnGEMReqEnhancedPPSend gemEvent;   do {   gemEvent = bc;    }while((object)Interlocked.CompareExchange(ref bc, (OnGEMReqEnhancedPPSend)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqEnhancedPPSend gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPSend;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPSend, (OnGEMReqEnhancedPPSend)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
         
 	    /// <summary>
@@ -242,9 +242,9 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add. The handler list is kept even if the event is never
 		    // raised.
-		    add    { OnGEMRspEnhancedPPSend gemEvent;   do {   gemEvent = bd;    }while((object)Interlocked.CompareExchange(ref bd, (OnGEMRspEnhancedPPSend)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspEnhancedPPSend gemEvent;   do {   gemEvent = m_onGEMRspEnhancedPPSend;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspEnhancedPPSend, (OnGEMRspEnhancedPPSend)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnGEMRspEnhancedPPSend gemEvent;   do {   gemEvent = bd;    }while((object)Interlocked.CompareExchange(ref bd, (OnGEMRspEnhancedPPSend)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspEnhancedPPSend gemEvent;   do {   gemEvent = m_onGEMRspEnhancedPPSend;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspEnhancedPPSend, (OnGEMRspEnhancedPPSend)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -258,9 +258,9 @@ namespace GEM_XGem300Pro
 	    {
 		    // Same compare-and-swap add. With several handlers, a raiser that uses the delegate's
 		    // return value directly gets only the last handler's result.
-		    add    { OnGEMReqEnhancedPP gemEvent;   do {   gemEvent = be;    }while((object)Interlocked.CompareExchange(ref be, (OnGEMReqEnhancedPP)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqEnhancedPP gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPP;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPP, (OnGEMReqEnhancedPP)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnGEMReqEnhancedPP gemEvent;   do {   gemEvent = be;    }while((object)Interlocked.CompareExchange(ref be, (OnGEMReqEnhancedPP)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqEnhancedPP gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPP;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPP, (OnGEMReqEnhancedPP)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
         
 	    /// <summary>
@@ -269,9 +269,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMRspEnhancedPP OnGEMRspEnhancedPP
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnGEMRspEnhancedPP gemEvent;   do {   gemEvent = bf;    }while((object)Interlocked.CompareExchange(ref bf, (OnGEMRspEnhancedPP)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMRspEnhancedPP gemEvent;   do {   gemEvent = m_onGEMRspEnhancedPP;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspEnhancedPP, (OnGEMRspEnhancedPP)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnGEMRspEnhancedPP gemEvent;   do {   gemEvent = bf;    }while((object)Interlocked.CompareExchange(ref bf, (OnGEMRspEnhancedPP)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMRspEnhancedPP gemEvent;   do {   gemEvent = m_onGEMRspEnhancedPP;    }while((object)Interlocked.CompareExchange(ref m_onGEMRspEnhancedPP, (OnGEMRspEnhancedPP)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 	    
 	    /// <summary>
@@ -280,9 +280,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMReqEnhancedPPList OnGEMReqEnhancedPPList
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnGEMReqEnhancedPPList gemEvent;   do {   gemEvent = bg;    }while((object)Interlocked.CompareExchange(ref bg, (OnGEMReqEnhancedPPList)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqEnhancedPPList gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPList;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPList, (OnGEMReqEnhancedPPList)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnGEMReqEnhancedPPList gemEvent;   do {   gemEvent = bg;    }while((object)Interlocked.CompareExchange(ref bg, (OnGEMReqEnhancedPPList)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqEnhancedPPList gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPList;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPList, (OnGEMReqEnhancedPPList)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -292,9 +292,9 @@ namespace GEM_XGem300Pro
 	    public event OnGEMReqEnhancedPPDelete OnGEMReqEnhancedPPDelete
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnGEMReqEnhancedPPDelete gemEvent;   do {   gemEvent = bh;    }while((object)Interlocked.CompareExchange(ref bh, (OnGEMReqEnhancedPPDelete)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnGEMReqEnhancedPPDelete gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPDelete;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPDelete, (OnGEMReqEnhancedPPDelete)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnGEMReqEnhancedPPDelete gemEvent;   do {   gemEvent = bh;    }while((object)Interlocked.CompareExchange(ref bh, (OnGEMReqEnhancedPPDelete)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnGEMReqEnhancedPPDelete gemEvent;   do {   gemEvent = m_onGEMReqEnhancedPPDelete;    }while((object)Interlocked.CompareExchange(ref m_onGEMReqEnhancedPPDelete, (OnGEMReqEnhancedPPDelete)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -304,9 +304,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSTransferStateChanged OnCMSTransferStateChanged
 	    {
 		    // Same compare-and-swap add for carrier transfer-state changes.
-		    add    { OnCMSTransferStateChanged gemEvent;   do {   gemEvent = bi;    }while((object)Interlocked.CompareExchange(ref bi, (OnCMSTransferStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSTransferStateChanged gemEvent;   do {   gemEvent = m_onCMSTransferStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSTransferStateChanged, (OnCMSTransferStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove for carrier transfer-state changes.
-		    remove { OnCMSTransferStateChanged gemEvent;   do {   gemEvent = bi;    }while((object)Interlocked.CompareExchange(ref bi, (OnCMSTransferStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSTransferStateChanged gemEvent;   do {   gemEvent = m_onCMSTransferStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSTransferStateChanged, (OnCMSTransferStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -316,9 +316,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSCarrierDeleted OnCMSCarrierDeleted
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSCarrierDeleted gemEvent;   do {   gemEvent = bj;    }while((object)Interlocked.CompareExchange(ref bj, (OnCMSCarrierDeleted)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSCarrierDeleted gemEvent;   do {   gemEvent = m_onCMSCarrierDeleted;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierDeleted, (OnCMSCarrierDeleted)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSCarrierDeleted gemEvent;   do {   gemEvent = bj;    }while((object)Interlocked.CompareExchange(ref bj, (OnCMSCarrierDeleted)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSCarrierDeleted gemEvent;   do {   gemEvent = m_onCMSCarrierDeleted;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierDeleted, (OnCMSCarrierDeleted)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -328,9 +328,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSCarrierInStart OnCMSCarrierInStart
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSCarrierInStart gemEvent;   do {   gemEvent = bk;    }while((object)Interlocked.CompareExchange(ref bk, (OnCMSCarrierInStart)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSCarrierInStart gemEvent;   do {   gemEvent = m_onCMSCarrierInStart;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierInStart, (OnCMSCarrierInStart)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSCarrierInStart gemEvent;   do {   gemEvent = bk;    }while((object)Interlocked.CompareExchange(ref bk, (OnCMSCarrierInStart)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSCarrierInStart gemEvent;   do {   gemEvent = m_onCMSCarrierInStart;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierInStart, (OnCMSCarrierInStart)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -340,9 +340,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSReservationStateChanged OnCMSReservationStateChanged
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSReservationStateChanged gemEvent;   do {   gemEvent = bl;    }while((object)Interlocked.CompareExchange(ref bl, (OnCMSReservationStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSReservationStateChanged gemEvent;   do {   gemEvent = m_onCMSReservationStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSReservationStateChanged, (OnCMSReservationStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSReservationStateChanged gemEvent;   do {   gemEvent = bl;    }while((object)Interlocked.CompareExchange(ref bl, (OnCMSReservationStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSReservationStateChanged gemEvent;   do {   gemEvent = m_onCMSReservationStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSReservationStateChanged, (OnCMSReservationStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -352,9 +352,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSAssociationStateChanged OnCMSAssociationStateChanged
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSAssociationStateChanged gemEvent;   do {   gemEvent = bm;    }while((object)Interlocked.CompareExchange(ref bm, (OnCMSAssociationStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSAssociationStateChanged gemEvent;   do {   gemEvent = m_onCMSAssociationStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSAssociationStateChanged, (OnCMSAssociationStateChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSAssociationStateChanged gemEvent;   do {   gemEvent = bm;    }while((object)Interlocked.CompareExchange(ref bm, (OnCMSAssociationStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSAssociationStateChanged gemEvent;   do {   gemEvent = m_onCMSAssociationStateChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSAssociationStateChanged, (OnCMSAssociationStateChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -364,9 +364,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSCarrierIDStatusChanged OnCMSCarrierIDStatusChanged
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSCarrierIDStatusChanged gemEvent;   do {   gemEvent = bn;    }while((object)Interlocked.CompareExchange(ref bn, (OnCMSCarrierIDStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSCarrierIDStatusChanged gemEvent;   do {   gemEvent = m_onCMSCarrierIDStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierIDStatusChanged, (OnCMSCarrierIDStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSCarrierIDStatusChanged gemEvent;   do {   gemEvent = bn;    }while((object)Interlocked.CompareExchange(ref bn, (OnCMSCarrierIDStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSCarrierIDStatusChanged gemEvent;   do {   gemEvent = m_onCMSCarrierIDStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierIDStatusChanged, (OnCMSCarrierIDStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -376,9 +376,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSSlotMapStatusChanged OnCMSSlotMapStatusChanged
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSSlotMapStatusChanged gemEvent;   do {   gemEvent = bo;    }while((object)Interlocked.CompareExchange(ref bo, (OnCMSSlotMapStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSSlotMapStatusChanged gemEvent;   do {   gemEvent = m_onCMSSlotMapStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSSlotMapStatusChanged, (OnCMSSlotMapStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSSlotMapStatusChanged gemEvent;   do {   gemEvent = bo;    }while((object)Interlocked.CompareExchange(ref bo, (OnCMSSlotMapStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSSlotMapStatusChanged gemEvent;   do {   gemEvent = m_onCMSSlotMapStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSSlotMapStatusChanged, (OnCMSSlotMapStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 	    
 	    /// <summary>
@@ -387,9 +387,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSCarrierAccessStatusChanged OnCMSCarrierAccessStatusChanged
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSCarrierAccessStatusChanged gemEvent;   do {   gemEvent = bp;    }while((object)Interlocked.CompareExchange(ref bp, (OnCMSCarrierAccessStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSCarrierAccessStatusChanged gemEvent;   do {   gemEvent = m_onCMSCarrierAccessStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierAccessStatusChanged, (OnCMSCarrierAccessStatusChanged)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSCarrierAccessStatusChanged gemEvent;   do {   gemEvent = bp;    }while((object)Interlocked.CompareExchange(ref bp, (OnCMSCarrierAccessStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSCarrierAccessStatusChanged gemEvent;   do {   gemEvent = m_onCMSCarrierAccessStatusChanged;    }while((object)Interlocked.CompareExchange(ref m_onCMSCarrierAccessStatusChanged, (OnCMSCarrierAccessStatusChanged)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -399,9 +399,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSSlotMapVerifyDisplay OnCMSSlotMapVerifyDisplay
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSSlotMapVerifyDisplay gemEvent;   do {   gemEvent = bq;    }while((object)Interlocked.CompareExchange(ref bq, (OnCMSSlotMapVerifyDisplay)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSSlotMapVerifyDisplay gemEvent;   do {   gemEvent = m_onCMSSlotMapVerifyDisplay;    }while((object)Interlocked.CompareExchange(ref m_onCMSSlotMapVerifyDisplay, (OnCMSSlotMapVerifyDisplay)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove.
-		    remove { OnCMSSlotMapVerifyDisplay gemEvent;   do {   gemEvent = bq;    }while((object)Interlocked.CompareExchange(ref bq, (OnCMSSlotMapVerifyDisplay)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSSlotMapVerifyDisplay gemEvent;   do {   gemEvent = m_onCMSSlotMapVerifyDisplay;    }while((object)Interlocked.CompareExchange(ref m_onCMSSlotMapVerifyDisplay, (OnCMSSlotMapVerifyDisplay)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
 
 	    /// <summary>
@@ -411,9 +411,9 @@ namespace GEM_XGem300Pro
 	    public event OnCMSRspBind OnCMSRspBind
 	    {
 		    // Same compare-and-swap add.
-		    add    { OnCMSRspBind gemEvent;   do {   gemEvent = br;    }while((object)Interlocked.CompareExchange(ref br, (OnCMSRspBind)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    add    { OnCMSRspBind gemEvent;   do {   gemEvent = m_onCMSRspBind;    }while((object)Interlocked.CompareExchange(ref m_onCMSRspBind, (OnCMSRspBind)Delegate.Combine(gemEvent, value), gemEvent) != (object)gemEvent);   }
 		    // Same compare-and-swap remove; the last removal leaves the field null.
-		    remove { OnCMSRspBind gemEvent;   do {   gemEvent = br;    }while((object)Interlocked.CompareExchange(ref br, (OnCMSRspBind)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
+		    remove { OnCMSRspBind gemEvent;   do {   gemEvent = m_onCMSRspBind;    }while((object)Interlocked.CompareExchange(ref m_onCMSRspBind, (OnCMSRspBind)Delegate.Remove(gemEvent, value), gemEvent) != (object)gemEvent);   }
 	    }
     };
 };

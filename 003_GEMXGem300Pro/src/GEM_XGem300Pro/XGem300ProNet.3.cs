@@ -13,58 +13,58 @@ namespace GEM_XGem300Pro
 		public event OnCMSRspCancelBind OnCMSRspCancelBind
 		{
 			// Adding the same handler twice subscribes it twice, and it then runs twice per raise.
-			add { bs += value; }
+			add { m_onCMSRspCancelBind += value; }
 			// Removing takes off the last matching subscription only. Removing a handler that was
 			// never added leaves the list unchanged and throws nothing.
-			remove { bs -= value; }
+			remove { m_onCMSRspCancelBind -= value; }
 		}
 
 		public event OnCMSReqCancelCarrier OnCMSReqCancelCarrier
 		{
-			add { bt += value; }
-			remove { bt -= value; }
+			add { m_onCMSReqCancelCarrier += value; }
+			remove { m_onCMSReqCancelCarrier -= value; }
 		}
 
 		public event OnCMSRspCancelCarrier OnCMSRspCancelCarrier
 		{
-			add { bu += value; }
-			remove { bu -= value; }
+			add { m_onCMSRspCancelCarrier += value; }
+			remove { m_onCMSRspCancelCarrier -= value; }
 		}
 
 		public event OnCMSReqCancelCarrierAtPort OnCMSReqCancelCarrierAtPort
 		{
-			add { bv += value; }
-			remove { bv -= value; }
+			add { m_onCMSReqCancelCarrierAtPort += value; }
+			remove { m_onCMSReqCancelCarrierAtPort -= value; }
 		}
 
 		public event OnCMSRspCarrierIn OnCMSRspCarrierIn
 		{
-			add { bw += value; }
-			remove { bw -= value; }
+			add { m_onCMSRspCarrierIn += value; }
+			remove { m_onCMSRspCarrierIn -= value; }
 		}
 
 		public event OnCMSRspProceedCarrier OnCMSRspProceedCarrier
 		{
-			add { bx += value; }
-			remove { bx -= value; }
+			add { m_onCMSRspProceedCarrier += value; }
+			remove { m_onCMSRspProceedCarrier -= value; }
 		}
 
 		public event OnCMSRspChangeServiceStatus OnCMSRspChangeServiceStatus
 		{
-			add { bz += value; }
-			remove { bz -= value; }
+			add { m_onCMSRspChangeServiceStatus += value; }
+			remove { m_onCMSRspChangeServiceStatus -= value; }
 		}
 
 		public event OnCMSReqCarrierOut OnCMSReqCarrierOut
 		{
-			add { ca += value; }
-			remove { ca -= value; }
+			add { m_onCMSReqCarrierOut += value; }
+			remove { m_onCMSReqCarrierOut -= value; }
 		}
 
 		public event OnCMSRspCarrierOut OnCMSRspCarrierOut
 		{
-			add { cb += value; }
-			remove { cb -= value; }
+			add { m_onCMSRspCarrierOut += value; }
+			remove { m_onCMSRspCarrierOut -= value; }
 		}
 
 		/// <summary>
@@ -73,110 +73,110 @@ namespace GEM_XGem300Pro
 		/// </summary>
 		public event OnCMSCarrierVerifySucceeded OnCMSCarrierVerifySucceeded
 		{
-			add { cc += value; }
-			remove { cc -= value; }
+			add { m_onCMSCarrierVerifySucceeded += value; }
+			remove { m_onCMSCarrierVerifySucceeded -= value; }
 		}
 
 		public event OnCMSCarrierVerifyFailed OnCMSCarrierVerifyFailed
 		{
-			add { cd += value; }
-			remove { cd -= value; }
+			add { m_onCMSCarrierVerifyFailed += value; }
+			remove { m_onCMSCarrierVerifyFailed -= value; }
 		}
 
 		public event OnCMSRspChangeAccess OnCMSRspChangeAccess
 		{
-			add { ce += value; }
-			remove { ce -= value; }
+			add { m_onCMSRspChangeAccess += value; }
+			remove { m_onCMSRspChangeAccess -= value; }
 		}
 
 		public event OnCMSReqChangeAccess OnCMSReqChangeAccess
 		{
-			add { cf += value; }
-			remove { cf -= value; }
+			add { m_onCMSReqChangeAccess += value; }
+			remove { m_onCMSReqChangeAccess -= value; }
 		}
 
 		public event OnCMSReqChangeServiceStatus OnCMSReqChangeServiceStatus
 		{
-			add { cg += value; }
-			remove { cg -= value; }
+			add { m_onCMSReqChangeServiceStatus += value; }
+			remove { m_onCMSReqChangeServiceStatus -= value; }
 		}
 
 		public event OnCMSAccessModeStateChanged OnCMSAccessModeStateChanged
 		{
-			add { ch += value; }
-			remove { ch -= value; }
+			add { m_onCMSAccessModeStateChanged += value; }
+			remove { m_onCMSAccessModeStateChanged -= value; }
 		}
 
 		public event OnCMSRspCarrierReCreate OnCMSRspCarrierReCreate
 		{
-			add { ci += value; }
-			remove { ci -= value; }
+			add { m_onCMSRspCarrierReCreate += value; }
+			remove { m_onCMSRspCarrierReCreate -= value; }
 		}
 
 		public event OnCMSCarrierReCreated OnCMSCarrierReCreated
 		{
-			add { cj += value; }
-			remove { cj -= value; }
+			add { m_onCMSCarrierReCreated += value; }
+			remove { m_onCMSCarrierReCreated -= value; }
 		}
 
 		public event OnCMSReqCarrierTagReadData OnCMSReqCarrierTagReadData
 		{
-			add { ck += value; }
-			remove { ck -= value; }
+			add { m_onCMSReqCarrierTagReadData += value; }
+			remove { m_onCMSReqCarrierTagReadData -= value; }
 		}
 
 		public event OnCMSReqCarrierTagWriteData OnCMSReqCarrierTagWriteData
 		{
-			add { cl += value; }
-			remove { cl -= value; }
+			add { m_onCMSReqCarrierTagWriteData += value; }
+			remove { m_onCMSReqCarrierTagWriteData -= value; }
 		}
 
 		public event OnCMSReqCarrierRelease OnCMSReqCarrierRelease
 		{
-			add { cm += value; }
-			remove { cm -= value; }
+			add { m_onCMSReqCarrierRelease += value; }
+			remove { m_onCMSReqCarrierRelease -= value; }
 		}
 
 		public event OnCMSReqCarrierIn OnCMSReqCarrierIn
 		{
-			add { cn += value; }
-			remove { cn -= value; }
+			add { m_onCMSReqCarrierIn += value; }
+			remove { m_onCMSReqCarrierIn -= value; }
 		}
 
 		public event OnCMSSubstrateCountChanged OnCMSSubstrateCountChanged
 		{
-			add { co += value; }
-			remove { co -= value; }
+			add { m_onCMSSubstrateCountChanged += value; }
+			remove { m_onCMSSubstrateCountChanged -= value; }
 		}
 
 		public event OnCMSUsageChanged OnCMSUsageChanged
 		{
-			add { cp += value; }
-			remove { cp -= value; }
+			add { m_onCMSUsageChanged += value; }
+			remove { m_onCMSUsageChanged -= value; }
 		}
 
 		public event OnCMSReqCancelCarrierOut OnCMSReqCancelCarrierOut
 		{
-			add { cq += value; }
-			remove { cq -= value; }
+			add { m_onCMSReqCancelCarrierOut += value; }
+			remove { m_onCMSReqCancelCarrierOut -= value; }
 		}
 
 		public event OnCMSCancelAllCarrierOut OnCMSCancelAllCarrierOut
 		{
-			add { cr += value; }
-			remove { cr -= value; }
+			add { m_onCMSCancelAllCarrierOut += value; }
+			remove { m_onCMSCancelAllCarrierOut -= value; }
 		}
 
 		public event OnCMSServiceReceived OnCMSServiceReceived
 		{
-			add { cs += value; }
-			remove { cs -= value; }
+			add { m_onCMSServiceReceived += value; }
+			remove { m_onCMSServiceReceived -= value; }
 		}
 
 		public event OnCMSCarrierIDVerifyDisplay OnCMSCarrierIDVerifyDisplay
 		{
-			add { ct += value; }
-			remove { ct -= value; }
+			add { m_onCMSCarrierIDVerifyDisplay += value; }
+			remove { m_onCMSCarrierIDVerifyDisplay -= value; }
 		}
 		#endregion
 
@@ -187,26 +187,26 @@ namespace GEM_XGem300Pro
 		/// </summary>
 		public event OnPJRspCommand OnPJRspCommand
 		{
-			add { cu += value; }
-			remove { cu -= value; }
+			add { m_onPJRspCommand += value; }
+			remove { m_onPJRspCommand -= value; }
 		}
 
 		public event OnPJRspGetJob OnPJRspGetJob
 		{
-			add { cv += value; }
-			remove { cv -= value; }
+			add { m_onPJRspGetJob += value; }
+			remove { m_onPJRspGetJob -= value; }
 		}
 
 		public event OnPJRspGetAllJobID OnPJRspGetAllJobID
 		{
-			add { cw += value; }
-			remove { cw -= value; }
+			add { m_onPJRspGetAllJobID += value; }
+			remove { m_onPJRspGetAllJobID -= value; }
 		}
 
 		public event OnPJRspCreate OnPJRspCreate
 		{
-			add { cx += value; }
-			remove { cx -= value; }
+			add { m_onPJRspCreate += value; }
+			remove { m_onPJRspCreate -= value; }
 		}
 
 		/// <summary>
@@ -214,8 +214,8 @@ namespace GEM_XGem300Pro
 		/// </summary>
 		public event OnPJReqVerify OnPJReqVerify
 		{
-			add { cy += value; }
-			remove { cy -= value; }
+			add { m_onPJReqVerify += value; }
+			remove { m_onPJReqVerify -= value; }
 		}
 		#endregion
 

@@ -10,60 +10,60 @@ namespace GEM_XGem300Pro
         /// </summary>
         public event OnSTSRspDeleteSubstrate OnSTSRspDeleteSubstrate
         {
-            add { ej += value; }
-            remove { ej -= value; }
+            add { m_onSTSRspDeleteSubstrate += value; }
+            remove { m_onSTSRspDeleteSubstrate -= value; }
         }
         public event OnSTSSubstrateCreated OnSTSSubstrateCreated
         {
-            add { ek += value; }
-            remove { ek -= value; }
+            add { m_onSTSSubstrateCreated += value; }
+            remove { m_onSTSSubstrateCreated -= value; }
         }
         public event OnSTSSubstrateDeleted OnSTSSubstrateDeleted
         {
-            add { el += value; }
-            remove { el -= value; }
+            add { m_onSTSSubstrateDeleted += value; }
+            remove { m_onSTSSubstrateDeleted -= value; }
         }
         public event OnSTSConfirmSucceeded OnSTSConfirmSucceeded
         {
-            add { em += value; }
-            remove { em -= value; }
+            add { m_onSTSConfirmSucceeded += value; }
+            remove { m_onSTSConfirmSucceeded -= value; }
         }
         public event OnSTSConfirmFailed OnSTSConfirmFailed
         {
-            add { en += value; }
-            remove { en -= value; }
+            add { m_onSTSConfirmFailed += value; }
+            remove { m_onSTSConfirmFailed -= value; }
         }
         public event OnSTSConfirmDisplay OnSTSConfirmDisplay
         {
-            add { eo += value; }
-            remove { eo -= value; }
+            add { m_onSTSConfirmDisplay += value; }
+            remove { m_onSTSConfirmDisplay -= value; }
         }
 
         public event OnPJRspGetJobEx OnPJRspGetJobEx
         {
-            add { ep += value; }
-            remove { ep -= value; }
+            add { m_onPJRspGetJobEx += value; }
+            remove { m_onPJRspGetJobEx -= value; }
         }
         public event OnPJReqVerifyEx OnPJReqVerifyEx
         {
-            add { eq += value; }
-            remove { eq -= value; }
+            add { m_onPJReqVerifyEx += value; }
+            remove { m_onPJReqVerifyEx -= value; }
         }
         public event OnPJCreatedEx OnPJCreatedEx
         {
-            add { er += value; }
-            remove { er -= value; }
+            add { m_onPJCreatedEx += value; }
+            remove { m_onPJCreatedEx -= value; }
         }
         public event OnPJReqSetRecipeVariableEx OnPJReqSetRecipeVariableEx
         {
-            add { es += value; }
-            remove { es -= value; }
+            add { m_onPJReqSetRecipeVariableEx += value; }
+            remove { m_onPJReqSetRecipeVariableEx -= value; }
         }
 
         public event OnEPTStateChanged OnEPTStateChanged
         {
-            add { et += value; }
-            remove { et -= value; }
+            add { m_onEPTStateChanged += value; }
+            remove { m_onEPTStateChanged -= value; }
         }
 
         public XGem300ProNet()

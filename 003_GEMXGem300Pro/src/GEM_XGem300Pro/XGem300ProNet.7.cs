@@ -946,7 +946,7 @@ namespace GEM_XGem300Pro
         internal void FireeGEMTerminalMultiMessage(long nTid, long nCount, string[] psMsg)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMTerminalMultiMessage(nTid, nCount, psMsg);
-            else if (null != ak) ak.Invoke(nTid, nCount, psMsg);
+            else if (null != m_onGEMTerminalMultiMessage) m_onGEMTerminalMultiMessage.Invoke(nTid, nCount, psMsg);
         }
 
         /// <summary>
@@ -957,73 +957,73 @@ namespace GEM_XGem300Pro
                                                      long nMaxTransmit, long nMsgNum, long nTotalNum, long nTransmitFail)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMSpoolStateChanged(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
-            else if (null != al) al.Invoke(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
+            else if (null != m_onGEMSpoolStateChanged) m_onGEMSpoolStateChanged.Invoke(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
         }
 
         internal void FireeXGEMStateEvent(long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnXGEMStateEvent(nState);
-            else if (null != am) am.Invoke(nState);
+            else if (null != m_onXGEMStateEvent) m_onXGEMStateEvent.Invoke(nState);
         }
 
         internal void FireeGEMRspAllECInfo(long lCount, long[] plVid, string[] psName, string[] psValue, string[] psDefault, string[] psMin, string[] psMax, string[] psUnit)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspAllECInfo(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
-            else if (null != an) an.Invoke(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
+            else if (null != m_onGEMRspAllECInfo) m_onGEMRspAllECInfo.Invoke(lCount, plVid, psName, psValue, psDefault, psMin, psMax, psUnit);
         }
 
         internal void FireeGEMReqPPSendEx(long nMsgId, string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPSendEx(nMsgId, sPpid, sRecipePath);
-            else if (null != ao) ao.Invoke(nMsgId, sPpid, sRecipePath);
+            else if (null != m_onGEMReqPPSendEx) m_onGEMReqPPSendEx.Invoke(nMsgId, sPpid, sRecipePath);
         }
 
         internal void FireeGEMRspPPEx(string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPEx(sPpid, sRecipePath);
-            else if (null != ap) ap.Invoke(sPpid, sRecipePath);
+            else if (null != m_onGEMRspPPEx) m_onGEMRspPPEx.Invoke(sPpid, sRecipePath);
         }
 
         internal void FireeGEMReqPPEx(long nMsgId, string sPpid, string sRecipePath)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReqPPEx(nMsgId, sPpid, sRecipePath);
-            else if (null != aq) aq.Invoke(nMsgId, sPpid, sRecipePath);
+            else if (null != m_onGEMReqPPEx) m_onGEMReqPPEx.Invoke(nMsgId, sPpid, sRecipePath);
         }
 
         internal void FireeGEMRspPPSendEx(string sPpid, string sRecipePath, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspPPSendEx(sPpid, sRecipePath, nResult);
-            else if (null != at) at.Invoke(sPpid, sRecipePath, nResult);
+            else if (null != m_onGEMRspPPSendEx) m_onGEMRspPPSendEx.Invoke(sPpid, sRecipePath, nResult);
         }
 
         internal void FireeGEMReportedEvent(long nEventID)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReportedEvent(nEventID);
-            else if (null != au) au.Invoke(nEventID);
+            else if (null != m_onGEMReportedEvent) m_onGEMReportedEvent.Invoke(nEventID);
         }
 
         internal void FireeGEMReportedEvent2(long nEventID, long nSysbyte)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMReportedEvent2(nEventID, nSysbyte);
-            else if (null != av) av.Invoke(nEventID, nSysbyte);
+            else if (null != m_onGEMReportedEvent2) m_onGEMReportedEvent2.Invoke(nEventID, nSysbyte);
         }
 
         internal void FireeGEMRspLoopback(long nCount, long[] pnAbs)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRspLoopback(nCount, pnAbs);
-            else if (null != aw) aw.Invoke(nCount, pnAbs);
+            else if (null != m_onGEMRspLoopback) m_onGEMRspLoopback.Invoke(nCount, pnAbs);
         }
 
         internal void FireeGEMNotifyPerformanceWarning(long nLevel)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMNotifyPerformanceWarning(nLevel);
-            else if (null != az) az.Invoke(nLevel);
+            else if (null != m_onGEMNotifyPerformanceWarning) m_onGEMNotifyPerformanceWarning.Invoke(nLevel);
         }
 
         internal void FireeGEMSecondaryMsgReceived(long nS, long nF, long nSysbyte, string sParam1, string sParam2, string sParam3)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMSecondaryMsgReceived(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
-            else if (null != ba) ba.Invoke(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
+            else if (null != m_onGEMSecondaryMsgReceived) m_onGEMSecondaryMsgReceived.Invoke(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
         }
 
         /// <summary>
@@ -1033,7 +1033,7 @@ namespace GEM_XGem300Pro
         internal void FireeRecvUserMessage(long nObjectID, string sCommand, long nTransId)
         {
             if (null != m_eventHandler) m_eventHandler.OnGEMRecvUserMessage(nObjectID, sCommand, nTransId);
-            else if (null != bb) bb.Invoke(nObjectID, sCommand, nTransId);
+            else if (null != m_onGEMRecvUserMessage) m_onGEMRecvUserMessage.Invoke(nObjectID, sCommand, nTransId);
         }
 
         /// <summary>
@@ -1055,121 +1055,121 @@ namespace GEM_XGem300Pro
         internal void FireeGEMReqEnhancedPPSend(long nMsgId, string sPpPath, string sPpid, long nLength, string sVersion)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPSend(nMsgId, sPpPath, sPpid, nLength, sVersion);
-            else if(null != bc) bc.Invoke(nMsgId, sPpPath, sPpid, nLength, sVersion);
+            else if(null != m_onGEMReqEnhancedPPSend) m_onGEMReqEnhancedPPSend.Invoke(nMsgId, sPpPath, sPpid, nLength, sVersion);
         }
 
         internal void FireeGEMRspEnhancedPPSend(string sPpid, long nResult)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMRspEnhancedPPSend(sPpid, nResult);
-            else if(null != bd) bd.Invoke(sPpid, nResult);
+            else if(null != m_onGEMRspEnhancedPPSend) m_onGEMRspEnhancedPPSend.Invoke(sPpid, nResult);
         }
 
         internal void FireeGEMReqEnhancedPP(long nMsgId, string sPpid)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPP(nMsgId, sPpid);
-            else if(null != be) be.Invoke(nMsgId, sPpid);
+            else if(null != m_onGEMReqEnhancedPP) m_onGEMReqEnhancedPP.Invoke(nMsgId, sPpid);
         }
 
         internal void FireeGEMRspEnhancedPP(long nResult, string sPpPath, string sPpid, long nLength, string sVersion)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMRspEnhancedPP(nResult, sPpPath, sPpid, nLength, sVersion);
-            else if(null != bf) bf.Invoke(nResult, sPpPath, sPpid, nLength, sVersion);
+            else if(null != m_onGEMRspEnhancedPP) m_onGEMRspEnhancedPP.Invoke(nResult, sPpPath, sPpid, nLength, sVersion);
         }
 
         internal void FireeGEMReqEnhancedPPList(long nMsgId)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPList(nMsgId);
-            else if(null != bg) bg.Invoke(nMsgId);
+            else if(null != m_onGEMReqEnhancedPPList) m_onGEMReqEnhancedPPList.Invoke(nMsgId);
         }
 
         internal void FireeGEMReqEnhancedPPDelete(long nMsgId, long nCount, string[] psPpIDs)
         {
             if(null != m_eventHandler) m_eventHandler.OnGEMReqEnhancedPPDelete(nMsgId, nCount, psPpIDs);
-            else if(null != bh) bh.Invoke(nMsgId, nCount, psPpIDs);
+            else if(null != m_onGEMReqEnhancedPPDelete) m_onGEMReqEnhancedPPDelete.Invoke(nMsgId, nCount, psPpIDs);
         }
 
         internal void FireeCMSTransferStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSTransferStateChanged(sLocID, nState);
-            else if (null != bi) bi.Invoke(sLocID, nState);
+            else if (null != m_onCMSTransferStateChanged) m_onCMSTransferStateChanged.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSCarrierDeleted(string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierDeleted(sCarrierID);
-            else if (null != bj) bj.Invoke(sCarrierID);
+            else if (null != m_onCMSCarrierDeleted) m_onCMSCarrierDeleted.Invoke(sCarrierID);
         }
 
         internal void FireeCMSCarrierInStart(string sLocID, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierInStart(sLocID, sCarrierID);
-            else if (null != bk) bk.Invoke(sLocID, sCarrierID);
+            else if (null != m_onCMSCarrierInStart) m_onCMSCarrierInStart.Invoke(sLocID, sCarrierID);
         }
 
         internal void FireeCMSReservationStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReservationStateChanged(sLocID, nState);
-            else if (null != bl) bl.Invoke(sLocID, nState);
+            else if (null != m_onCMSReservationStateChanged) m_onCMSReservationStateChanged.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSAssociationStateChanged(string sLocID, long nState)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSAssociationStateChanged(sLocID, nState);
-            else if (null != bm) bm.Invoke(sLocID, nState);
+            else if (null != m_onCMSAssociationStateChanged) m_onCMSAssociationStateChanged.Invoke(sLocID, nState);
         }
 
         internal void FireeCMSCarrierIDStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierIDStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != bn) bn.Invoke(sLocID, nState, sCarrierID);
+            else if (null != m_onCMSCarrierIDStatusChanged) m_onCMSCarrierIDStatusChanged.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSSlotMapStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSSlotMapStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != bo) bo.Invoke(sLocID, nState, sCarrierID);
+            else if (null != m_onCMSSlotMapStatusChanged) m_onCMSSlotMapStatusChanged.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSCarrierAccessStatusChanged(string sLocID, long nState, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSCarrierAccessStatusChanged(sLocID, nState, sCarrierID);
-            else if (null != bp) bp.Invoke(sLocID, nState, sCarrierID);
+            else if (null != m_onCMSCarrierAccessStatusChanged) m_onCMSCarrierAccessStatusChanged.Invoke(sLocID, nState, sCarrierID);
         }
 
         internal void FireeCMSSlotMapVerifyDisplay(string sLocID, string sCarrierID, long nType, string sSlotMap, string sRealMap, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSSlotMapVerifyDisplay(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
-            else if (null != bq) bq.Invoke(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
+            else if (null != m_onCMSSlotMapVerifyDisplay) m_onCMSSlotMapVerifyDisplay.Invoke(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
         }
 
         internal void FireeCMSRspBind(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspBind(sLocID, sCarrierID, nResult);
-            else if (null != br) br.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != m_onCMSRspBind) m_onCMSRspBind.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSRspCancelBind(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspCancelBind(sLocID, sCarrierID, nResult);
-            else if (null != bs) bs.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != m_onCMSRspCancelBind) m_onCMSRspCancelBind.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSReqCancelCarrier(long nMsgId, string sLocID, string sCarrierID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReqCancelCarrier(nMsgId, sLocID, sCarrierID);
-            else if (null != bt) bt.Invoke(nMsgId, sLocID, sCarrierID);
+            else if (null != m_onCMSReqCancelCarrier) m_onCMSReqCancelCarrier.Invoke(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSRspCancelCarrier(string sLocID, string sCarrierID, long nResult)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSRspCancelCarrier(sLocID, sCarrierID, nResult);
-            else if (null != bu) bu.Invoke(sLocID, sCarrierID, nResult);
+            else if (null != m_onCMSRspCancelCarrier) m_onCMSRspCancelCarrier.Invoke(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSReqCancelCarrierAtPort(long nMsgId, string sLocID)
         {
             if (null != m_eventHandler) m_eventHandler.OnCMSReqCancelCarrierAtPort(nMsgId, sLocID);
-            else if (null != bv) bv.Invoke(nMsgId, sLocID);
+            else if (null != m_onCMSReqCancelCarrierAtPort) m_onCMSReqCancelCarrierAtPort.Invoke(nMsgId, sLocID);
         }
 #endregion
     }//end of class XGem300ProNet

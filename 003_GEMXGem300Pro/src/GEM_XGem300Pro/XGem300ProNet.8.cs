@@ -26,8 +26,8 @@ namespace GEM_XGem300Pro
             }
             // The null test avoids a NullReferenceException when nothing is subscribed. In that
             // case the event is simply lost.
-            if (bw != null)
-                bw(sLocID, sCarrierID, nResult);
+            if (m_onCMSRspCarrierIn != null)
+                m_onCMSRspCarrierIn(sLocID, sCarrierID, nResult);
         }
 
         /// <summary>
@@ -41,8 +41,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspProceedCarrier(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
                 return;
             }
-            if (bx != null)
-                bx(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
+            if (m_onCMSRspProceedCarrier != null)
+                m_onCMSRspProceedCarrier(sLocID, sCarrierID, nCount, psLotID, psSubstrateID, sUsage, nResult);
         }
 
         internal void FireeCMSRspChangeServiceStatus(string sLocID, long nState, long nResult)
@@ -52,8 +52,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspChangeServiceStatus(sLocID, nState, nResult);
                 return;
             }
-            if (bz != null)
-                bz(sLocID, nState, nResult);
+            if (m_onCMSRspChangeServiceStatus != null)
+                m_onCMSRspChangeServiceStatus(sLocID, nState, nResult);
         }
 
         /// <summary>
@@ -67,8 +67,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierOut(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (ca != null)
-                ca(nMsgId, sLocID, sCarrierID);
+            if (m_onCMSReqCarrierOut != null)
+                m_onCMSReqCarrierOut(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSRspCarrierOut(string sLocID, string sCarrierID, long nResult)
@@ -78,8 +78,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspCarrierOut(sLocID, sCarrierID, nResult);
                 return;
             }
-            if (cb != null)
-                cb(sLocID, sCarrierID, nResult);
+            if (m_onCMSRspCarrierOut != null)
+                m_onCMSRspCarrierOut(sLocID, sCarrierID, nResult);
         }
 
         /// <summary>
@@ -93,8 +93,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierVerifySucceeded(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
                 return;
             }
-            if (cc != null)
-                cc(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
+            if (m_onCMSCarrierVerifySucceeded != null)
+                m_onCMSCarrierVerifySucceeded(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
         }
 
         internal void FireeCMSCarrierVerifyFailed(long nVerifyType, string sLocID, string sCarrierID, long nFailReason)
@@ -104,8 +104,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierVerifyFailed(nVerifyType, sLocID, sCarrierID, nFailReason);
                 return;
             }
-            if (cd != null)
-                cd(nVerifyType, sLocID, sCarrierID, nFailReason);
+            if (m_onCMSCarrierVerifyFailed != null)
+                m_onCMSCarrierVerifyFailed(nVerifyType, sLocID, sCarrierID, nFailReason);
         }
 
         internal void FireeCMSRspChangeAccess(long nMode, string sLocID, long nResult)
@@ -115,8 +115,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspChangeAccess(nMode, sLocID, nResult);
                 return;
             }
-            if (ce != null)
-                ce(nMode, sLocID, nResult);
+            if (m_onCMSRspChangeAccess != null)
+                m_onCMSRspChangeAccess(nMode, sLocID, nResult);
         }
 
         /// <summary>
@@ -130,8 +130,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqChangeAccess(nMsgId, nMode, nCount, psLocID);
                 return;
             }
-            if (cf != null)
-                cf(nMsgId, nMode, nCount, psLocID);
+            if (m_onCMSReqChangeAccess != null)
+                m_onCMSReqChangeAccess(nMsgId, nMode, nCount, psLocID);
         }
 
         internal void FireeCMSReqChangeServiceStatus(long nMsgId, string sLocID, long nState)
@@ -141,8 +141,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqChangeServiceStatus(nMsgId, sLocID, nState);
                 return;
             }
-            if (cg != null)
-                cg(nMsgId, sLocID, nState);
+            if (m_onCMSReqChangeServiceStatus != null)
+                m_onCMSReqChangeServiceStatus(nMsgId, sLocID, nState);
         }
 
         internal void FireeCMSAccessModeStateChanged(string sLocID, long nState)
@@ -152,8 +152,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSAccessModeStateChanged(sLocID, nState);
                 return;
             }
-            if (ch != null)
-                ch(sLocID, nState);
+            if (m_onCMSAccessModeStateChanged != null)
+                m_onCMSAccessModeStateChanged(sLocID, nState);
         }
 
         internal void FireeCMSRspCarrierReCreate(string sLocID, string sCarrierID, long nResult)
@@ -163,8 +163,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSRspCarrierReCreate(sLocID, sCarrierID, nResult);
                 return;
             }
-            if (ci != null)
-                ci(sLocID, sCarrierID, nResult);
+            if (m_onCMSRspCarrierReCreate != null)
+                m_onCMSRspCarrierReCreate(sLocID, sCarrierID, nResult);
         }
 
         internal void FireeCMSCarrierReCreated(string sLocID, string sCarrierID)
@@ -174,8 +174,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierReCreated(sLocID, sCarrierID);
                 return;
             }
-            if (cj != null)
-                cj(sLocID, sCarrierID);
+            if (m_onCMSCarrierReCreated != null)
+                m_onCMSCarrierReCreated(sLocID, sCarrierID);
         }
 
         /// <summary>
@@ -188,8 +188,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierTagReadData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
                 return;
             }
-            if (ck != null)
-                ck(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
+            if (m_onCMSReqCarrierTagReadData != null)
+                m_onCMSReqCarrierTagReadData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
         }
 
         /// <summary>
@@ -202,8 +202,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierTagWriteData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
                 return;
             }
-            if (cl != null)
-                cl(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
+            if (m_onCMSReqCarrierTagWriteData != null)
+                m_onCMSReqCarrierTagWriteData(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
         }
 
         internal void FireeCMSReqCarrierRelease(long nMsgId, string sLocID, string sCarrierID)
@@ -213,8 +213,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierRelease(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (cm != null)
-                cm(nMsgId, sLocID, sCarrierID);
+            if (m_onCMSReqCarrierRelease != null)
+                m_onCMSReqCarrierRelease(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSReqCarrierIn(long nMsgId, string sLocID, string sCarrierID)
@@ -224,8 +224,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCarrierIn(nMsgId, sLocID, sCarrierID);
                 return;
             }
-            if (cn != null)
-                cn(nMsgId, sLocID, sCarrierID);
+            if (m_onCMSReqCarrierIn != null)
+                m_onCMSReqCarrierIn(nMsgId, sLocID, sCarrierID);
         }
 
         internal void FireeCMSSubstrateCountChanged(string sCarrierID, long nSubstCount)
@@ -235,8 +235,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSSubstrateCountChanged(sCarrierID, nSubstCount);
                 return;
             }
-            if (co != null)
-                co(sCarrierID, nSubstCount);
+            if (m_onCMSSubstrateCountChanged != null)
+                m_onCMSSubstrateCountChanged(sCarrierID, nSubstCount);
         }
 
         internal void FireeCMSUsageChanged(string sCarrierID, string sUsage)
@@ -246,8 +246,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSUsageChanged(sCarrierID, sUsage);
                 return;
             }
-            if (cp != null)
-                cp(sCarrierID, sUsage);
+            if (m_onCMSUsageChanged != null)
+                m_onCMSUsageChanged(sCarrierID, sUsage);
         }
 
         internal void FireeCMSReqCancelCarrierOut(long nMsgId, string sCarrierID)
@@ -257,8 +257,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSReqCancelCarrierOut(nMsgId, sCarrierID);
                 return;
             }
-            if (cq != null)
-                cq(nMsgId, sCarrierID);
+            if (m_onCMSReqCancelCarrierOut != null)
+                m_onCMSReqCancelCarrierOut(nMsgId, sCarrierID);
         }
 
         /// <summary>
@@ -271,8 +271,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCancelAllCarrierOut();
                 return;
             }
-            if (cr != null)
-                cr();
+            if (m_onCMSCancelAllCarrierOut != null)
+                m_onCMSCancelAllCarrierOut();
         }
 
         /// <summary>
@@ -286,8 +286,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSServiceReceived(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
                 return;
             }
-            if (cs != null)
-                cs(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
+            if (m_onCMSServiceReceived != null)
+                m_onCMSServiceReceived(nService, sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage);
         }
 
         internal void FireeCMSCarrierIDVerifyDisplay(string sLocID, string sCarrierID, long nType, long nResult)
@@ -297,8 +297,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnCMSCarrierIDVerifyDisplay(sLocID, sCarrierID, nType, nResult);
                 return;
             }
-            if (ct != null)
-                ct(sLocID, sCarrierID, nType, nResult);
+            if (m_onCMSCarrierIDVerifyDisplay != null)
+                m_onCMSCarrierIDVerifyDisplay(sLocID, sCarrierID, nType, nResult);
         }
 
         internal void FireePJRspCommand(string sPJobID, long nCommand, long nResult)
@@ -308,8 +308,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspCommand(sPJobID, nCommand, nResult);
                 return;
             }
-            if (cu != null)
-                cu(sPJobID, nCommand, nResult);
+            if (m_onPJRspCommand != null)
+                m_onPJRspCommand(sPJobID, nCommand, nResult);
         }
 
         /// <summary>
@@ -323,8 +323,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetJob(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (cv != null)
-                cv(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
+            if (m_onPJRspGetJob != null)
+                m_onPJRspGetJob(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, psRcpParValue);
         }
 
         internal void FireePJRspGetAllJobID(long nPJobCount, string[] psPJobID)
@@ -334,8 +334,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetAllJobID(nPJobCount, psPJobID);
                 return;
             }
-            if (cw != null)
-                cw(nPJobCount, psPJobID);
+            if (m_onPJRspGetAllJobID != null)
+                m_onPJRspGetAllJobID(nPJobCount, psPJobID);
         }
 
         internal void FireePJRspCreate(string sPJobID, long nResult)
@@ -345,8 +345,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspCreate(sPJobID, nResult);
                 return;
             }
-            if (cx != null)
-                cx(sPJobID, nResult);
+            if (m_onPJRspCreate != null)
+                m_onPJRspCreate(sPJobID, nResult);
         }
 
         /// <summary>
@@ -362,8 +362,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqVerify(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
                 return;
             }
-            if (cy != null)
-                cy(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
+            if (m_onPJReqVerify != null)
+                m_onPJReqVerify(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, psRcpParValue);
         }
 
         /// <summary>
@@ -767,8 +767,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSRspDeleteSubstrate(sSubstLocID, sSubstrateID, nResult);
                 return;
             }
-            if (ej != null)
-                ej(sSubstLocID, sSubstrateID, nResult);
+            if (m_onSTSRspDeleteSubstrate != null)
+                m_onSTSRspDeleteSubstrate(sSubstLocID, sSubstrateID, nResult);
         }
 
         internal void FireeSTSSubstrateCreated(string sSubstLocID, string sSubstrateID, long nSubstType, long nTransportState, long nProcessingState)
@@ -778,8 +778,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSSubstrateCreated(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
                 return;
             }
-            if (ek != null)
-                ek(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
+            if (m_onSTSSubstrateCreated != null)
+                m_onSTSSubstrateCreated(sSubstLocID, sSubstrateID, nSubstType, nTransportState, nProcessingState);
         }
 
         internal void FireeSTSSubstrateDeleted(string sSubstrateID)
@@ -789,8 +789,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSSubstrateDeleted(sSubstrateID);
                 return;
             }
-            if (el != null)
-                el(sSubstrateID);
+            if (m_onSTSSubstrateDeleted != null)
+                m_onSTSSubstrateDeleted(sSubstrateID);
         }
 
         internal void FireeSTSConfirmSucceeded(string sSubstLocID, string sSubstrateID, string sReadSubstID)
@@ -800,8 +800,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmSucceeded(sSubstLocID, sSubstrateID, sReadSubstID);
                 return;
             }
-            if (em != null)
-                em(sSubstLocID, sSubstrateID, sReadSubstID);
+            if (m_onSTSConfirmSucceeded != null)
+                m_onSTSConfirmSucceeded(sSubstLocID, sSubstrateID, sReadSubstID);
         }
 
         internal void FireeSTSConfirmFailed(string sSubstLocID, string sSubstrateID)
@@ -811,8 +811,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmFailed(sSubstLocID, sSubstrateID);
                 return;
             }
-            if (en != null)
-                en(sSubstLocID, sSubstrateID);
+            if (m_onSTSConfirmFailed != null)
+                m_onSTSConfirmFailed(sSubstLocID, sSubstrateID);
         }
 
         internal void FireeSTSConfirmDisplay(string sSubstLocID, string sSubstrateID, string sReadSubstID)
@@ -822,8 +822,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnSTSConfirmDisplay(sSubstLocID, sSubstrateID, sReadSubstID);
                 return;
             }
-            if (eo != null)
-                eo(sSubstLocID, sSubstrateID, sReadSubstID);
+            if (m_onSTSConfirmDisplay != null)
+                m_onSTSConfirmDisplay(sSubstLocID, sSubstrateID, sReadSubstID);
         }
 
         /// <summary>
@@ -838,8 +838,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJRspGetJobEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (ep != null)
-                ep(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
+            if (m_onPJRspGetJobEx != null)
+                m_onPJRspGetJobEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -853,8 +853,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqVerifyEx(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (eq != null)
-                eq(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
+            if (m_onPJReqVerifyEx != null)
+                m_onPJReqVerifyEx(nMsgID, nPJobCount, psPJobID, pnMtrlFormat, pnAutoStart, pnMtrlOrder, pnMtrlCount, psMtrlID, psSlotInfo, pnRcpMethod, psRcpID, pnRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         internal void FireePJCreatedEx(string sPJobID, long nMtrlFormat, long nAutoStart, long nMtrlOrder, long nMtrlCount, string[] psMtrlID, string[] psSlotInfo, long nRcpMethod, string sRcpID, long nRcpParCount, string[] psRcpParName, long[] pnRcpParValue)
@@ -864,8 +864,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJCreatedEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (er != null)
-                er(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
+            if (m_onPJCreatedEx != null)
+                m_onPJCreatedEx(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, psMtrlID, psSlotInfo, nRcpMethod, sRcpID, nRcpParCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -878,8 +878,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnPJReqSetRecipeVariableEx(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
                 return;
             }
-            if (es != null)
-                es(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
+            if (m_onPJReqSetRecipeVariableEx != null)
+                m_onPJReqSetRecipeVariableEx(nMsgID, sPJobID, nRcpCount, psRcpParName, pnRcpParValue);
         }
 
         /// <summary>
@@ -893,8 +893,8 @@ namespace GEM_XGem300Pro
                 m_eventHandler.OnEPTStateChanged(sEPTTrackerID, nState, sTaskName);
                 return;
             }
-            if (et != null)
-                et(sEPTTrackerID, nState, sTaskName);
+            if (m_onEPTStateChanged != null)
+                m_onEPTStateChanged(sEPTTrackerID, nState, sTaskName);
         }
 
         #endregion

@@ -787,9 +787,9 @@ namespace GEM_XGem300Pro
         /// </summary>
         internal void FireeGEMReqOffline(Int64 nMsgId, Int64 nFromState, Int64 nToState)
         {	
-            if( ay != null)
+            if( m_onGEMReqOffline != null)
             {	
-                ay(nMsgId, nFromState,nToState);
+                m_onGEMReqOffline(nMsgId, nFromState,nToState);
             }
         }
 
@@ -799,9 +799,9 @@ namespace GEM_XGem300Pro
         /// </summary>
         internal void FireeGEMReqOnline(Int64 nMsgId, Int64 nFromState, Int64 nToState)
         {	
-            if( ax != null)
+            if( m_onGEMReqOnline != null)
             {	
-                ax(nMsgId, nFromState,nToState);
+                m_onGEMReqOnline(nMsgId, nFromState,nToState);
             }	
         }
 
