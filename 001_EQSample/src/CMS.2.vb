@@ -77,9 +77,10 @@ Partial Public Class CMS
         ' operator about which call decides the carrier.
         AddMessage(String.Format("Execute CMSReqProceedCarrier() or CMSReqCancelCarrier"))
         ' The load port and carrier ID are set before ShowDialog so that the dialog opens with
-        ' this event's values.
+        ' this event's values. No slot map is handed, so every slot opens unchecked.
         DlgValid.m_sLoadport = sLocID
         DlgValid.m_sCarrierId = sCarrierID
+        DlgValid.m_sSlotMap = Nothing
         ' ShowDialog is modal, so this event handler does not return until the operator closes the
         ' dialog. No other code on this UI thread runs in the meantime.
         DlgValid.ShowDialog()

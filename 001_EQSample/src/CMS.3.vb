@@ -217,7 +217,8 @@ Partial Public Class CMS
         Dim nState As Long
 
         sLocID = cmbLocID3.Text
-        nSignal = cmbSignal3.SelectedIndex
+        ' The list's lines are numbered from 1, its index from 0.
+        nSignal = cmbSignal3.SelectedIndex + 1
         nState = cmbState.SelectedIndex
 
         nErr = m_MainForm.m_XGem.CMSSetPIOSignalState(sLocID, nSignal, nState)

@@ -7,9 +7,14 @@ Public Class DlgValid
     Private Sub DlgValid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' These fields must be set before the form is shown, because Load copies them into the
-        ' controls. m_sSlotMap is not read here, so every slot checkbox starts unchecked.
+        ' controls. A slot checkbox starts checked where m_sSlotMap holds "3", as Proceed and
+        ' Cancel write a checked slot; with no map every slot checkbox starts unchecked.
         m_txtLoadPort.Text = m_sLoadport
         m_edtCarrier.Text = m_sCarrierId
+        Me.bResult = False
+        For i As Integer = 1 To 25
+            CType(Controls.Find("m_chk" & i, True)(0), CheckBox).Checked = (Mid(m_sSlotMap, i, 1) = "3")
+        Next
 
     End Sub
 
@@ -245,7 +250,7 @@ Public Class DlgValid
 
     End Sub
     ''' <summary>
-    ''' The caller sets m_sLoadport and m_sCarrierId before showing the form. It reads m_sCarrierId,
+    ''' The caller sets m_sLoadport, m_sCarrierId and m_sSlotMap before showing the form. It reads m_sCarrierId,
     ''' m_sSlotMap, m_eCommand and bResult after the form closes.
     ''' </summary>
     Public m_sLoadport As String
@@ -256,9 +261,8 @@ Public Class DlgValid
     ''' </summary>
     Public m_eCommand As Integer
     ''' <summary>
-    ''' Only the two carrier buttons set this to True. Closing the window any other way leaves it at
-    ''' its prior value (False on a new instance), so the caller should check it before reading
-    ''' m_eCommand.
+    ''' Only the two carrier buttons set this to True. Load sets it to False, so closing the window
+    ''' any other way leaves it False, and the caller should check it before reading m_eCommand.
     ''' </summary>
     Public bResult As Boolean
 

@@ -72,8 +72,11 @@ Public Class FormTests
 
     ''' <summary>
     ''' Runs job while a timer answers the dialogs that it opens: a message box gets OK and its text
-    ''' is returned; in another modal dialog the buttons psButtons are clicked in turn.
+    ''' is returned; in another modal dialog the buttons psButtons are clicked in turn, or, with
+    ''' none, it is closed as with its close box. m_sSlots keeps the slots the dialog showed checked.
     ''' </summary>
+    Private Shared m_sSlots As String
+
     Private Shared Function Answering(ByVal job As Action, ByVal ParamArray psButtons() As String) As String
         Dim sMessage As String = Nothing
         Dim timer As New Timer With {.Interval = 100}
@@ -84,9 +87,11 @@ Public Class FormTests
                         sMessage = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                         f.DialogResult = DialogResult.OK
                     ElseIf f.Modal AndAlso f.Visible Then
+                        If f.Controls.Find("m_chk1", True).Any() Then m_sSlots = String.Concat(Enumerable.Range(1, 25).Select(Function(i) If(CType(Ctl(f, "m_chk" & i), CheckBox).Checked, "3", "1")))
                         For Each sButton As String In psButtons
                             Ctl(f, sButton).PerformClick()
                         Next
+                        If psButtons.Length = 0 Then f.Close()
                     End If
                 Next
             End Sub
@@ -146,6 +151,21 @@ Public Class FormTests
                                   UntilLogged(cms, "OnCMSRspProceedCarrier : LocID = LP1, CarrierID = CARRIER07")
                               End Sub, "btnON", "btnProceedWithCarrier")
                     Assert.Matches("<- CMSReqProceedCarrier .*\s*<L \[5\]\s*<A ""LP1"">\s*<A ""CARRIER07"">\s*<A ""3{25}"">", EngineLog())
+
+                    ' The next opening shows its own map, and its close box sends nothing.
+                    m_sSlots = Nothing
+                    Answering(Sub()
+                                  m_engine.Execute("CMSSlotMapVerifyDisplay <L <A ""LP2""> <A ""CARRIER08""> <U1 1> <A """"> <A ""1133111111111111111111111""> <I4 0>>")
+                                  Until(Function() m_sSlots IsNot Nothing)
+                              End Sub)
+                    Assert.Equal("1133111111111111111111111", m_sSlots)
+                    Ctl(cms, "cmbLocID3").Text = "LP2"
+                    CType(Ctl(cms, "cmbSignal3"), ComboBox).SelectedIndex = 11
+                    CType(Ctl(cms, "cmbState"), ComboBox).SelectedIndex = 1
+                    Ctl(cms, "btnSetPIOSignalState").PerformClick()
+                    Until(Function() EngineLog().Contains("<- CMSSetPIOSignalState"))
+                    Assert.Matches("<- CMSSetPIOSignalState .*\s*<L \[3\]\s*<A ""LP2"">\s*<U1 12>", EngineLog())
+                    Assert.Single(Regex.Matches(EngineLog(), "<- CMSReq(Proceed|Cancel)Carrier "))
                 End Sub)
     End Sub
 
