@@ -319,6 +319,8 @@ namespace GemEngine
 
         private void Delete(List<Item> table, string sId, int nKey, string sEvent)
         {
+            // A substrate's batch location and read ID go with it.
+            if (table == m_substs) { m_batchLocs.Remove(sId); m_acquiredIds.Remove(sId); }
             if (table.RemoveAll(r => r[nKey].Text == sId) == 0) return;
             // The decoder of STSSubstrateDeleted reads a bare ASCII item.
             if (sEvent == "STSSubstrateDeleted") Send(sEvent, XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_NOTIFY, 0, 0, A(sId));

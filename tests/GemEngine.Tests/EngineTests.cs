@@ -1,5 +1,8 @@
 using System;
 using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Sockets;
 using System.Text.RegularExpressions;
 using System.Threading;
 using GEM_XGem300Pro;
@@ -17,13 +20,20 @@ public class EngineTests : IDisposable
     private Engine m_engine;
     private long m_xgemState = -1, m_commState = -1, m_controlState = -1;
 
-    private void Connect(bool fTcpIp = true)
+    /// <summary>
+    /// fActive false: the library listens, on a free port, and the stand-in connects to it.
+    /// </summary>
+    private void Connect(bool fTcpIp = true, bool fActive = true)
     {
         string sCfg = Path.Combine(m_dir, "XGem.cfg");
         string sText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XGem.cfg"));
         Directory.CreateDirectory(m_dir);
-        File.WriteAllText(sCfg, fTcpIp ? sText : sText.Replace("TcpIp=true", "TcpIp=false"));
-        m_engine = new Engine(sCfg, 0) { Out = TextWriter.Null };
+        File.WriteAllText(sCfg, (fTcpIp ? sText : sText.Replace("TcpIp=true", "TcpIp=false")).Replace("Active=true", fActive ? "Active=true" : "Active=false"));
+        TcpListener free = new TcpListener(IPAddress.Loopback, 0);
+        free.Start();
+        int nFree = ((IPEndPoint)free.LocalEndpoint).Port;
+        free.Stop();
+        m_engine = new Engine(sCfg, fActive ? 0 : nFree) { Out = TextWriter.Null };
         m_engine.Start();
         File.WriteAllText(sCfg, Regex.Replace(File.ReadAllText(sCfg), @"(?m)^Port=\d+", "Port=" + m_engine.Port));
 
@@ -70,6 +80,15 @@ public class EngineTests : IDisposable
         string[] psValues = new string[2];
         Assert.Equal(0, m_xgem.GEMGetVariable(2, ref pnVids, ref psValues));
         Assert.Equal(new[] { "abc", "10" }, psValues);
+
+        // A file-memory I4 variable that the engine reports: its value goes to <VarPath>/001500.
+        m_engine.Execute("GEMGetAttributeV <L <L <I4 1500> <A V1500> <U1 0> <U1 3> <U1 28> <I4 4> <I4 0>>>");
+        long nObjectID = 0;
+        Assert.Equal(0, m_xgem.MakeObject(ref nObjectID));
+        Assert.Equal(0, m_xgem.SetInt4Item(nObjectID, 12345));
+        long nRet = -1;
+        Until(() => nRet == 0 || (nRet = m_xgem.GEMSetVariableEx(nObjectID, 1500)) == 0);
+        Assert.Equal(new byte[] { 0x71, 4, 0, 0, 0x30, 0x39 }, File.ReadAllBytes(Path.Combine(m_dir, "001500")));
     }
 
     [Fact]
@@ -169,6 +188,20 @@ public class EngineTests : IDisposable
         Until(() => !m_engine.IsConnected);
         Assert.Equal(0, m_xgem.Close());
         Assert.NotEqual(0, m_xgem.GEMSetEstablish(1));
+    }
+
+    [Fact]
+    public void PassiveLinkTakesNoConnectionAfterStopAndCloseEndsItsThreads()
+    {
+        Connect(fActive: false);
+        Assert.Equal(0, m_xgem.Stop());
+        m_xgemState = -1;
+        Thread.Sleep(2000);
+        Assert.Equal(-1, m_xgemState);
+        Assert.False(m_engine.IsConnected);
+        Assert.Equal(0, m_xgem.Close());
+        // Mono names a thread's task after its managed name: XNetConnect's "notifyThread:<peer>".
+        Until(() => !Directory.GetDirectories("/proc/self/task").Any(d => File.ReadAllText(d + "/comm").StartsWith("notifyThread")));
     }
 
     [Fact]

@@ -962,16 +962,16 @@ namespace GEM_XGem300Pro
             }
         }
         /// <summary>
-        /// Overwrites the file named after the VID, zero-padded to six digits under m_szVarPath.
-        /// For example, VID 1234 becomes "&lt;path&gt;\001234". Because the file is opened with
-        /// Create, any earlier contents are replaced.
+        /// Overwrites the file named after the VID, zero-padded to six digits, in the folder
+        /// m_szVarPath. For example, VID 1234 becomes the file 001234 there. Because the file is
+        /// opened with Create, any earlier contents are replaced.
         /// </summary>
         public int SetVtoFile(long nVid, byte[] pbMsg, int nBuffSize)
         {
             int nRet = 0;
 
 
-            string szDLogFile = string.Format("{0}\\{1:000000}", m_szVarPath, nVid);
+            string szDLogFile = System.IO.Path.Combine(m_szVarPath, string.Format("{0:000000}", nVid));
 
             // The app mutex serializes file writes. It must already be held or obtainable, which
             // means CreateMutex4XGemApp has to run first, or m_hMutexApp is null.
@@ -981,11 +981,11 @@ namespace GEM_XGem300Pro
                 using (System.IO.FileStream pFileStream =
                     new System.IO.FileStream(szDLogFile, System.IO.FileMode.Create))
                 using (System.IO.StreamWriter pFileWriter =
-                    new System.IO.StreamWriter(pFileStream, Encoding.Default))
+                    new System.IO.StreamWriter(pFileStream, new UTF8Encoding(false)))
                 {
                     pFileWriter.BaseStream.Seek(0, System.IO.SeekOrigin.End);
-                    // Raw bytes go straight to the base stream, so the writer's text encoding does
-                    // not apply to them.
+                    // Raw bytes go straight to the base stream, and the writer's encoding has no
+                    // byte-order mark to add, so the file holds the value's bytes alone.
                     pFileWriter.BaseStream.Write(pbMsg, 0, nBuffSize);
                     pFileWriter.Flush();
                     pFileWriter.Close();

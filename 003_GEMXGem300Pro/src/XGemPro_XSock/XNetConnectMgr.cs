@@ -141,6 +141,12 @@ namespace XGemPro_XSock
             // while they are being torn down.
             m_bClosging = true;
             
+            // A listening socket is closed first, so no link is accepted while the others are
+            // being closed. In active mode m_connect holds the link's own socket, closed below.
+            if (!m_bActive && m_connect != null)
+            {
+                m_connect.Close();
+            }
 
             lock (m_connectList)
             {
