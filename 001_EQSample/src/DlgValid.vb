@@ -250,8 +250,8 @@ Public Class DlgValid
 
     End Sub
     ''' <summary>
-    ''' The caller sets m_sLoadport, m_sCarrierId and m_sSlotMap before showing the form. It reads m_sCarrierId,
-    ''' m_sSlotMap, m_eCommand and bResult after the form closes.
+    ''' The caller sets m_sLoadport, m_sCarrierId and m_sSlotMap before showing the form. It reads
+    ''' m_sCarrierId, m_sSlotMap, m_eCommand and bResult after the form closes.
     ''' </summary>
     Public m_sLoadport As String
     Public m_sCarrierId As String
