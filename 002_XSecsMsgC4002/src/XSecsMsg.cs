@@ -277,6 +277,10 @@ namespace XSecsMsg_C40_02
         {
             // Both branches call XSM_DeleteObject on the same handle; disposing only chooses the
             // path.
+            if (this.m_pXsm == null)
+            {
+                return;
+            }
             if (disposing)
             {
                 XSecsMsg_C40_02.Module1.XSM_DeleteObject(this.m_pXsm);
@@ -285,6 +289,7 @@ namespace XSecsMsg_C40_02
             {
                 this.FinalizeObject();
             }
+            this.m_pXsm = null;
         }
 
         public void Dispose()
