@@ -25,9 +25,9 @@ namespace GEM_XGem300Pro
             m_nState = o.m_nState;
             m_nStartMethod = o.m_nStartMethod;
             m_nPRJobCount = o.m_nPRJobCount;
-            // Copies the array so the two jobs do not share process-job slots; throws if the
-            // source has no process jobs set.
-            m_psPRJobs = (string[])o.m_psPRJobs.Clone();
+            // Copies the array so the two jobs do not share process-job slots; a source with
+            // no process jobs set leaves this job with none as well.
+            m_psPRJobs = o.m_psPRJobs == null ? null : (string[])o.m_psPRJobs.Clone();
         }
 
         // set function
