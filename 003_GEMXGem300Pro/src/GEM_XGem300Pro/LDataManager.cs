@@ -57,7 +57,7 @@ namespace GEM_XGem300Pro
             {
                 _tV Vdata = pVs[ii].Clone();
                 // duplication check.
-                if (m_mpVs2.ContainsKey(pVs[ii].m_szName))
+                if (m_mpVs2.ContainsKey(pVs[ii].m_szName) || m_mpVs1.ContainsKey(pVs[ii].m_nVid))
                 {
                     // The logged code is the success value, and skipped entries still leave the
                     // overall result as success.
