@@ -1377,7 +1377,7 @@ namespace GEM_XGem300Pro
 
 
 		/// <summary>
-		/// The message id comes from lMsgId and the message type is set to primary. The body has
+		/// The message id comes from lMsgId and the message type is set to secondary. The body has
 		/// three children with no LocID: CarrierID, I4 result, and the error list.
 		/// </summary>
 		public int MakeCms_CMSRspCancelCarrierOut(long lMsgId, string sCarrierID, long lResult, long nErrCount, long[] pnErrCode, string[] psErrText, ref XSecsMsg_C40_02.XSecsMsg sendmsg)
@@ -1390,7 +1390,7 @@ namespace GEM_XGem300Pro
 
 			//==========================================================================
 			sendmsg.SetMsgId4Header(((int)lMsgId));
-			sendmsg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.erPrimaryMsg);
+			sendmsg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.erSecondaryMsg);
 			sendmsg.SetMsgName4Header("CMSRspCancelCarrierOut");
 			
 			// "L",3
