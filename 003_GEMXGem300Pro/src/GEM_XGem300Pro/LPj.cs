@@ -47,6 +47,7 @@ namespace GEM_XGem300Pro
         public LPj Operator(LPj Value)
         {
             m_nMsgId = Value.m_nMsgId;
+            m_nOrder = Value.m_nOrder;
 
             m_sPJobId = Value.m_sPJobId;
             m_nState = Value.m_nState;
