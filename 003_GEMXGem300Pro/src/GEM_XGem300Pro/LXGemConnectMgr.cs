@@ -382,6 +382,8 @@ namespace GEM_XGem300Pro
         /// </summary>
         public void Terminate()
         {
+            GC.SuppressFinalize(this);
+
             if (m_pXGemProc.m_bTcpIp)
             {
                 if (m_pXSock != null)
@@ -952,7 +954,10 @@ namespace GEM_XGem300Pro
 
             while (!m_stopRequestRcvMsgRunEx)
             {
-                m_waitRcvMsgRunEx.WaitOne(1000);
+                if (m_RcvMsgRunExQ.Count == 0)
+                {
+                    m_waitRcvMsgRunEx.WaitOne(1000);
+                }
 
                 objItem = null;
 

@@ -169,7 +169,6 @@ namespace GEM_XGem300Pro
                 if (lRet != 0)
                 {
                     m_pGemConnectMgr.Terminate();
-                    GC.SuppressFinalize(m_pGemConnectMgr);
                     m_pGemConnectMgr = null;
                 }
             }
@@ -261,9 +260,7 @@ namespace GEM_XGem300Pro
             }
             m_threadRunEx = null;
 
-            // Terminate has run here, so the finalizer must not run it again later.
             m_pGemConnectMgr.Terminate();
-            GC.SuppressFinalize(m_pGemConnectMgr);
             m_pGemConnectMgr = null;
             m_pDataMan.Terminate();
 
