@@ -994,6 +994,7 @@ namespace GEM_XGem300Pro
             catch (System.Exception exc)
             {
                 string s = exc.Message;
+                nRet = System.Runtime.InteropServices.Marshal.GetHRForException(exc);
             }
             finally
             {
@@ -1002,8 +1003,8 @@ namespace GEM_XGem300Pro
             }
 
 
-            // Always returns 0. Exceptions raised during the write are caught and do not change
-            // the result.
+            // Returns 0 on success. Exceptions raised during the write are caught and their
+            // error code is returned.
             return nRet;
         }
         /// <summary>
