@@ -7,7 +7,7 @@ namespace GEM_XGem300Pro
         /// <summary>
         /// Reports carrier presence at sLocID. Only 0 and 1 are accepted for nState. Returns 0 on
         /// success, -10008 when XGem is not in the Execute state, -10007 for an out-of-range state,
-        /// or otherwise the value returned by SendMsg.
+        /// or otherwise the encoder result or the value returned by SendMsg.
         /// </summary>
         public long CMSSetCarrierOnOff(string sLocID, long nState)
         {
@@ -31,7 +31,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetCarrierOnOff(sLocID, nState, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             // Every nonzero result reaches this branch, including -10008 and -10007. A rejected
@@ -77,7 +78,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetPIOSignalState(sLocID, nSignal, nState, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             // The failure summary logs all three arguments, so a rejected signal or state can
@@ -109,7 +111,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetReadyToLoad(sLocID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -122,7 +125,7 @@ namespace GEM_XGem300Pro
 
         /// <summary>
         /// Tells the host that sLocID is ready to unload. Like the ready-to-load call, it returns
-        /// -10008 when not in Execute and otherwise the SendMsg result.
+        /// -10008 when not in Execute and otherwise the encoder or SendMsg result.
         /// </summary>
         public long CMSSetReadyToUnload(string sLocID)
         {
@@ -139,7 +142,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetReadyToUnload(sLocID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -175,7 +179,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetDockState(sLocID, nState, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -205,7 +210,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetCarrierMovement(sLocID, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -241,7 +247,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetCarrierAccessing(sLocID, nState, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -270,7 +277,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetCarrierID(sLocID, sCarrierID, nResult, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -300,7 +308,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSSetSlotMap(sLocID, sSlotMap, sCarrierID, nResult, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -329,7 +338,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqBind(sLocID, sCarrierID, sSlotMap, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -357,7 +367,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqCancelBind(sLocID, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -385,7 +396,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqCancelCarrier(sLocID, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -415,7 +427,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSRspCancelCarrier(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             // The error codes and texts are not logged, only the result value.
@@ -446,7 +459,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSRspCancelCarrierAtPort(nMsgId, sLocID, nResult, nErrCount, pnErrCode, psErrText, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -474,7 +488,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqCarrierIn(sLocID, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -504,7 +519,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqProceedCarrier(sLocID, sCarrierID, sSlotMap, nCount, psLotID, psSubstrateID, sUsage, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -539,7 +555,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqChangeServiceStatus(sLocID, nState, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -567,7 +584,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqCarrierOut(sLocID, sCarrierID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -596,7 +614,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSRspCarrierOut(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
@@ -625,7 +644,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lRet = cmsEncoder.MakeCms_CMSReqChangeAccess(nMode, sLocID, ref xSecsMsg);
-                lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
+                if (lRet == 0)
+                    lRet = m_pGemConnectMgr.SendMsg(xSecsMsg, true);
             }
 
             if (lRet != 0)
