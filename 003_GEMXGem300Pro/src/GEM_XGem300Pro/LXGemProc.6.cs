@@ -821,18 +821,21 @@ namespace GEM_XGem300Pro
                     }
                 }
 
-                // Make Message
-                EnPj.MakePj_PJReqCreateEx(sPJobID,
-                        nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount,
-                        psMtrlID, psSlotInfo,
-                        nRcpMethod, sRcpID,
-                        nRcpParCount,
-                        psRcpParName,
-                        pxRcpParVal,
-                        ref xMsg);
+                if (lRet == (int)EProcError.EpError_OK)
+                {
+                    // Make Message
+                    EnPj.MakePj_PJReqCreateEx(sPJobID,
+                            nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount,
+                            psMtrlID, psSlotInfo,
+                            nRcpMethod, sRcpID,
+                            nRcpParCount,
+                            psRcpParName,
+                            pxRcpParVal,
+                            ref xMsg);
 
-                // Send Message
-                lRet = m_pGemConnectMgr.SendMsg(xMsg, true);
+                    // Send Message
+                    lRet = m_pGemConnectMgr.SendMsg(xMsg, true);
+                }
             }
 
 
@@ -951,17 +954,20 @@ namespace GEM_XGem300Pro
                     }
                 }
 
-                // Make Message
-                EnPj.MakePj_PJSetJobInfoEx(sPJobID,
-                        nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount,
-                        psMtrlID, psSlotInfo,
-                        nRcpMethod, sRcpID,
-                        nRcpParCount, psRcpParName,
-                        pxRcpParVal,
-                        ref xMsg);
+                if (lRet == (int)EProcError.EpError_OK)
+                {
+                    // Make Message
+                    EnPj.MakePj_PJSetJobInfoEx(sPJobID,
+                            nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount,
+                            psMtrlID, psSlotInfo,
+                            nRcpMethod, sRcpID,
+                            nRcpParCount, psRcpParName,
+                            pxRcpParVal,
+                            ref xMsg);
 
-                // Send Message
-                lRet = m_pGemConnectMgr.SendMsg(xMsg, true);
+                    // Send Message
+                    lRet = m_pGemConnectMgr.SendMsg(xMsg, true);
+                }
             }
 
 
