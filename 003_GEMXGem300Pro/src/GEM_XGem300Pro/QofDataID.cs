@@ -11,6 +11,7 @@ namespace GEM_XGem300Pro
     {
         static List<LDataID> m_plstDataID;
         static long m_nDataID;
+        static readonly object m_oDataIDLock = new object();
 
         static QofDataID()
         {
@@ -74,17 +75,20 @@ namespace GEM_XGem300Pro
         /// <summary>
         /// Numbers run 1..65535 and then wrap back to 1; 0 is never returned. For example, after
         /// 65535 is handed out the counter is 65536, so the next call resets it and returns 1. This
-        /// path takes no lock, so concurrent callers can receive the same number.
+        /// path takes its own lock, so concurrent callers receive distinct numbers.
         /// </summary>
         public static long GetDataID()
         {
-            if (m_nDataID > 65535)
+            lock (m_oDataIDLock)
             {
-                m_nDataID = 1;
-            }
+                if (m_nDataID > 65535)
+                {
+                    m_nDataID = 1;
+                }
 
-            long id = m_nDataID++;
-            return id;
+                long id = m_nDataID++;
+                return id;
+            }
         }
 
         /// <summary>
