@@ -412,9 +412,9 @@ BEFORE_RET:
                 }
                 // The result code is checked only after the error arrays pass, so a malformed
                 // error list is reported first; both cases return -10020.
-                if (nResult < 0)
+                if (nResult < -1)
                 {
-                    // A negative nResult returns -10020 and nothing is sent to the engine.
+                    // An nResult below -1 returns -10020 and nothing is sent to the engine.
                     lRet = -10020;
                 }
                 else
