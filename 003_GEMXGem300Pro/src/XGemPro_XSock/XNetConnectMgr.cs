@@ -164,6 +164,7 @@ namespace XGemPro_XSock
                 SetXLog(string.Format("XNetConnectMgr::Close() Waiting client monitor to be stopped"));
                 m_closeFlag.Value = true;
                 m_clientMonitorThread.Join();
+                m_closeFlag.Value = false;
             }
 
             if (m_connect != null)
