@@ -109,7 +109,18 @@ namespace XGemPro_XSock
             }
 
             // Re-arms accept so the listener keeps taking further connections.
-            socket.BeginAccept(new AsyncCallback(AcceptClientConnect), socket);
+            try
+            {
+                socket.BeginAccept(new AsyncCallback(AcceptClientConnect), socket);
+            }
+            catch (SocketException se)
+            {
+                GEM_XGem300Pro.XLogLib.WriteProcLog(string.Format("XNetSocket::AcceptClientConnect() Server socket exception:{0}, {1}", se.ErrorCode, se.Message));
+            }
+            catch (ObjectDisposedException ode)
+            {
+                GEM_XGem300Pro.XLogLib.WriteProcLog(string.Format("XNetSocket::AcceptClientConnect() Object exception:{0}", ode.Message));
+            }
         }
 
         /// <summary>
