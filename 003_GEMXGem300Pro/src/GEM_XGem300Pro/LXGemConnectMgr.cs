@@ -913,8 +913,11 @@ namespace GEM_XGem300Pro
             while (!m_stopRequestEventRunEx)
             {
                 // The one second wait lets the loop recheck the stop flag even when no trigger
-                // comes.
-                m_waitEventRunEx.WaitOne(1000);
+                // comes; queued triggers are taken without waiting.
+                if (m_EventRunExQ.Count == 0)
+                {
+                    m_waitEventRunEx.WaitOne(1000);
+                }
 
                 bExecute = false;
 

@@ -492,10 +492,13 @@ namespace XGemPro_XSock
             byte[] msg = null;
 
             // The thread polls every 100 ms even with no signal, so it sees the stop flag within
-            // that time, and it handles at most one message per wake.
+            // that time, and it takes queued messages without waiting.
             while (!m_stopRequested.Value)
             {
-                m_waitMsgEvent.WaitOne(100);
+                if (m_msgQ.Count == 0)
+                {
+                    m_waitMsgEvent.WaitOne(100);
+                }
                 msg = null;
 
                 lock (m_msgQ)
