@@ -728,7 +728,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lReturn = pEncodeManager.MakeCms_CMSSetCarrierLocationInfo(sLocID, sCarrierID, ref pMessage);
-                lReturn = m_pGemConnectMgr.SendMsg(pMessage, true);
+                if (lReturn == 0)
+                    lReturn = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (lReturn != 0)
@@ -761,7 +762,8 @@ namespace GEM_XGem300Pro
             else
             {
                 lReturn = pEncodeManager.MakeCms_CMSSetPresenceSensor(sLocID, nState, ref pMessage);
-                lReturn = m_pGemConnectMgr.SendMsg(pMessage, true);
+                if (lReturn == 0)
+                    lReturn = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (lReturn != 0)

@@ -8,8 +8,8 @@ namespace GEM_XGem300Pro
         /// <summary>
         /// Replies to a host access mode change request. nMsgId echoes the request being answered.
         /// nErrCount is logged as the location count, and psLocID, pnErrCode and psErrText are
-        /// passed through to the encoder unchanged. The connection is not checked for a reply; only
-        /// the send result is returned.
+        /// passed through to the encoder unchanged. The connection is not checked for a reply; the
+        /// encoder or send result is returned.
         /// </summary>
         public long CMSRspChangeAccess(long nMsgId, long nMode, long nResult, long nErrCount, string[] psLocID, long[] pnErrCode, string[] psErrText)
         {
@@ -28,9 +28,8 @@ namespace GEM_XGem300Pro
             else
             {
                 nChkErr = pEnCms.MakeCms_CMSRspChangeAccess(nMsgId, nMode, nResult, nErrCount, psLocID, pnErrCode, psErrText, ref pMessage);
-                // The return code comes from SendMsg, since its assignment replaces the one from
-                // the encoder.
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
             if (nChkErr != 0)
             {
@@ -66,7 +65,8 @@ namespace GEM_XGem300Pro
             else
             {
                 nChkErr = pEnCms.MakeCms_CMSRspChangeServiceStatus(nMsgId, sLocID, nState, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -108,7 +108,8 @@ namespace GEM_XGem300Pro
                 // the event were reset afterwards, the reply could be lost and the wait below
                 // would run until it failed.
                 m_pGemConnectMgr.ResetRecvEvent(_eRecvMessageName.CMSGetAllCarrierInfo);	// reset receive event
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
                 if (nChkErr == 0)
                 {
                     // The start tick is stored on the connection manager just before waiting.
@@ -446,8 +447,7 @@ namespace GEM_XGem300Pro
         }
 
         /// <summary>
-        /// Tells the host to drop the record for one carrier id. The encoder's return value is not
-        /// kept, so only the send result is reported.
+        /// Tells the host to drop the record for one carrier id.
         /// </summary>
         public long CMSDelCarrierInfo(string sCarrierID)
         {
@@ -463,8 +463,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSDelCarrierInfo(sCarrierID, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSDelCarrierInfo(sCarrierID, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
             if (nChkErr != 0)
             {
@@ -494,8 +495,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSDelAllCarrierInfo(ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSDelAllCarrierInfo(ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -545,8 +547,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSSetCarrierInfo(sCarrierID, sLocID, nIdStatus, nSlotMapStatus, nAccessingStatus, sSlotMap, nContentsMapCount, psLotID, psSubstrateID, sUsage, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSSetCarrierInfo(sCarrierID, sLocID, nIdStatus, nSlotMapStatus, nAccessingStatus, sSlotMap, nContentsMapCount, psLotID, psSubstrateID, sUsage, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -581,8 +584,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSRspCarrierTagReadData(nMsgId, sLocID, sCarrierID, sData, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSRspCarrierTagReadData(nMsgId, sLocID, sCarrierID, sData, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
             if (nChkErr != 0)
             {
@@ -614,8 +618,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSRspCarrierTagWriteData(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSRspCarrierTagWriteData(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -647,8 +652,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSRspCarrierRelease(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSRspCarrierRelease(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -681,8 +687,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSSetBufferCapacityChanged(sPartID, sPartType, nAPPCapacity, nPCapacity, nUnPCapacity, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSSetBufferCapacityChanged(sPartID, sPartType, nAPPCapacity, nPCapacity, nUnPCapacity, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)
@@ -717,8 +724,9 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                pEnCms.MakeCms_CMSRspCarrierIn(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
-                nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
+                nChkErr = pEnCms.MakeCms_CMSRspCarrierIn(nMsgId, sLocID, sCarrierID, nResult, nErrCount, pnErrCode, psErrText, ref pMessage);
+                if (nChkErr == 0)
+                    nChkErr = m_pGemConnectMgr.SendMsg(pMessage, true);
             }
 
             if (nChkErr != 0)

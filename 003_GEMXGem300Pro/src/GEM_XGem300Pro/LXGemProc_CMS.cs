@@ -10,9 +10,9 @@ namespace GEM_XGem300Pro
     {
         /// <summary>
         /// Asks for a carrier to be re-created at the given location. Returns 0 on success, -10008
-        /// when XGem is not in the Execute state, or otherwise the SendMsg result. Every method in
-        /// this file follows the same order: check the state, build the message, send it, then log
-        /// once.
+        /// when XGem is not in the Execute state, or otherwise the encoder or SendMsg result. Every
+        /// method in this file follows the same order: check the state, build the message, send
+        /// it, then log once.
         /// </summary>
         public long CMSReqCarrierReCreate(string sLocID, string sCarrierID)
         {
@@ -36,11 +36,12 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSReqCarrierReCreate(sLocID, sCarrierID, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSReqCarrierReCreate(sLocID, sCarrierID, ref cSxFy);
 
                 // The message is sent only once it is fully built by the LEnCms helper. A nonzero
                 // result skips the success log and is returned unchanged.
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             // One summary log per call. Every nonzero result, including the early -10008, goes to
@@ -75,9 +76,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetMaterialArrived(sMaterialID, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetMaterialArrived(sMaterialID, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -115,9 +117,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetCarrierIDStatus(sCarrierID, nState, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetCarrierIDStatus(sCarrierID, nState, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -155,9 +158,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetSlotMapStatus(sCarrierID, nState, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetSlotMapStatus(sCarrierID, nState, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -218,7 +222,7 @@ namespace GEM_XGem300Pro
             else
             {
                 // sCarrierID is not checked. It is passed through as given.
-                cEnCRLib.MakeCms_CMSSetLPInfo(sLocID
+                lRes = cEnCRLib.MakeCms_CMSSetLPInfo(sLocID
                                             ,nTransferState
                                             ,nAccessMode
                                             ,nReservationState
@@ -227,7 +231,8 @@ namespace GEM_XGem300Pro
                                             ,ref cSxFy
                                             );
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -279,9 +284,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetSubstrateCount(sCarrierID, nSubstCount, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetSubstrateCount(sCarrierID, nSubstCount, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -314,9 +320,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetUsage(sCarrierID, sUsage, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetUsage(sCarrierID, sUsage, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -349,9 +356,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetCarrierOutStart(sLocID, sCarrierID, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetCarrierOutStart(sLocID, sCarrierID, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -391,9 +399,10 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSSetTransferReady(sLocID, nState, ref cSxFy);
+                lRes = cEnCRLib.MakeCms_CMSSetTransferReady(sLocID, nState, ref cSxFy);
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             if (lRes != 0)
@@ -433,7 +442,7 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                cEnCRLib.MakeCms_CMSRspCancelCarrierOut(lMsgId
+                lRes = cEnCRLib.MakeCms_CMSRspCancelCarrierOut(lMsgId
                                                         ,sCarrierID
                                                         ,lResult
                                                         ,nErrCount
@@ -442,7 +451,8 @@ namespace GEM_XGem300Pro
                                                         ,ref cSxFy
                                                         );
 
-                lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
+                if (lRes == 0)
+                    lRes = m_pGemConnectMgr.SendMsg(cSxFy, true);
             }
 
             // Only the carrier ID and the result are logged. The error codes and texts are not
