@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Net;
@@ -28,7 +29,7 @@ public class EngineTests : IDisposable
         string sCfg = Path.Combine(m_dir, "XGem.cfg");
         string sText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XGem.cfg"));
         Directory.CreateDirectory(m_dir);
-        File.WriteAllText(sCfg, (fTcpIp ? sText : sText.Replace("TcpIp=true", "TcpIp=false")).Replace("Active=true", fActive ? "Active=true" : "Active=false"));
+        File.WriteAllText(sCfg, (fTcpIp ? sText : sText.Replace("TcpIp=true", "TcpIp=false")).Replace("Active=true", fActive ? "Active=true" : "Active=false").Replace("VarPath=.", "VarPath=vars"));
         TcpListener free = new TcpListener(IPAddress.Loopback, 0);
         free.Start();
         int nFree = ((IPEndPoint)free.LocalEndpoint).Port;
@@ -83,12 +84,17 @@ public class EngineTests : IDisposable
 
         // A file-memory I4 variable that the engine reports: its value goes to <VarPath>/001500.
         m_engine.Execute("GEMGetAttributeV <L <L <I4 1500> <A V1500> <U1 0> <U1 3> <U1 28> <I4 4> <I4 0>>>");
-        long nObjectID = 0;
+        long nObjectID = 0, nRet = -10026;
         Assert.Equal(0, m_xgem.MakeObject(ref nObjectID));
         Assert.Equal(0, m_xgem.SetInt4Item(nObjectID, 12345));
-        long nRet = -1;
-        Until(() => nRet == 0 || (nRet = m_xgem.GEMSetVariableEx(nObjectID, 1500)) == 0);
-        Assert.Equal(new byte[] { 0x71, 4, 0, 0, 0x30, 0x39 }, File.ReadAllBytes(Path.Combine(m_dir, "001500")));
+        Until(() => nRet != -10026 || (nRet = m_xgem.GEMSetVariableEx(nObjectID, 1500)) != -10026);
+        // <VarPath> does not exist yet, so the write fails and says so.
+        Assert.NotEqual(0, nRet);
+        Directory.CreateDirectory(Path.Combine(m_dir, "vars"));
+        Assert.Equal(0, m_xgem.MakeObject(ref nObjectID));
+        Assert.Equal(0, m_xgem.SetInt4Item(nObjectID, 12345));
+        Assert.Equal(0, m_xgem.GEMSetVariableEx(nObjectID, 1500));
+        Assert.Equal(new byte[] { 0x71, 4, 0, 0, 0x30, 0x39 }, File.ReadAllBytes(Path.Combine(m_dir, "vars", "001500")));
     }
 
     [Fact]
@@ -167,8 +173,14 @@ public class EngineTests : IDisposable
         m_xgem.OnGEMReqRemoteCommand += (nMsgId, sRcmd, nCount, psNames, psValues) => sCommand = sRcmd + "/" + psNames[0] + "=" + psValues[0];
         m_xgem.OnGEMReqOnline += (nMsgId, nFrom, nTo) => nOnlineMsgId = nMsgId;
 
-        Assert.True(m_engine.Execute("CMSReqCarrierIn id=17 <L <A \"LP1\"> <A CAR01>>"));
+        Assert.True(m_engine.Execute("CMSReqCarrierIn id=7 <L <A \"LP1\"> <A CAR01>>"));
+        Until(() => sCarrierIn == "7/LP1/CAR01");
+        // A burst of requests is handled as it comes, not one per poll of the receive loops.
+        Stopwatch sw = Stopwatch.StartNew();
+        for (int i = 8; i <= 17; i++)
+            Assert.True(m_engine.Execute("CMSReqCarrierIn id=" + i + " <L <A \"LP1\"> <A CAR01>>"));
         Until(() => sCarrierIn == "17/LP1/CAR01");
+        Assert.True(sw.ElapsedMilliseconds < 500, sw.ElapsedMilliseconds + " ms");
         Assert.True(m_engine.Execute("GEMReqRemoteCommand <L <A START> <L <A PPID>> <L <A RCP1>>>"));
         Until(() => sCommand == "START/PPID=RCP1");
 
@@ -177,6 +189,8 @@ public class EngineTests : IDisposable
         Until(() => nOnlineMsgId == 5);
         Assert.Equal(0, m_xgem.GEMRspOnline(5, 0));
         Until(() => m_controlState == 5);
+        // -1 is the documented result of a failed carrier out.
+        Assert.Equal(0, m_xgem.CMSRspCarrierOut(18, "LP1", "CAR01", -1, 0, null, null));
     }
 
     [Fact]
