@@ -6,7 +6,7 @@ using System.Runtime.ConstrainedExecution;
 using System.Runtime.Serialization;
 using System.Runtime.CompilerServices;
 
-namespace b
+namespace CrtImplementationDetails
 {
     /// <summary>
     /// Keeps the registered handlers as a stack, so enumeration at unload runs them
@@ -97,7 +97,7 @@ namespace b
     }
 }
 
-namespace b
+namespace CrtImplementationDetails
 {
     /// <summary>
     /// Serializable so it can cross an application-domain boundary. The protected constructor is
