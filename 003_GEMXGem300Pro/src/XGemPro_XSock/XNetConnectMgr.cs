@@ -28,7 +28,7 @@ namespace XGemPro_XSock
         XSockLog m_log;
         int m_nReceiveBufferSize = 100000;
 
-        bool m_bClosging = false;
+        bool m_bClosing = false;
 
         public XNetConnectMgr(XSockEventHandler eHandler, XSockLog xlog)
         {
@@ -139,7 +139,7 @@ namespace XGemPro_XSock
             
             // Raised before the connections are closed so the monitor does not start a reconnect
             // while they are being torn down.
-            m_bClosging = true;
+            m_bClosing = true;
             
             // A listening socket is closed first, so no link is accepted while the others are
             // being closed. In active mode m_connect holds the link's own socket, closed below.
@@ -172,7 +172,7 @@ namespace XGemPro_XSock
                 m_connect.Close();
                 m_connect = null;
             }
-            m_bClosging = false;
+            m_bClosing = false;
         }
 
         /// <summary>
@@ -280,7 +280,7 @@ namespace XGemPro_XSock
                     TimeSpan ts = DateTime.Now - reconnectTime;
                     // Reconnection is skipped while Close is running so the monitor does not open
                     // a new socket that Close has just torn down.
-                    if (ts.TotalSeconds > XSock.ReconnectInterval && !m_bClosging)
+                    if (ts.TotalSeconds > XSock.ReconnectInterval && !m_bClosing)
                     {
                         if (m_connect != null)
                         {
