@@ -162,7 +162,7 @@ namespace GEM_XGem300Pro
 			sMsgName = rcv_msg.GetMsgName4Header();
 			// Any other header name gives -10005 and raises no event.
 			if (sMsgName == "EPTStateChanged") RetSts = Recv_EPTStateChanged(rcv_msg);
-			else RetSts = -10005;
+			else RetSts = Global.EHI_INVALID_COMMAND;
 
 			return RetSts;
 		}

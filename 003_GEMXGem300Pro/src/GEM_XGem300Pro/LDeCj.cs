@@ -50,7 +50,7 @@ namespace GEM_XGem300Pro
                 case "CJReqVerify": rc = this.RecvCj_CJReqVerify(rcv_msg); break;
                 case "CJReqCommand": rc = this.RecvCj_CJReqCommand(rcv_msg); break;
                 default:
-                    rc = -10005;
+                    rc = Global.EHI_INVALID_COMMAND;
                     break;
             }
 

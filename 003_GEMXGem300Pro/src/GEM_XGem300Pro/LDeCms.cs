@@ -74,7 +74,7 @@ namespace GEM_XGem300Pro
                 case "CMSReqCarrierTagReadData": rc = this.RecvCms_CMSReqCarrierTagReadData(rcv_msg); break;
                 case "CMSReqCarrierTagWriteData": rc = this.RecvCms_CMSReqCarrierTagWriteData(rcv_msg); break;
                 default:
-                    rc = -10005;
+                    rc = Global.EHI_INVALID_COMMAND;
                     break;
             }
 

@@ -59,7 +59,7 @@ namespace GEM_XGem300Pro
                 case "PJReqSetStartMethod": rc = this.RecvPj_PJReqSetStartMethod(rcv_msg); break;
                 case "PJReqSetMtrlOrder": rc = this.RecvPj_PJReqSetMtrlOrder(rcv_msg); break;
                 default:
-                    rc = -10005;
+                    rc = Global.EHI_INVALID_COMMAND;
                     break;
             }
 

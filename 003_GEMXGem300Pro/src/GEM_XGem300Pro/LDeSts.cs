@@ -107,7 +107,7 @@ namespace GEM_XGem300Pro
             {
                 // -10005 is the only code this class produces itself; callers can tell an
                 // unhandled name from a parse result by it.
-                rc = -10005;
+                rc = Global.EHI_INVALID_COMMAND;
             }
 
             return rc;

@@ -102,7 +102,7 @@ namespace GEM_XGem300Pro
                 case "GEMReqEnhancedPPDelete": rc = this.RecvGem_GEMReqEnhancedPPDelete(rcv_msg); break;
                 default:
                     // -10005 tells the caller to offer the message to the next decoder.
-                    rc = -10005;
+                    rc = Global.EHI_INVALID_COMMAND;
                     break;
             }
 

@@ -645,7 +645,7 @@ namespace GEM_XGem300Pro
                 }
                 else
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
 
             }

@@ -64,7 +64,7 @@ namespace GEM_XGem300Pro
             try
             {
                 // Starts as not found, so an empty list returns -10018.
-                nRtn = (short)(-10018);
+                nRtn = (short)Global.EHI_INVALID_MSGID;
 
                 foreach (_tMessage i in m_aLstMsg)
                 {
@@ -110,7 +110,7 @@ namespace GEM_XGem300Pro
                 }
                 else
                 {
-                    nRtn = (short)(-10018);
+                    nRtn = (short)Global.EHI_INVALID_MSGID;
                 }
 
                 return nRtn;
@@ -131,7 +131,7 @@ namespace GEM_XGem300Pro
             Monitor.Enter(this);
             try
             {
-                nRtn = (short)(-10018);
+                nRtn = (short)Global.EHI_INVALID_MSGID;
 
                 foreach (_tMessage i in m_aLstMsg)
                 {
@@ -205,7 +205,7 @@ namespace GEM_XGem300Pro
             Monitor.Enter(this);
             try
             {
-                nRtn = (short)(-10018);
+                nRtn = (short)Global.EHI_INVALID_MSGID;
 
                 // The break right after Remove is required. Going on with foreach after changing
                 // the list would make the enumerator throw.
@@ -239,7 +239,7 @@ namespace GEM_XGem300Pro
             Monitor.Enter(this);
             try
             {
-                nRtn = (short)(-10018);
+                nRtn = (short)Global.EHI_INVALID_MSGID;
 
                 if ((nIndex >= 0) && (nIndex < m_aLstMsg.Count))
                 {
@@ -248,7 +248,7 @@ namespace GEM_XGem300Pro
                 }
                 else
                 {
-                    nRtn = (short)(-10018);
+                    nRtn = (short)Global.EHI_INVALID_MSGID;
                 }
 
                 return nRtn;
@@ -267,7 +267,7 @@ namespace GEM_XGem300Pro
             Monitor.Enter(this);
             try
             {
-                nRtn = (short)(-10018);
+                nRtn = (short)Global.EHI_INVALID_MSGID;
 
                 // Only the first entry with this name is removed. Any others with the same name
                 // remain.

@@ -23,7 +23,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspChangeAccess");
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -54,13 +54,13 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspChangeServiceStatus");
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else if (nState < 0 || nState > 3)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSRspChangeServiceStatus");
-                nChkErr = -10007;
+                nChkErr = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -96,7 +96,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSGetAllCarrierInfo");
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -152,7 +152,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierID");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -183,7 +183,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierLocID");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -214,7 +214,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierIDStatus");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -244,7 +244,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierSlotMapStatus");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -274,7 +274,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierAccessingStatus");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -304,7 +304,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierSlotMap");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -334,7 +334,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierUsage");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -365,7 +365,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierContentsMapCount");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -397,7 +397,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierContentsMap");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -428,7 +428,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetCarrierClose");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -459,7 +459,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSDelCarrierInfo");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -491,7 +491,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSDelAllCarrierInfo");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -527,23 +527,23 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierInfo");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else if (nIdStatus < 0 || nIdStatus > 3)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "CarrierIdStatus({0}) is invalid.(Func:{1}).", nIdStatus, "CMSSetCarrierInfo");
-                nChkErr = -10007;
+                nChkErr = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if (nSlotMapStatus < 0 || nSlotMapStatus > 3)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "SlotMapStatus({0}) is invalid.(Func:{1}).", nSlotMapStatus, "CMSSetCarrierInfo");
-                nChkErr = -10007;
+                nChkErr = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if (nAccessingStatus < 0 || nAccessingStatus > 3)
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "CarrierAccessingStatus({0}) is invalid.(Func:{1}).", nAccessingStatus, "CMSSetCarrierInfo");
-                nChkErr = -10007;
+                nChkErr = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -579,7 +579,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCarrierTagReadData");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else
@@ -613,7 +613,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCarrierTagWriteData");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else
@@ -647,7 +647,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCarrierRelease");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else
@@ -682,7 +682,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetBufferCapacityChanged");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else
@@ -719,7 +719,7 @@ namespace GEM_XGem300Pro
             {
                 WriteErrorLog((int)nChkErr, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCarrierIn");
 
-                nChkErr = -10008;
+                nChkErr = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
 
             }
             else

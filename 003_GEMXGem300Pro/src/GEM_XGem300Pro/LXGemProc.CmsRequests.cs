@@ -20,13 +20,13 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierOnOff");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             // State(Arg) Is Valid ?
             else if (nState < 0 || nState > 1)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSSetCarrierOnOff");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -61,19 +61,19 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetPIOSignalState");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             // eSignalState(Arg) Is Valid ?
             else if (nSignal < 1 || nSignal > 12)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "SignalState({0}) is invalid.(Func:{1}).", nSignal, "CMSSetPIOSignalState");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             // eState(Arg) Is Valid ?
             else if (nState < 0 || nState > 1)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSSetPIOSignalState");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -106,7 +106,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetReadyToLoad");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -137,7 +137,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetReadyToUnload");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -168,13 +168,13 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetDockState");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             // State(Arg) Is Valid ?
             else if (nState < 0 || nState > 1)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSSetDockState");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -205,7 +205,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierMovement");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -236,13 +236,13 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierAccessing");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             // Action(Arg) Is Valid ?
             else if (nState < 0 || nState > 3)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Action({0}) is invalid.(Func:{1}).", nState, "CMSSetCarrierAccessing");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -272,7 +272,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierID");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -303,7 +303,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetSlotMap");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -333,7 +333,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqBind");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -362,7 +362,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqCancelBind");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -391,7 +391,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqCancelCarrier");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -422,7 +422,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCancelCarrier");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -454,7 +454,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCancelCarrierAtPort");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -483,7 +483,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqCarrierIn");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -514,7 +514,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqProceedCarrier");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -544,13 +544,13 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqChangeServiceStatus");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             // State(Arg) Is Valid ?
             else if (nState < 0 || nState > 3)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSReqChangeServiceStatus");
-                lRet = -10007;
+                lRet = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -579,7 +579,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqCarrierOut");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -609,7 +609,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCarrierOut");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -639,7 +639,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqChangeAccess");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {

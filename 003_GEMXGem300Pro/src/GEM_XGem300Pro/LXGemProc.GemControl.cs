@@ -21,7 +21,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMSetEventEnable");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -65,7 +65,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMSetAlarmEnable");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -105,7 +105,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetEventEnable");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -149,7 +149,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetAlarmEnable");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -192,7 +192,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetAlarmInfo");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -235,7 +235,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetSVInfo");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -279,7 +279,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetECVInfo");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -321,7 +321,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMRspOffline");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -350,7 +350,7 @@ namespace GEM_XGem300Pro
 		    if(this.GetXGemState() != _eXGemState.XGemState_Execute)
 		    {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMRspOnline");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -379,7 +379,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMReqHostOffline");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -412,7 +412,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMReqStartPolling");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -449,7 +449,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMReqStopPolling");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -487,7 +487,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GEMReqPPFmtSend2");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -516,7 +516,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GEMRspPPFmt2");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -551,7 +551,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GetCurrentItemInfo");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -559,7 +559,7 @@ namespace GEM_XGem300Pro
                 if (pList == null)
                 {
                     this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] ObjectID {0} can't founded.(Func:{1}).", nObjectID, "GetCurrentItemInfo");
-                    lReturn = -10008;
+                    lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 }
                 else
                 {
@@ -568,7 +568,7 @@ namespace GEM_XGem300Pro
                     if (nSize <= 0)
                     {
                         this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] ItemArray of ObjectID {0} can't founded.(Func:{1}).", nObjectID, "GetCurrentItemInfo");
-                        lReturn = -10015;
+                        lReturn = Global.EHI_ITEMS_NOT_FOUNDED;
                     }
                     else
                     {
@@ -723,7 +723,7 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierLocationInfo");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -752,12 +752,12 @@ namespace GEM_XGem300Pro
             if (this.GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetPresenceSensor");
-                lReturn = -10008;
+                lReturn = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nState < 0 || nState > 1)
             {
                 this.WriteErrorLog((int)lReturn, "LXGemProc", "State({0}) is invalid.(Func:{1}).", nState, "CMSSetPresenceSensor");
-                lReturn = -10007;
+                lReturn = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {

@@ -28,7 +28,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetI1");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -41,7 +41,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI1");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -53,7 +53,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI1");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -70,7 +70,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetI1");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -115,7 +115,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetI2");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -128,7 +128,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI2");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -140,7 +140,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI2");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -155,7 +155,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetI2");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -196,7 +196,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetI4");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -209,7 +209,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI4");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -222,7 +222,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI4");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -237,7 +237,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetI4");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -278,7 +278,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetI8");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -291,7 +291,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI8");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -304,7 +304,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI8");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -319,7 +319,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetI8");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -361,7 +361,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetF4");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -374,7 +374,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF4");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -387,7 +387,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF4");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -402,7 +402,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetF4");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -443,7 +443,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetF8");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -456,7 +456,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF8");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -471,7 +471,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF8");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -486,7 +486,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetF8");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -527,7 +527,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GetAscii");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -540,7 +540,7 @@ namespace GEM_XGem300Pro
                               "[Error] ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetAscii");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -554,7 +554,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetAscii");
-                lRet = -10015;
+                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
                 goto __errorreturn__;
             }
 
@@ -569,7 +569,7 @@ namespace GEM_XGem300Pro
                               "[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).",
                               nObjectID,
                               "GetAscii");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
             else
@@ -618,7 +618,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMReqPPSendEx");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -664,7 +664,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMRspPPEx");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -711,7 +711,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMRspPPEx");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -758,7 +758,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMRspPPEx");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -841,7 +841,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMSetVariableEx");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 
@@ -851,7 +851,7 @@ namespace GEM_XGem300Pro
             if (lRet != 0)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] VID is not variable for file memory in variables.(Func:{0}).", "GEMSetVariableEx");
-                lRet = -10026;
+                lRet = Global.EHI_NOT_FILE_MEMORY;
                 goto __errorreturn__;
             }
             
@@ -862,7 +862,7 @@ namespace GEM_XGem300Pro
             if (lRet != 0)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Invalid XValue.(Func:{0}).", "GEMSetVariableEx");
-                lRet = -10013;
+                lRet = Global.EHI_INVALID_XVALUE;
                 goto __errorreturn__;
             }
 
@@ -872,7 +872,7 @@ namespace GEM_XGem300Pro
             if (pTempTV.m_nType != XValue2SemiType((short)pRootData.GetItemType()))
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] variable type is different.(Func:{0}).", "GEMSetVariableEx");
-                lRet = -10016;
+                lRet = Global.EHI_ITEMTYPE_MISMATCH;
                 goto __errorreturn__;
             }
 
@@ -883,7 +883,7 @@ namespace GEM_XGem300Pro
             nTotalBufferSize = pRootData.GetBodyLength(ref nBufferSize);
             if (nTotalBufferSize <= 0)
             {
-                lRet = -10031;
+                lRet = Global.EHI_INVALID_SECS2_MSG;
                 goto __errorreturn__;
             }
 
@@ -1036,7 +1036,7 @@ namespace GEM_XGem300Pro
             catch (System.UnauthorizedAccessException exc)
             {
                 string s = exc.Message;
-                nRet = -10030;
+                nRet = Global.EHI_CREATE_MUTEX;
                 WriteErrorLog(nRet,
                               "LXGemProc",
                               "failed to open mutex(return({0}):{1})",
@@ -1053,7 +1053,7 @@ namespace GEM_XGem300Pro
                 m_hMutexApp = new System.Threading.Mutex(true, szMutexNm, out bCreateFlag);
                 if (!bCreateFlag)
                 {
-                    nRet = -10030;
+                    nRet = Global.EHI_CREATE_MUTEX;
                     WriteErrorLog(nRet,
                                   "LXGemProc",
                                   "failed to create mutex(return({0}):{1})",
@@ -1148,7 +1148,7 @@ namespace GEM_XGem300Pro
                               "LXGemProc",
                               "[Error] Now disconnected with XGem.(Func:{0}).",
                               "GEMReqLoopback");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
                 goto __errorreturn__;
             }
 

@@ -559,22 +559,22 @@ namespace GEM_XGem300Pro
                 // not say which one happened; the log text does.
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetI2", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetI2" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( pnValue == null || pnValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetI2" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( pnValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { pnValue.Length, "SetI2" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 // A new item is built for every call, so repeated calls for the same object queue
@@ -619,22 +619,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetI4", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetI4" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( plValue == null || plValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetI4" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( plValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { plValue.Length, "SetI4" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem = new LComplex();
@@ -673,22 +673,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetI8", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetI8" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( plValue == null || plValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetI8" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( plValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { plValue.Length, "SetI8" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem = new LComplex();
@@ -726,22 +726,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetF4", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetF4" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( prValue == null || prValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetF4" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( prValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { prValue.Length, "SetF4" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem = new LComplex();
@@ -778,22 +778,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetF8", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetF8" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( prValue == null || prValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetF8" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( prValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { prValue.Length, "SetF8" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem = new LComplex();
@@ -830,22 +830,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetAscii", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetAscii" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( pszValue == null || pszValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetAscii" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( pszValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { pszValue.Length,"SetAscii" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 // Unlike the array setters, no array count is set on a string item; only the
@@ -890,17 +890,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetBinary", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBinary" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBinary" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -911,7 +911,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.BINARY ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetBinary" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnData = pcItem.GetBinaryArrayValue();
@@ -949,17 +949,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetBool", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBool" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Items of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBool" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -969,7 +969,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.BOOL ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetBool" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnData = pcItem.GetBoolArrayValue();
@@ -1014,17 +1014,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetU1", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU1" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU1" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -1034,7 +1034,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.U1 ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetU1" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else 
                 {
@@ -1069,17 +1069,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetU2", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU2" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU2" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -1088,7 +1088,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.U2 ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetU2" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnData = pcItem.GetU2ArrayValue();
@@ -1122,17 +1122,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetU4", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU4" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU4" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -1141,7 +1141,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.U4 ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetU4" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnData = pcItem.GetU4ArrayValue();
@@ -1175,17 +1175,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetU8", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU8" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU8" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -1194,7 +1194,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.U8 ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetU8" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnData = pcItem.GetU8ArrayValue();

@@ -17,7 +17,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog(0, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", sFunc);
-                return -10008;
+                return Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             return 0;
         }

@@ -32,7 +32,7 @@ namespace GEM_XGem300Pro
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSReqCarrierReCreate");
                 // Set after the log call, so the disconnect entry carries code 0 and the final
                 // failure entry carries -10008.
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -72,7 +72,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetMaterialArrived");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -108,12 +108,12 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierIDStatus");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nState < 0 || nState > 3)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "CarrierIdStatus({0}) is invalid.(Func:{1}).", nState, "CMSSetCarrierIDStatus");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -149,12 +149,12 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetSlotMapStatus");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nState < 0 || nState > 3)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "SlotMapStatus({0}) is invalid.(Func:{1}).", nState, "CMSSetSlotMapStatus");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -197,27 +197,27 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetLPInfo");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nTransferState < 0 || nTransferState > 3)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "TransferState({0}) is invalid.(Func:{1}).", nTransferState, "CMSSetLPInfo");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if (nAccessMode < 0 || nAccessMode > 1)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "AccessMode({0}) is invalid.(Func:{1}).", nAccessMode, "CMSSetLPInfo");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if (nReservationState < 0 || nReservationState > 1)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "ReservationState({0}) is invalid.(Func:{1}).", nReservationState, "CMSSetLPInfo");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if (nAssociationState < 0 || nAssociationState > 1)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "AssociationState({0}) is invalid.(Func:{1}).", nAssociationState, "CMSSetLPInfo");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -275,12 +275,12 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetSubstrateCount");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nSubstCount < 0)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "SubstrateCount({0}) is invalid.(Func:{1}).", nSubstCount, "CMSSetSubstrateCount");
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -316,7 +316,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetUsage");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -352,7 +352,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetCarrierOutStart");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -390,12 +390,12 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSSetTransferReady");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (nState != 2 && nState != 3)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "State only is valid to ReadyToLoad or ReadyToUnload.(Func:{0}). Current state:{1}", "CMSSetTransferReady", nState);
-                lRes = -10007;
+                lRes = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else
             {
@@ -438,7 +438,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "CMSRspCancelCarrierOut");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {

@@ -27,7 +27,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", sFunc);
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -76,7 +76,7 @@ namespace GEM_XGem300Pro
             if (lRet != 0)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Invalid XValue.(Func:{0}).", sFunc);
-                lRet = -10013;
+                lRet = Global.EHI_INVALID_XVALUE;
             }
             return lRet;
         }
@@ -120,7 +120,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetParam");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (m_pGEMParamManager.GetParam(sPName, ref sPValue) != 0)
             {
@@ -213,7 +213,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetVariable");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -245,7 +245,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetVarName");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -279,7 +279,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMSetVariables");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if (m_pDataMan.ChkV4File(nVid))
             {
@@ -319,7 +319,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetVariables");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -353,7 +353,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMSetSpecificMessage");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if ((lRet = MakeObjectValue(nObjectID, ref pValue, "GEMSetSpecificMessage")) == 0)
             {
@@ -387,7 +387,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRet, "LXGemProc", "[Error] Now disconnected with XGem.(Func:{0}).", "GEMGetSpecificMessage");
-                lRet = -10008;
+                lRet = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if ((lRet = MakeObjectValue(nSObjectID, ref pValue, "GEMGetSpecificMessage")) == 0)
             {

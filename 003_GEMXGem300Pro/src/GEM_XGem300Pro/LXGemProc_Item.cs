@@ -21,7 +21,7 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "MakeObject", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else {
                 // The object gets the current pass stamp at once, so the timeout check counts its
@@ -50,7 +50,7 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "CloseObject", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else {
                 nErrorCode = DeleteComplexListById( nObjectID );
@@ -77,22 +77,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { sFunc, });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, sFunc });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( pValue == null || pValue.Length < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, sFunc });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( pValue.Length > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { pValue.Length, sFunc });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem.SetObjectId( nObjectID );
@@ -188,22 +188,22 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "SetList", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( ( pcConQueue = m_pComplexList.GetObjectById( nObjectID ) ) == null) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "SetList" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( nItemCount < 0) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] Item Count of ObjectID({0}) < 0.(Func:{1}).", new object[] { nObjectID, "SetList" });
 
-                nErrorCode = -10007;
+                nErrorCode = Global.EHI_ARGUMENT_VALUE_INVALID;
             }
             else if( nItemCount > 0xFFFFFF ) {
                 WriteErrorLog((int)nErrorCode, "LXGemProc", "[Error] max item size(0xffffff) is exceeded({0}).(Func:{1}).", new object[] { nItemCount, "SetList" });
 
-                nErrorCode = -10029;
+                nErrorCode = Global.EHI_EXCEED_MAX_ITEM_SIZE;
             }
             else {
                 pcItem = new LComplex();
@@ -239,17 +239,17 @@ namespace GEM_XGem300Pro
             if( GetXGemState() != _eXGemState.XGemState_Execute ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Now disconnected with XGem.(Func:{0}).", new object[] { "GetList", });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( (pcConQueue = m_pComplexList.GetObjectById( nObjectID )) == null ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetList" });
 
-                nErrorCode = -10008;
+                nErrorCode = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else if( pcConQueue.GetCount() <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetList" });
 
-                nErrorCode = -10015;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
             }
             else {
                 pcItem = new LComplex();
@@ -258,7 +258,7 @@ namespace GEM_XGem300Pro
                 if( pcItem.GetMethodType() != _MethodType.LIST ) {
                     WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Item Type of ObjectID({0}) is mismatch.(Func:{1}).", new object[] { nObjectID, "GetList" });
 
-                    nErrorCode = -10016;
+                    nErrorCode = Global.EHI_ITEMTYPE_MISMATCH;
                 }
                 else {
                     pnItemCount = pcItem.GetListCount();

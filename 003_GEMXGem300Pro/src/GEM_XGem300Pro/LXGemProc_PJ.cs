@@ -28,7 +28,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJReqCommand");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -63,7 +63,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJReqGetJob");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -99,7 +99,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJReqGetAllJobID");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -147,7 +147,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJReqCreate");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -217,7 +217,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJRspVerify");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -262,7 +262,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJSetState");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -300,7 +300,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJSettingUpCompt");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -343,7 +343,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "PJGetAllJobInfo");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -402,7 +402,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetPRJobID");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -433,7 +433,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetPRJobState");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {
@@ -464,7 +464,7 @@ namespace GEM_XGem300Pro
             if (GetXGemState() != _eXGemState.XGemState_Execute)
             {
                 WriteErrorLog((int)lRes, "LXGemProc", "Now disconnected with XGem.(Func:{0}).", "GetPRJobAutoStart");
-                lRes = -10008;
+                lRes = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM;
             }
             else
             {

@@ -21,18 +21,18 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJReqCreate");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = -10020; }
-            else if (nCountPRJob < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 if (nCountPRJob > 0)
                 {
-                    if (psPRJobID == null) { lRes = -10020; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobID.Length < nCountPRJob) { lRes = -10020; goto XGEM_CJ_EXIT; }
-                    if (Global.IsNullString(nCountPRJob, psPRJobID) == -10020) { lRes = -10020; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
+                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
+                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.CJReqCreate(sCJobID, nStartMethod, nCountPRJob, psPRJobID);
@@ -54,9 +54,9 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJReqSelect");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqSelect(sCJobID);
@@ -77,9 +77,9 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJReqHOQJob");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqHOQJob(sCJobID);
@@ -100,7 +100,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJReqGetAllJobID");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqGetAllJobID();
@@ -125,19 +125,19 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJSetJobInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (nState < 0 || nState > 6) { lRes = -10020; }
-            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = -10020; }
-            else if (nCountPRJob < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (nState < 0 || nState > 6) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 if (nCountPRJob > 0)
                 {
-                    if (psPRJobID == null) { lRes = -10020; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobID.Length < nCountPRJob) { lRes = -10020; goto XGEM_CJ_EXIT; }
-                    if (Global.IsNullString(nCountPRJob, psPRJobID) == -10020) { lRes = -10020; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
+                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
+                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.CJSetJobInfo(sCJobID, nState, nStartMethod, nCountPRJob, psPRJobID);
@@ -159,9 +159,9 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJDelJobInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJDelJobInfo(sCJobID);
@@ -181,7 +181,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJDelAllJobInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.CJDelAllJobInfo();
@@ -201,7 +201,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJGetHOQJob");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.CJGetHOQJob();
@@ -222,7 +222,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CJGetAllJobInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.CJGetAllJobInfo(ref pnObjID, ref pnCJobCount);
@@ -243,8 +243,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobID");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobID(nObjID, nIndex, ref psCJobID);
@@ -261,8 +261,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobState");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobState(nObjID, nIndex, ref pnState);
@@ -279,8 +279,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobStartMethod");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobStartMethod(nObjID, nIndex, ref pnStartMethod);
@@ -301,8 +301,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobPRJobCount");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobPRJobCount(nObjID, nIndex, ref pnCount);
@@ -323,15 +323,15 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobPRJobIDs");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
-            else if (nCount < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psPRJobIDs == null) { lRes = -10020; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobIDs.Length < nCount) { lRes = -10020; goto XGEM_CJ_EXIT; }
+                    if (psPRJobIDs == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobIDs.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
                 }
 
                 lRes = m_pXGemProc.GetCtrlJobPRJobIDs(nObjID, nIndex, nCount, ref psPRJobIDs);
@@ -353,8 +353,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetCtrlJobClose");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobClose(nObjID);
@@ -380,11 +380,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.OpenGEMObject");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sObjType == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sObjType.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sObjID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sObjID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sObjType == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sObjType.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sObjID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sObjID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.OpenGEMObject(ref pnObjID, sObjType, sObjID);
@@ -406,10 +406,10 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetAttrData");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nGEMObjID < 0) { lRes = -10020; }
-            else if (sAttrName == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sAttrName.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sAttrName == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sAttrName.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.GetAttrData(ref pnObjectID, nGEMObjID, sAttrName);
@@ -429,8 +429,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.CloseGEMObject");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nGEMObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.CloseGEMObject(nGEMObjID);
@@ -455,11 +455,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetSubstLocationInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstLocationInfo(sSubstLocID, sSubstrateID);
@@ -479,11 +479,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetBatchLocationInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sBatchLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sBatchLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sBatchLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sBatchLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetBatchLocationInfo(sBatchLocID, sSubstrateID);
@@ -504,11 +504,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetTransport");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetTransport(sSubstLocID, sSubstrateID, nTransportState);
@@ -529,18 +529,18 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetBatchTransport");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nCount < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psSubstLocID == null) { lRes = -10020; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstrateID == null) { lRes = -10020; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstLocID.Length < nCount) { lRes = -10020; goto XGEM_STS_EXIT; }
-                    if (psSubstrateID.Length < nCount) { lRes = -10020; goto XGEM_STS_EXIT; }
-                    if (Global.IsNullString(nCount, psSubstLocID) == -10020) { lRes = -10020; goto XGEM_STS_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nCount, psSubstrateID) == -10020) { lRes = -10020; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
+                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
+                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.STSSetBatchTransport(nCount, psSubstLocID, psSubstrateID, nTransportState);
@@ -562,11 +562,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetProcessing");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetProcessing(sSubstLocID, sSubstrateID, nProcessingState);
@@ -586,18 +586,18 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetBatchProcessing");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nCount < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psSubstLocID == null) { lRes = -10020; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstrateID == null) { lRes = -10020; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstLocID.Length < nCount) { lRes = -10020; goto XGEM_STS_EXIT; }
-                    if (psSubstrateID.Length < nCount) { lRes = -10020; goto XGEM_STS_EXIT; }
-                    if (Global.IsNullString(nCount, psSubstLocID) == -10020) { lRes = -10020; goto XGEM_STS_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nCount, psSubstrateID) == -10020) { lRes = -10020; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
+                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
+                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.STSSetBatchProcessing(nCount, psSubstLocID, psSubstrateID, nProcessingState);
@@ -619,7 +619,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSDelAllSubstrateInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.STSDelAllSubstrateInfo();
@@ -639,9 +639,9 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSDelSubstrateInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSDelSubstrateInfo(sSubstrateID);
@@ -665,11 +665,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetSubstrateInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstrateInfo(sSubstLocID, sSubstrateID, nTransportState, nProcessingState, nReadingState);
@@ -689,9 +689,9 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetMaterialArrived");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetMaterialArrived(sSubstrateID);
@@ -711,11 +711,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSReqCreateSubstrate");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqCreateSubstrate(sSubstLocID, sSubstrateID);
@@ -735,11 +735,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSReqCancelSubstrate");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqCancelSubstrate(sSubstLocID, sSubstrateID);
@@ -760,13 +760,13 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSReqProceedSubstrate");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sReadSubstID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sReadSubstID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sReadSubstID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sReadSubstID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqProceedSubstrate(sSubstLocID, sSubstrateID, sReadSubstID);
@@ -786,11 +786,11 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSReqDeleteSubstrate");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqDeleteSubstrate(sSubstLocID, sSubstrateID);
@@ -812,13 +812,13 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSSetSubstrateID");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = -10020; /* Input parameter is null. */ }
-            else if (sReadSubstrateID == null) { lRes = -10020; /* Input parameter is null. */ }
-            else if (nResult != 0 && nResult != 1) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sReadSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (nResult != 0 && nResult != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstrateID(sSubstLocID, sSubstrateID, sReadSubstrateID, nResult);
@@ -928,19 +928,19 @@ namespace GEM_XGem300Pro
         /// </summary>
         private Int64 CheckSTSRsp(String sSubstLocID, String sSubstrateID, Int64 nErrCount, Int64[] pnErrCode, String[] psErrText)
         {
-            if (m_pXGemProc == null) { return -10009; /* Gem does not exist. */ }
-            if (sSubstLocID == null) { return -10020; /* Input parameter is null. */ }
-            if (sSubstLocID.CompareTo("") == 0) { return -10020; /* Input parameter is null. */ }
-            if (sSubstrateID == null) { return -10020; /* Input parameter is null. */ }
-            if (sSubstrateID.CompareTo("") == 0) { return -10020; /* Input parameter is null. */ }
-            if (nErrCount < 0) { return -10020; }
+            if (m_pXGemProc == null) { return Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            if (sSubstLocID == null) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            if (sSubstLocID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            if (sSubstrateID == null) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            if (sSubstrateID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            if (nErrCount < 0) { return Global.EHI_INVALID_PARAMENTER; }
             if (nErrCount > 0)
             {
-                if (pnErrCode == null) { return -10020; } /* Input parameter is null. */
-                if (psErrText == null) { return -10020; } /* Input parameter is null. */
-                if (pnErrCode.Length < nErrCount) { return -10020; }
-                if (psErrText.Length < nErrCount) { return -10020; }
-                if (Global.IsNullString(nErrCount, psErrText) == -10020) { return -10020; } /* String parameter is empty. */
+                if (pnErrCode == null) { return Global.EHI_INVALID_PARAMENTER; } /* Input parameter is null. */
+                if (psErrText == null) { return Global.EHI_INVALID_PARAMENTER; } /* Input parameter is null. */
+                if (pnErrCode.Length < nErrCount) { return Global.EHI_INVALID_PARAMENTER; }
+                if (psErrText.Length < nErrCount) { return Global.EHI_INVALID_PARAMENTER; }
+                if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { return Global.EHI_INVALID_PARAMENTER; } /* String parameter is empty. */
             }
             return 0;
         }
@@ -955,7 +955,7 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.STSGetAllSubstrateInfo");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
             else
             {
                 lRes = m_pXGemProc.STSGetAllSubstrateInfo(ref pnObjID, ref pnCount);
@@ -976,8 +976,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetSubstrateID");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateID(nObjID, nIndex, ref psSubstrateID);
@@ -994,8 +994,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetSubstrateLocID");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateLocID(nObjID, nIndex, ref psSubstLocID);
@@ -1015,8 +1015,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetSubstrateState");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateState(nObjID, nIndex, ref pnTransportState, ref pnProcessingState, ref pnReadingState);
@@ -1036,8 +1036,8 @@ namespace GEM_XGem300Pro
 
             AccessData("XGem.GetSubstrateClose");
 
-            if (m_pXGemProc == null) { lRes = -10009; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = -10020; }
+            if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateClose(nObjID);

@@ -42,23 +42,23 @@ namespace GEM_XGem300Pro
             // the arguments are also bad.
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -107,37 +107,37 @@ namespace GEM_XGem300Pro
             this.AccessData("XGem.CMSReqProceedCarrier");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sSlotMap == null)
             {
                 // The slot map and usage are tested only for null; an empty string is accepted and
                 // forwarded.
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sUsage == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -147,38 +147,38 @@ namespace GEM_XGem300Pro
                 {
                     if (psLotID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         // The goto skips the engine call but lands on BEFORE_RET, so ReleaseData
                         // still runs and the paired AccessData is released.
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Arrays may be longer than nCount but not shorter; for example nCount 3 with
                     // a lot array of length 2 returns -10020, while length 5 is accepted.
                     if (psLotID.Length < nCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // The element check runs only after the length checks, so it is only reached
                     // when each array holds at least nCount entries.
-                    if (Global.IsNullString(nCount, psLotID) == -10020)
+                    if (Global.IsNullString(nCount, psLotID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nCount, psSubstrateID) == -10020)
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -222,15 +222,15 @@ BEFORE_RET:
             // Here only the port ID is checked; nState is forwarded without any range check.
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -271,23 +271,23 @@ BEFORE_RET:
             // non-null and non-empty.
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -347,27 +347,27 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCarrierOut");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -377,36 +377,36 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Both error arrays must hold at least nErrCount entries; for example
                     // nErrCount 2 with one error code returns -10020.
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Both Global checks compare their result against -10020, so any other return
                     // value from them lets the call go on.
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -415,7 +415,7 @@ BEFORE_RET:
                 if (nResult < -1)
                 {
                     // An nResult below -1 returns -10020 and nothing is sent to the engine.
-                    lRet = -10020;
+                    lRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -457,19 +457,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSReqChangeAccess");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nMode != 0 && nMode != 1)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -490,19 +490,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspChangeAccess");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if ((nMode != 0 && nMode != 1))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (psLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -512,51 +512,51 @@ BEFORE_RET:
                 {
                     if (psLocID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // psLocID, pnErrCode and psErrText must each hold at least nErrCount entries;
                     // for example nErrCount 3 needs three port IDs, three codes and three texts.
                     if (psLocID.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Each port ID entry goes through the same Global string check as the error
                     // texts.
-                    if (Global.IsNullString(nErrCount, psLocID) == -10020)
+                    if (Global.IsNullString(nErrCount, psLocID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -580,23 +580,23 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspChangeServiceStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -604,32 +604,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -669,7 +669,7 @@ BEFORE_RET:
             this.AccessData("XGem.CMSGetAllCarrierInfo");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -698,15 +698,15 @@ BEFORE_RET:
             this.AccessData("XGem.CMSDelCarrierInfo");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -746,7 +746,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierID");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -784,7 +784,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierLocID");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -825,7 +825,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierIDStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -865,7 +865,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierSlotMapStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -907,7 +907,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierAccessingStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -942,7 +942,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierContentsMapCount");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -991,11 +991,11 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierContentsMap");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1004,24 +1004,24 @@ BEFORE_RET:
                 {
                     if (psLotID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Both arrays must be created by the caller with at least nCount slots; for
                     // example nCount 25 needs arrays of length 25 or more.
                     if (psLotID.Length < nCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1066,7 +1066,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierSlotMap");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -1099,7 +1099,7 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierUsage");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -1125,11 +1125,11 @@ BEFORE_RET:
             this.AccessData("XGem.GetCarrierClose");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nMsgId < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1153,7 +1153,7 @@ BEFORE_RET:
             this.AccessData("XGem.CMSDelAllCarrierInfo");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -1214,31 +1214,31 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetCarrierInfo");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sSlotMap == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sUsage == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nContentsMapCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1247,34 +1247,34 @@ BEFORE_RET:
                 {
                     if (psLotID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Both arrays must hold at least nContentsMapCount entries; longer arrays are
                     // accepted.
                     if (psLotID.Length < nContentsMapCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nContentsMapCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nContentsMapCount, psLotID) == -10020)
+                    if (Global.IsNullString(nContentsMapCount, psLotID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nContentsMapCount, psSubstrateID) == -10020)
+                    if (Global.IsNullString(nContentsMapCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1299,23 +1299,23 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCarrierTagReadData");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sData == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1324,32 +1324,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1374,19 +1374,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCarrierTagWriteData");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1394,32 +1394,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1443,27 +1443,27 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCarrierRelease");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1471,32 +1471,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1520,15 +1520,15 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetBufferCapacityChanged");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPartID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPartType == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1582,27 +1582,27 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCarrierIn");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1612,34 +1612,34 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     // Both error arrays must hold at least nErrCount entries; shorter arrays
                     // return -10020 before any element check.
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1668,23 +1668,23 @@ BEFORE_RET:
             this.AccessData("XGem.CMSReqCarrierReCreate");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1703,15 +1703,15 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetMaterialArrived");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sMaterialID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMaterialID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1739,19 +1739,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetCarrierIDStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1783,19 +1783,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetSlotMapStatus");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1866,37 +1866,37 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetLPInfo");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (
                  (nTransferState != 0 && nTransferState != 1 && nTransferState != 2 &&
                   nTransferState != 3))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if ((nAccessMode != 0 && nAccessMode != 1))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if ((nReservationState != 0 && nReservationState != 1))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if ((nAssociationState != 0 && nAssociationState != 1))
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1928,19 +1928,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetSubstrateCount");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nSubstCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1970,19 +1970,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetUsage");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sUsage == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -2010,23 +2010,23 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetCarrierOutStart");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -2047,19 +2047,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSRspCancelCarrierOut");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCarrierID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nErrCount < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -2068,32 +2068,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == -10020)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == -10020)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        lRet = -10020;
+                        lRet = Global.EHI_INVALID_PARAMENTER;
                         goto BEFORE_RET;
                     }
                 }
@@ -2112,19 +2112,19 @@ BEFORE_RET:
             this.AccessData("XGem.CMSSetTransferReady");
             if (this.m_pXGemProc == null)
             {
-                lRet = -10009;
+                lRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sLocID == null)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nState < 0)
             {
-                lRet = -10020;
+                lRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {

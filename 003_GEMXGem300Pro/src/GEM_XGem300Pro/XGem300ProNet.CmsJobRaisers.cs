@@ -920,18 +920,18 @@ namespace GEM_XGem300Pro
             if(m_pXGemProc == null)
             {
                 //Exception! GEM spec is not loaded
-                nRet = -10009;
+                nRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
                 // The argument checks run in this order and all report the same -10020, so a
                 // caller cannot tell from the code which argument failed.
                 if (sPpid == null)
-                    nRet = -10020;
+                    nRet = Global.EHI_INVALID_PARAMENTER;
                 else if (sPpid.CompareTo(String.Empty) == 0)
-                    nRet = -10020;
+                    nRet = Global.EHI_INVALID_PARAMENTER;
                 else if (sRecipePath == null)
-                    nRet = -10020;
+                    nRet = Global.EHI_INVALID_PARAMENTER;
                 else
                 {
                     // Reached only with a non-empty PPID and a non-null path. An empty path string
@@ -960,16 +960,16 @@ namespace GEM_XGem300Pro
             if(m_pXGemProc == null)
             {
                 //Exception! GEM spec is not loaded
-                nRet = -10009;
+                nRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
                 // Unlike GEMReqPPSendEx, only null is rejected here. An empty PPID passes through
                 // to the processor, so the two methods do not validate the same way.
                 if (sPpid == null)
-                    nRet = -10020;
+                    nRet = Global.EHI_INVALID_PARAMENTER;
                 else if (sRecipePath == null)
-                    nRet = -10020;
+                    nRet = Global.EHI_INVALID_PARAMENTER;
                 else
                 {
                     // nMsgId is passed on unchecked; it should be the id that came with the

@@ -21,19 +21,19 @@ namespace GEM_XGem300Pro
             // when the arguments are also bad.
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -43,39 +43,39 @@ namespace GEM_XGem300Pro
                 {
                     if (pnAck == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psSeqNumber == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psError == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (pnAck.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psSeqNumber.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psError.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnAck) == -10020)
+                    else if (Global.IsNullLong(nCount, pnAck) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psSeqNumber) == -10020)
+                    else if (Global.IsNullString(nCount, psSeqNumber) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psError) == -10020)
+                    else if (Global.IsNullString(nCount, psError) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                 }
                 // retVal is still 0 here unless an array check above set -10020, so the processor
@@ -98,15 +98,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPP");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (baBody == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -126,19 +126,19 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqPPSend");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (baBody == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -158,15 +158,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqPP");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -185,15 +185,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetTerminalMessage");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nTid < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMsg == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -211,7 +211,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspDateTime");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -229,15 +229,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspGetDateTime");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sSystemTime == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sSystemTime, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -256,11 +256,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetVariable");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -269,31 +269,31 @@ namespace GEM_XGem300Pro
                 {
                     if (pnVid == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (pnVid.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnVid) == -10020)
+                    else if (Global.IsNullLong(nCount, pnVid) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psValue) == -10020)
+                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (RangeCheck(pnVid) < 0)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                 }
                 if (retVal >= 0)
@@ -315,11 +315,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetVarName");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -327,27 +327,27 @@ namespace GEM_XGem300Pro
                 {
                     if (psVidName == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psVidName.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psVidName) == -10020)
+                    else if (Global.IsNullString(nCount, psVidName) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psValue) == -10020)
+                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                 }
                 if (retVal >= 0)
@@ -369,11 +369,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMGetVariable");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -381,23 +381,23 @@ namespace GEM_XGem300Pro
                 {
                     if (pnVID == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (pnVID.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnVID) == -10020)
+                    else if (Global.IsNullLong(nCount, pnVID) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                 }
                 if (retVal >= 0)
@@ -419,7 +419,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMGetVariables");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -439,7 +439,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetEventEx");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -459,11 +459,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMGetVarName");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -471,23 +471,23 @@ namespace GEM_XGem300Pro
                 {
                     if (psVIDName == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psVIDName.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psVIDName) == -10020)
+                    else if (Global.IsNullString(nCount, psVIDName) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        retVal = -10020;
+                        retVal = Global.EHI_INVALID_PARAMENTER;
                     }
                 }
                 if (retVal >= 0)
@@ -509,15 +509,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetListItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nItemCount < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -536,15 +536,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetVariables");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nVid < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -564,19 +564,19 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SendSECSMessage");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nStream < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nFunction < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -594,17 +594,17 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetList");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnItemCount < 0)
             {
                 // The incoming value of the ref count is validated before the call, so a caller
                 // must set it to zero or more even though the processor fills it in.
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -623,15 +623,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPSend");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -650,7 +650,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqGetDateTime");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -669,11 +669,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetEvent");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nEventID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -691,19 +691,19 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetSpecificMessage");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMsgName == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sMsgName, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -719,25 +719,25 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMGetSpecificMessage");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nSObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnRObjectID < 0)
             {
                 // The ref object id is checked on the way in, so it must start non-negative before
                 // the processor writes the result object id into it.
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMsgName == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sMsgName, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -756,11 +756,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetAllStringItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -779,15 +779,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetAllStringItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -806,11 +806,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CloseObject");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -829,7 +829,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqAllECInfo");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -848,15 +848,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqEnhancedPPSend");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -876,15 +876,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspEnhancedPPSend");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -903,15 +903,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqEnhancedPP");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -930,15 +930,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspEnhancedPP");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -957,7 +957,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspEnhancedPPList");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -977,7 +977,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspEnhancedPPDelete");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -996,15 +996,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetBinaryItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1024,11 +1024,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetBinaryItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1050,15 +1050,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetBoolItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1077,11 +1077,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetBoolItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1101,15 +1101,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint1Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1125,11 +1125,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint1Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1145,15 +1145,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint2Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1173,11 +1173,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint2Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1193,15 +1193,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (prValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1220,11 +1220,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1240,15 +1240,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (prValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1267,11 +1267,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetUint8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1287,15 +1287,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt1Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1315,11 +1315,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt1Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1335,15 +1335,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt2Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pnValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1362,11 +1362,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt2Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1382,15 +1382,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (plValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1409,11 +1409,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1429,15 +1429,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (plValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1456,11 +1456,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetInt8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1476,15 +1476,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetFloat4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (prValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1503,11 +1503,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetFloat4Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1523,15 +1523,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetFloat8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (prValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1550,11 +1550,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetFloat8Item");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1573,15 +1573,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.SetStringItem");
             if (m_pXGemProc == null)
             {
-                retVal = -10009;
+                retVal = Global.EHI_NOT_INITIALIZED;
             }
             else if (nObjectID < 0)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else if (pszValue == null)
             {
-                retVal = -10020;
+                retVal = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {

@@ -150,7 +150,7 @@ namespace GEM_XGem300Pro
             {
                 // -10009 is returned throughout this class when the processor object is absent;
                 // -10020 is returned when an argument fails validation.
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -167,15 +167,15 @@ namespace GEM_XGem300Pro
 
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sDriectory == null || sPrefix == null || sExtension == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sDriectory.CompareTo("") == 0 || sPrefix.CompareTo("") == 0 || sExtension.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -194,11 +194,11 @@ namespace GEM_XGem300Pro
             // passed on.
             if (sCfg == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCfg.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -217,7 +217,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.Start");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -234,7 +234,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.Stop");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -250,7 +250,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.Close");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -266,7 +266,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.MakeObject");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -283,23 +283,23 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetParam");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPName == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPValue == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPName.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPValue.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -315,15 +315,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMGetParam");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPName == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPName.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -339,11 +339,11 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetEstablish");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (bState != 0 && bState != 1)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -359,7 +359,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqOffline");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -375,7 +375,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqLocal");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -391,7 +391,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqRemote");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -407,15 +407,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetAlarm");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (nID < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nState != 0 && nState != 1)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -431,45 +431,45 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspRemoteCommand");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sCmd == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sCmd.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psCpName == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnCpAck == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psCpName.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnCpAck.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullString(nCount, psCpName) == -10020)
+                else if (Global.IsNullString(nCount, psCpName) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullLong(nCount, pnCpAck) == -10020)
+                else if (Global.IsNullLong(nCount, pnCpAck) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -496,7 +496,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspChangeECV");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else
             {
@@ -512,33 +512,33 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetPPChanged");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nMode != 1 && nMode != 2 && nMode != 3)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid == null)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nSize < 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nSize > 0)
             {
                 if (baBody == null)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (baBody.Length != nSize)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -560,53 +560,53 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetPPFmtChanged");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (nMode != 1 && nMode != 2 && nMode != 3)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMdln == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sSoftRev == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -615,21 +615,21 @@ namespace GEM_XGem300Pro
                     long nLen = 0;
                     // IsParamNamesLength runs first, so the names array is sized against the
                     // per-code counts before any content checks are made.
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == -10020)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == -10020)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == -10020)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == -10020)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
                     else
                     {
@@ -652,41 +652,41 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMSetECVChanged");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (pnEcIds == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psEcVals == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnEcIds.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psEcVals.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullLong(nCount, pnEcIds) == -10020)
+                else if (Global.IsNullLong(nCount, pnEcIds) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullString(nCount, psEcVals) == -10020)
+                else if (Global.IsNullString(nCount, psEcVals) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (RangeCheck(pnEcIds) < 0)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -712,7 +712,7 @@ namespace GEM_XGem300Pro
             {
                 if (value < 0)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                     break;
                 }
             }
@@ -729,25 +729,25 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPDelete");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psPpids == null)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psPpids.Length < nCount)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullString(nCount, psPpids) == -10020)
+                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -770,25 +770,25 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPList");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (nCount < 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psPpids == null)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psPpids.Length < nCount)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
-                else if (Global.IsNullString(nCount, psPpids) == -10020)
+                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMENTER)
                 {
-                    iRet = -10020;
+                    iRet = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
@@ -809,64 +809,64 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPFmt");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMdln == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sSoftRev == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
                     long nLen = 0;
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == -10020)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == -10020)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == -10020)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == -10020)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
                     else
                     {
@@ -888,19 +888,19 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqPPLoadInquire");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nLength < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -916,68 +916,68 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqPPFmtSend");
             if (m_pXGemProc == null)
             {
-                nResult = -10009;
+                nResult = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sMdln == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sSoftRev == null)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount < 0)
             {
-                nResult = -10020;
+                nResult = Global.EHI_INVALID_PARAMENTER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = -10020;
+                    nResult = Global.EHI_INVALID_PARAMENTER;
                 }
                 else
                 {
                     long nLen = 0;
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == -10020)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == -10020)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == -10020)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == -10020)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
                     {
-                        nResult = -10020;
+                        nResult = Global.EHI_INVALID_PARAMENTER;
                     }
                     else
                     {
@@ -999,15 +999,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPLoadInquire");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1023,15 +1023,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMRspPPFmtSend");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
@@ -1047,15 +1047,15 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GEMReqPPFmt");
             if (m_pXGemProc == null)
             {
-                iRet = -10009;
+                iRet = Global.EHI_NOT_INITIALIZED;
             }
             else if (sPpid == null)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = -10020;
+                iRet = Global.EHI_INVALID_PARAMENTER;
             }
             else
             {
