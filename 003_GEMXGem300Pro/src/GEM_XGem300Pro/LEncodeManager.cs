@@ -174,7 +174,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_NOTIFY);
             send_msg.SetMsgName4Header("GEMSetAlarm");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
             
             lda_v[0] = (uint)Global.Covert_UInt(nID);
             rtn = send_msg.SetU4Item(lda_v);
@@ -199,7 +199,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspRemoteCommand");
 
-            rtn = send_msg.SetListItem((int)3);
+            rtn = send_msg.SetListItem(3);
             rtn = send_msg.SetAsciiItem(sCmd);
             ga_v[0] = (UInt16)Global.Covert_UInt16(nHCAck);
             rtn = send_msg.SetU2Item(ga_v);
@@ -233,7 +233,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspRemoteCommandEx");
 
-            rtn = send_msg.SetListItem((int)3);
+            rtn = send_msg.SetListItem(3);
             rtn = send_msg.SetAsciiItem(sCmd);
             ga_v[0] = (UInt16)Global.Covert_UInt16(nHCAck);
             rtn = send_msg.SetU2Item(ga_v);
@@ -242,7 +242,7 @@ namespace GEM_XGem300Pro
             {
                 // Each entry opens its own two-item list, so the name and the ack must both follow
                 // it.
-                rtn = send_msg.SetListItem((int)2);
+                rtn = send_msg.SetListItem(2);
                 s_v = psCpName[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
                 ga_v[0] = (UInt16)Global.Covert_UInt16(pnCpAck[i_v]);
@@ -285,7 +285,7 @@ namespace GEM_XGem300Pro
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                rtn = send_msg.SetListItem((int)2);
+                rtn = send_msg.SetListItem(2);
 
                 lda_v[0] = (uint)Global.Covert_UInt(pnEcIds[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
@@ -309,7 +309,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_DATA);
             send_msg.SetMsgName4Header("GEMSetPPChanged");
 
-            rtn = send_msg.SetListItem((int)3);
+            rtn = send_msg.SetListItem(3);
 
             ba_v[0] = (byte)Global.Covert_Byte(nMode);
             rtn = send_msg.SetU1Item(ba_v);
@@ -339,7 +339,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_DATA);
             send_msg.SetMsgName4Header("GEMSetPPFmtChanged");
 
-            rtn = send_msg.SetListItem((int)5);
+            rtn = send_msg.SetListItem(5);
 
             ba_v[0] = (byte)Global.Covert_Byte(nMode);
             rtn = send_msg.SetU1Item(ba_v);
@@ -357,7 +357,7 @@ namespace GEM_XGem300Pro
             // psParamNames must therefore hold at least the sum of pnParamCount.
             for (i_v = 0, nParamName_count = 0; i_v < nCount; i_v++)
             {
-                rtn = send_msg.SetListItem((int)2);
+                rtn = send_msg.SetListItem(2);
 
                 s_v = psCCode[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
@@ -389,7 +389,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqPPLoadInquire");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -408,7 +408,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPPLoadInquire");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -429,7 +429,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqPPSend");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -447,7 +447,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPPSend");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -481,7 +481,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPP");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -505,7 +505,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPPDelete");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
             {
@@ -556,7 +556,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqPPFmtSend");
 
-            rtn = send_msg.SetListItem((int)4);
+            rtn = send_msg.SetListItem(4);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -569,7 +569,7 @@ namespace GEM_XGem300Pro
             // psParamValues is given, it must line up with psParamNames entry for entry.
             for (i_v = 0, nParamName_count = 0; i_v < nCount; i_v++)
             {
-                rtn = send_msg.SetListItem((int)2);
+                rtn = send_msg.SetListItem(2);
 
                 s_v = psCCode[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
@@ -578,7 +578,7 @@ namespace GEM_XGem300Pro
                 rtn = send_msg.SetListItem((int)n_v);
                 for (j_v = 0; j_v < n_v; j_v++)
                 {
-                    rtn = send_msg.SetListItem((int)2);
+                    rtn = send_msg.SetListItem(2);
 
                     s_v = psParamNames[nParamName_count];
                     rtn = send_msg.SetAsciiItem(s_v);
@@ -610,7 +610,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPPFmtSend");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -650,7 +650,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspPPFmt");
 
-            rtn = send_msg.SetListItem((int)4);
+            rtn = send_msg.SetListItem(4);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
@@ -661,7 +661,7 @@ namespace GEM_XGem300Pro
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0, nParamName_count = 0; i_v < nCount; i_v++)
             {
-                rtn = send_msg.SetListItem((int)2);
+                rtn = send_msg.SetListItem(2);
 
                 s_v = psCCode[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
@@ -670,7 +670,7 @@ namespace GEM_XGem300Pro
                 rtn = send_msg.SetListItem((int)n_v);
                 for (j_v = 0; j_v < n_v; j_v++)
                 {
-                    rtn = send_msg.SetListItem((int)2);
+                    rtn = send_msg.SetListItem(2);
 
                     s_v = psParamNames[nParamName_count];
                     rtn = send_msg.SetAsciiItem(s_v);
@@ -709,14 +709,14 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqPPFmtVerification");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                rtn = send_msg.SetListItem((int)3);
+                rtn = send_msg.SetListItem(3);
 
                 ba_v[0] = (byte)Global.Covert_Byte(pnAck[i_v]);
                 rtn = send_msg.SetU1Item(ba_v);
@@ -1473,7 +1473,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqStartPolling");
 
-            rtn = send_msg.SetListItem((int)2);
+            rtn = send_msg.SetListItem(2);
             rtn = send_msg.SetAsciiItem(sName);
 
             lda_v[0] = (uint)Global.Covert_UInt(nScanTime);
@@ -1494,7 +1494,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_REQUEST);
             send_msg.SetMsgName4Header("GEMReqStopPolling");
 
-            rtn = send_msg.SetListItem((int)1);
+            rtn = send_msg.SetListItem(1);
             rtn = send_msg.SetAsciiItem(sName);
 
             return rtn;
@@ -1517,7 +1517,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_NOTIFY);
             send_msg.SetMsgName4Header("SendUserMessage");
 
-            rtn = send_msg.SetListItem((int)2 + 1);
+            rtn = send_msg.SetListItem(2 + 1);
 
             rtn = send_msg.SetAsciiItem(sCommand);
 

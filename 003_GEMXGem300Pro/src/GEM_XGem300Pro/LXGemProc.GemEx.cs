@@ -935,7 +935,7 @@ namespace GEM_XGem300Pro
         /// </summary>
         public long GetItemLength(long nObjectID)
         {
-            return (long)100;
+            return 100;
         }
 
 
@@ -993,7 +993,6 @@ namespace GEM_XGem300Pro
             }
             catch (System.Exception exc)
             {
-                string s = exc.Message;
                 nRet = System.Runtime.InteropServices.Marshal.GetHRForException(exc);
             }
             finally
@@ -1033,9 +1032,8 @@ namespace GEM_XGem300Pro
             {
                 bFlag = true;
             }
-            catch (System.UnauthorizedAccessException exc)
+            catch (System.UnauthorizedAccessException)
             {
-                string s = exc.Message;
                 nRet = Global.EHI_CREATE_MUTEX;
                 WriteErrorLog(nRet,
                               "LXGemProc",

@@ -86,8 +86,7 @@ namespace GEM_XGem300Pro
                     m_nDataID = 1;
                 }
 
-                long id = m_nDataID++;
-                return id;
+                return m_nDataID++;
             }
         }
 
