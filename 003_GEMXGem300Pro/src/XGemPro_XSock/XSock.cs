@@ -239,7 +239,7 @@ namespace XGemPro_XSock
         {
             // -10005 means SetParam was not called, or Start failed, or Stop ran.
             if (m_connectMgr == null)
-                return -10005;
+                return XNetError.XE_NOT_STARTED;
 
             return m_connectMgr.Send(msg);
         }
@@ -247,7 +247,7 @@ namespace XGemPro_XSock
         public int Send(byte[] msg)
         {
             if (m_connectMgr == null)
-                return -10005;
+                return XNetError.XE_NOT_STARTED;
 
             return m_connectMgr.Send(msg);
         }
@@ -255,7 +255,7 @@ namespace XGemPro_XSock
         public int Send(string msg, string ip, int port)
         {
             if (m_connectMgr == null)
-                return -10005;
+                return XNetError.XE_NOT_STARTED;
 
             return m_connectMgr.Send(msg, ip, port);
         }
@@ -273,14 +273,14 @@ namespace XGemPro_XSock
             {
                 SetXLog(String.Format("XSock::Start() XNet was already started"));
 
-                return -10001;
+                return XNetError.XE_ALREADY_STARTED;
             }
 
             if (m_connectMgr == null)
             {
                 SetXLog(String.Format("XSock::Start() XNet Error[XE_INVALID_TCP_PARAM]"));
 
-                return -10002;
+                return XNetError.XE_INVALID_TCP_PARAM;
             }
 
             nResult = m_connectMgr.StartConnection();
