@@ -130,7 +130,7 @@ namespace GEM_XGem300Pro
         public const short MemoryType_User = 2;
         public const short MemoryType_File = 3;
 
-        public static int Covert_int(string strValue, int nDefault = 0)
+        public static int Convert_int(string strValue, int nDefault = 0)
         {
             int nrt;
             if (int.TryParse(strValue, out nrt))
@@ -143,7 +143,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static uint Covert_UInt(string strValue)
+        public static uint Convert_UInt(string strValue)
         {
             uint nrt;
             if (uint.TryParse(strValue, out nrt))
@@ -156,7 +156,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static int Covert_Int(long nValue)
+        public static int Convert_Int(long nValue)
         {
             try
             {
@@ -169,7 +169,7 @@ namespace GEM_XGem300Pro
                 return 0;
             }
         }
-        public static UInt16 Covert_UInt16(long nValue)
+        public static UInt16 Convert_UInt16(long nValue)
         {
             try
             {
@@ -184,7 +184,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static Int16 Covert_Int16(long nValue)
+        public static Int16 Convert_Int16(long nValue)
         {
             try
             {
@@ -198,7 +198,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static uint Covert_UInt(long nValue)
+        public static uint Convert_UInt(long nValue)
         {
             try
             {
@@ -211,7 +211,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static Byte Covert_Byte(long nValue)
+        public static Byte Convert_Byte(long nValue)
         {
             try
             {
@@ -225,7 +225,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static Byte Covert_Byte(int nValue)
+        public static Byte Convert_Byte(int nValue)
         {
             try
             {
@@ -238,7 +238,7 @@ namespace GEM_XGem300Pro
         }
 
 
-        public static short Covert_short(string strValue, short nDefault = 0)
+        public static short Convert_short(string strValue, short nDefault = 0)
         {
             short nrt;
             if (short.TryParse(strValue, out nrt))
@@ -251,7 +251,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static byte Covert_byte(string strValue, byte nDefault = 0)
+        public static byte Convert_byte(string strValue, byte nDefault = 0)
         {
             byte nrt;
             if (byte.TryParse(strValue, out nrt))
@@ -264,7 +264,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static long Covert_long(string strValue, long lDefault = 0)
+        public static long Convert_long(string strValue, long lDefault = 0)
         {
             long lrt;
             if (long.TryParse(strValue, out lrt))
@@ -277,7 +277,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static double Covert_double(string strValue, double dDefault = 0)
+        public static double Convert_double(string strValue, double dDefault = 0)
         {
             double drt;
             // TryParse uses the current culture, so "1,5" and "1.5" may parse differently
@@ -292,7 +292,7 @@ namespace GEM_XGem300Pro
             }
         }
 
-        public static float Covert_float(string strValue, float fDefault = 0)
+        public static float Convert_float(string strValue, float fDefault = 0)
         {
             float frt;
             if (float.TryParse(strValue, out frt))
@@ -309,7 +309,7 @@ namespace GEM_XGem300Pro
         /// Splits a comma list into a caller-sized array. Only min(array length, token count) slots
         /// are written; the rest keep their old values. The return value is always 0.
         /// </summary>
-        public static long Covert_long(string strValue, ref long[] laValue, long lDefault = 0)
+        public static long Convert_long(string strValue, ref long[] laValue, long lDefault = 0)
         {
             long lrt = 0;
             if (!string.IsNullOrEmpty(strValue))
@@ -336,7 +336,7 @@ namespace GEM_XGem300Pro
         /// tokens are ignored, unparsable tokens or tokens outside 0..255 become nDefault, and the
         /// return value is always 0.
         /// </summary>
-        public static byte Covert_byte(string strValue, ref byte[] naValue, byte nDefault = 0)
+        public static byte Convert_byte(string strValue, ref byte[] naValue, byte nDefault = 0)
         {
             byte nrt = 0;
             if (string.IsNullOrEmpty(strValue))
@@ -363,7 +363,7 @@ namespace GEM_XGem300Pro
         /// Copies tokens verbatim, with no trimming, so "a, b" yields " b" for the second slot.
         /// strDefault is never used, and the return value is always 0.
         /// </summary>
-        public static int Covert_string(string strValue, ref string[] saValue, string strDefault = null)
+        public static int Convert_string(string strValue, ref string[] saValue, string strDefault = null)
         {
             if (string.IsNullOrEmpty(strValue))
             {

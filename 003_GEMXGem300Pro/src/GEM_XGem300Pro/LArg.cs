@@ -61,7 +61,7 @@ namespace GEM_XGem300Pro
 			if (m_vtData.Count > 0 && m_vtData.Count > index)
 			{
 				string val = m_vtData[index];
-				retVal = Global.Covert_long(val, 0);
+				retVal = Global.Convert_long(val, 0);
 			}
 
 			return retVal;

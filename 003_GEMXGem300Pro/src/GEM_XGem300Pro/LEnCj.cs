@@ -14,7 +14,7 @@ namespace GEM_XGem300Pro
 
         /// <summary>
         /// Body: L,4 &lt;A CJobID&gt; &lt;U1 Command&gt; &lt;A CPName&gt; &lt;A CPVal&gt;. The command is
-        /// narrowed through Covert_Byte.
+        /// narrowed through Convert_Byte.
         /// </summary>
         public Int32 MakeCj_CJReqCommand(string sCJobID, long nCommand, string sCPName, string sCPVal, ref XSecsMsg sendmsg)
         {
@@ -26,7 +26,7 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem(4);
             result = sendmsg.SetAsciiItem(sCJobID);
-            buff[0] = Global.Covert_Byte(nCommand);
+            buff[0] = Global.Convert_Byte(nCommand);
             result = sendmsg.SetU1Item(buff);
             result = sendmsg.SetAsciiItem(sCPName);
             result = sendmsg.SetAsciiItem(sCPVal);
@@ -70,7 +70,7 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem(3);
             result = sendmsg.SetAsciiItem(sCJobID);
-            buff[0] = Global.Covert_Byte(nStartMethod);
+            buff[0] = Global.Convert_Byte(nStartMethod);
             result = sendmsg.SetU1Item(buff);
 
             result = sendmsg.SetListItem((short)nCountPRJob);
@@ -120,9 +120,9 @@ namespace GEM_XGem300Pro
             // L,4 <A CJobID> <U1 State> <U1 StartMethod> L,n <A PRJobID>
             result = sendmsg.SetListItem(4);
             result = sendmsg.SetAsciiItem(sCJobID);
-            buff[0] = Global.Covert_Byte(nState);
+            buff[0] = Global.Convert_Byte(nState);
             result = sendmsg.SetU1Item(buff);
-            buff[0] = Global.Covert_Byte(nStartMethod);
+            buff[0] = Global.Convert_Byte(nStartMethod);
             result = sendmsg.SetU1Item(buff);
 
             result = sendmsg.SetListItem((short)nCountPRJob);

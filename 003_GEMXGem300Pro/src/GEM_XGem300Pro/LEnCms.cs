@@ -57,7 +57,7 @@ namespace GEM_XGem300Pro
 
 			// The state arrives as a long but travels as a single U1 byte. Callers must keep it
 			// within the byte range, 0 to 255.
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			return			nRtnValue;
@@ -82,7 +82,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			return			nRtnValue;
@@ -110,10 +110,10 @@ namespace GEM_XGem300Pro
 
 			// The same one-element buffer is reused for both U1 items. Each value is set into it
 			// just before its own SetU1Item call.
-			pbyDataPtr[0] = Global.Covert_Byte(nSignal);
+			pbyDataPtr[0] = Global.Convert_Byte(nSignal);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 			
 			return			nRtnValue;
@@ -175,7 +175,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 			
 			return			nRtnValue;
@@ -222,7 +222,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(3);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
@@ -253,7 +253,7 @@ namespace GEM_XGem300Pro
 
 			// The result is sent as U2, so it must fit 0 to 65535. Reply messages instead send
 			// their result as a signed I4.
-			pwDataPtr[0] = Global.Covert_UInt16(nResult);
+			pwDataPtr[0] = Global.Convert_UInt16(nResult);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 			
 			return			nRtnValue;
@@ -282,7 +282,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sSlotMap);
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			pwDataPtr[0] = Global.Covert_UInt16(nResult);
+			pwDataPtr[0] = Global.Convert_UInt16(nResult);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 			
 			return			nRtnValue;
@@ -387,7 +387,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			// The error count becomes the fourth child of the outer list even when it is zero. In
@@ -400,7 +400,7 @@ namespace GEM_XGem300Pro
 				nRtnValue	= sendmsg.SetListItem(2);
 
 				// Each error code is narrowed into a U2, so codes must lie in 0 to 65535.
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -439,7 +439,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(3);
 			nRtnValue= sendmsg.SetAsciiItem(sLocID);		
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -448,7 +448,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue	= sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -552,7 +552,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			return			nRtnValue;
@@ -606,7 +606,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -615,7 +615,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue	= sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -647,7 +647,7 @@ namespace GEM_XGem300Pro
 
 			nRtnValue = sendmsg.SetListItem(2);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nMode);
+			pbyDataPtr[0] = Global.Convert_Byte(nMode);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);
@@ -691,10 +691,10 @@ namespace GEM_XGem300Pro
 
 			nRtnValue = sendmsg.SetListItem(3);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nMode);
+			pbyDataPtr[0] = Global.Convert_Byte(nMode);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 		
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			// The per-port list is written even on success. Each entry then carries its LocID with
@@ -715,7 +715,7 @@ namespace GEM_XGem300Pro
 				else
 					nCheckErrCode = pnErrCode[i];
 	  
-				pwDataPtr[0] = Global.Covert_UInt16(nCheckErrCode);
+				pwDataPtr[0] = Global.Convert_UInt16(nCheckErrCode);
 				nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
 				// On success the text is the empty string rather than psErrText[i], so success
@@ -762,10 +762,10 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(4);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 		
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -774,7 +774,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0] = Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0] = Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -878,13 +878,13 @@ namespace GEM_XGem300Pro
 
 			// The three statuses are written in the fixed order ID, slot map, then accessing. Each
 			// must fit in one byte.
-			pbyDataPtr[0] = Global.Covert_Byte(nIdStatus);
+			pbyDataPtr[0] = Global.Convert_Byte(nIdStatus);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nSlotMapStatus);
+			pbyDataPtr[0] = Global.Convert_Byte(nSlotMapStatus);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nAccessingStatus);
+			pbyDataPtr[0] = Global.Convert_Byte(nAccessingStatus);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			nRtnValue = sendmsg.SetAsciiItem(sSlotMap);
@@ -942,7 +942,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 			nRtnValue = sendmsg.SetAsciiItem(sData);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -951,7 +951,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -988,7 +988,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -997,7 +997,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -1035,7 +1035,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -1044,7 +1044,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -1081,13 +1081,13 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sPartID);		
 			nRtnValue = sendmsg.SetAsciiItem(sPartType);
 
-			pwDataPtr[0] = Global.Covert_UInt16(nAPPCapacity);
+			pwDataPtr[0] = Global.Convert_UInt16(nAPPCapacity);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
-			pwDataPtr[0] = Global.Covert_UInt16(nPCapacity);
+			pwDataPtr[0] = Global.Convert_UInt16(nPCapacity);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
-			pwDataPtr[0] = Global.Covert_UInt16(nUnPCapacity);
+			pwDataPtr[0] = Global.Convert_UInt16(nUnPCapacity);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
 			return			nRtnValue;
@@ -1120,7 +1120,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
 
-			piDataPtr[0] = Global.Covert_Int(nResult);
+			piDataPtr[0] = Global.Convert_Int(nResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -1129,7 +1129,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0]= Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0]= Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue	= sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];
@@ -1201,7 +1201,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			return nRtnValue;
@@ -1226,7 +1226,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 			
 			return nRtnValue;
@@ -1260,16 +1260,16 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(6);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nTransferState);
+			pbyDataPtr[0] = Global.Convert_Byte(nTransferState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nAccessMode);
+			pbyDataPtr[0] = Global.Convert_Byte(nAccessMode);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nReservationState);
+			pbyDataPtr[0] = Global.Convert_Byte(nReservationState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-			pbyDataPtr[0] = Global.Covert_Byte(nAssociationState);
+			pbyDataPtr[0] = Global.Convert_Byte(nAssociationState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);
@@ -1300,7 +1300,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);		
 
-			pwDataPtr[0] = Global.Covert_UInt16(nSubstCount);
+			pwDataPtr[0] = Global.Convert_UInt16(nSubstCount);
 			nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 			
 			return nRtnValue;
@@ -1368,7 +1368,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(2);
 			nRtnValue = sendmsg.SetAsciiItem(sLocID);		
 
-			pbyDataPtr[0] = Global.Covert_Byte(nState);
+			pbyDataPtr[0] = Global.Convert_Byte(nState);
 			nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 						
 			return nRtnValue;
@@ -1404,7 +1404,7 @@ namespace GEM_XGem300Pro
 			nRtnValue = sendmsg.SetListItem(3);
 			nRtnValue = sendmsg.SetAsciiItem(sCarrierID);		
 
-			piDataPtr[0] = Global.Covert_Int(lResult);
+			piDataPtr[0] = Global.Convert_Int(lResult);
 			nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
 			// The same list rules apply as in the other replies. nErrCount entries are read from
@@ -1415,7 +1415,7 @@ namespace GEM_XGem300Pro
 			{
 				nRtnValue = sendmsg.SetListItem(2);
 
-				pwDataPtr[0] = Global.Covert_UInt16(pnErrCode[i]);
+				pwDataPtr[0] = Global.Convert_UInt16(pnErrCode[i]);
 				nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
 				string sVar = psErrText[i];

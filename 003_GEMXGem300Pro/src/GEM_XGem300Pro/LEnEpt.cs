@@ -23,10 +23,10 @@ namespace GEM_XGem300Pro
             sendmsg.SetAsciiItem(sModuleName);
             // The Int64 state is narrowed to one byte for a U1 item; one buffer is reused because
             // each value is set just before its own SetU1Item call.
-            baData[0] = Global.Covert_Byte(nState);
+            baData[0] = Global.Convert_Byte(nState);
             sendmsg.SetU1Item(baData);
             sendmsg.SetAsciiItem(sTaskName);
-            baData[0] = Global.Covert_Byte(nBlockedReasonCode);
+            baData[0] = Global.Convert_Byte(nBlockedReasonCode);
             sendmsg.SetU1Item(baData);
             sendmsg.SetAsciiItem(sBlockedReasonDesc);
 
@@ -46,9 +46,9 @@ namespace GEM_XGem300Pro
 
             // Three items follow, with no module or task fields.
             sendmsg.SetListItem(3);
-            baData[0] = Global.Covert_Byte(nState);
+            baData[0] = Global.Convert_Byte(nState);
             sendmsg.SetU1Item(baData);
-            baData[0] = Global.Covert_Byte(nBlockedReasonCode);
+            baData[0] = Global.Convert_Byte(nBlockedReasonCode);
             sendmsg.SetU1Item(baData);
             sendmsg.SetAsciiItem(sBlockedReasonDesc);
 

@@ -78,7 +78,7 @@ namespace GEM_XGem300Pro
             nRtnValue = sendmsg.SetAsciiItem(sSubstLocID);
             nRtnValue = sendmsg.SetAsciiItem(sSubstrateID);
 
-            pbyDataPtr[0] = Global.Covert_Byte(nState);
+            pbyDataPtr[0] = Global.Convert_Byte(nState);
             nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
             return nRtnValue;
@@ -118,7 +118,7 @@ namespace GEM_XGem300Pro
                 nRtnValue = sendmsg.SetAsciiItem(psSubstrateID[i]);
             }
 
-            pbyDataPtr[0] = Global.Covert_Byte(nState);
+            pbyDataPtr[0] = Global.Convert_Byte(nState);
             nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
             return nRtnValue;
@@ -185,13 +185,13 @@ namespace GEM_XGem300Pro
             nRtnValue = sendmsg.SetAsciiItem(sSubstLocID);
             nRtnValue = sendmsg.SetAsciiItem(sSubstrateID);
 
-            pbyDataPtr[0] = Global.Covert_Byte(nTransportState);
+            pbyDataPtr[0] = Global.Convert_Byte(nTransportState);
             nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-            pbyDataPtr[0] = Global.Covert_Byte(nProcessingState);
+            pbyDataPtr[0] = Global.Convert_Byte(nProcessingState);
             nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
-            pbyDataPtr[0] = Global.Covert_Byte(nReadingState);
+            pbyDataPtr[0] = Global.Convert_Byte(nReadingState);
             nRtnValue = sendmsg.SetU1Item(pbyDataPtr);
 
             return nRtnValue;
@@ -273,7 +273,7 @@ namespace GEM_XGem300Pro
             nRtnValue = sendmsg.SetAsciiItem(sSubstrateID);
             nRtnValue = sendmsg.SetAsciiItem(sReadSubstrateID);
 
-            pwDataPtr[0] = Global.Covert_UInt16(nResult);
+            pwDataPtr[0] = Global.Convert_UInt16(nResult);
             nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
             return nRtnValue;
@@ -311,7 +311,7 @@ namespace GEM_XGem300Pro
             nRtnValue = sendmsg.SetAsciiItem(sSubstLocID);
             nRtnValue = sendmsg.SetAsciiItem(sSubstrateID);
 
-            piDataPtr[0] = Global.Covert_Int(nResult);
+            piDataPtr[0] = Global.Convert_Int(nResult);
             nRtnValue = sendmsg.SetI4Item(piDataPtr);
 
             nRtnValue = sendmsg.SetListItem((short)(nErrCount));
@@ -320,7 +320,7 @@ namespace GEM_XGem300Pro
             {
                 nRtnValue = sendmsg.SetListItem(2);
 
-                pwDataPtr[0] = Global.Covert_UInt16(pnErrCode[i]);
+                pwDataPtr[0] = Global.Convert_UInt16(pnErrCode[i]);
                 nRtnValue = sendmsg.SetU2Item(pwDataPtr);
 
                 nRtnValue = sendmsg.SetAsciiItem(psErrText[i]);

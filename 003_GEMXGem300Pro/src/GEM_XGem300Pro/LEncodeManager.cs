@@ -78,7 +78,7 @@ namespace GEM_XGem300Pro
 
             send_msg.SetMsgName4Header("GEMEQInitialized");
 
-            ba_v[0] = (byte)Global.Covert_Byte(nInitType);
+            ba_v[0] = (byte)Global.Convert_Byte(nInitType);
             send_msg.SetU1Item(ba_v);
 
             return rtn;
@@ -92,7 +92,7 @@ namespace GEM_XGem300Pro
 
             send_msg.SetMsgName4Header("GEMSetEstablish");
 
-            ba_v[0] = (byte)Global.Covert_Byte(nState);
+            ba_v[0] = (byte)Global.Convert_Byte(nState);
             send_msg.SetU1Item(ba_v);
 
             return rtn;
@@ -106,7 +106,7 @@ namespace GEM_XGem300Pro
 
             send_msg.SetMsgName4Header("GEMReqControlState");
 
-            ba_v[0] = (byte)Global.Covert_Byte(nState);
+            ba_v[0] = (byte)Global.Convert_Byte(nState);
             send_msg.SetU1Item(ba_v);
 
             return rtn;
@@ -153,7 +153,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspDateTime");
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -176,10 +176,10 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(2);
             
-            lda_v[0] = (uint)Global.Covert_UInt(nID);
+            lda_v[0] = (uint)Global.Convert_UInt(nID);
             rtn = send_msg.SetU4Item(lda_v);
 
-            ba_v[0] = (byte)Global.Covert_Byte(nState);
+            ba_v[0] = (byte)Global.Convert_Byte(nState);
             rtn = send_msg.SetU1Item(ba_v);
 
             return rtn;
@@ -201,7 +201,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(3);
             rtn = send_msg.SetAsciiItem(sCmd);
-            ga_v[0] = (UInt16)Global.Covert_UInt16(nHCAck);
+            ga_v[0] = (UInt16)Global.Convert_UInt16(nHCAck);
             rtn = send_msg.SetU2Item(ga_v);
             // The count is truncated to Int16 before it becomes the list length. A count above
             // 32767 would announce a different length than the loop writes, so nCount must stay
@@ -209,7 +209,7 @@ namespace GEM_XGem300Pro
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                ga_v[0] = (UInt16)Global.Covert_UInt16(pnResult[i_v]);
+                ga_v[0] = (UInt16)Global.Convert_UInt16(pnResult[i_v]);
                 rtn = send_msg.SetU2Item(ga_v);
             }
 
@@ -235,7 +235,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(3);
             rtn = send_msg.SetAsciiItem(sCmd);
-            ga_v[0] = (UInt16)Global.Covert_UInt16(nHCAck);
+            ga_v[0] = (UInt16)Global.Convert_UInt16(nHCAck);
             rtn = send_msg.SetU2Item(ga_v);
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
@@ -245,7 +245,7 @@ namespace GEM_XGem300Pro
                 rtn = send_msg.SetListItem(2);
                 s_v = psCpName[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
-                ga_v[0] = (UInt16)Global.Covert_UInt16(pnCpAck[i_v]);
+                ga_v[0] = (UInt16)Global.Convert_UInt16(pnCpAck[i_v]);
                 rtn = send_msg.SetU2Item(ga_v);
             }
 
@@ -261,7 +261,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_RESPONSE);
             send_msg.SetMsgName4Header("GEMRspChangeECV");
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -287,7 +287,7 @@ namespace GEM_XGem300Pro
             {
                 rtn = send_msg.SetListItem(2);
 
-                lda_v[0] = (uint)Global.Covert_UInt(pnEcIds[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnEcIds[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
                 s_v = psEcVals[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
@@ -311,7 +311,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(3);
 
-            ba_v[0] = (byte)Global.Covert_Byte(nMode);
+            ba_v[0] = (byte)Global.Convert_Byte(nMode);
             rtn = send_msg.SetU1Item(ba_v);
 
             rtn = send_msg.SetAsciiItem(sPpid);
@@ -341,7 +341,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(5);
 
-            ba_v[0] = (byte)Global.Covert_Byte(nMode);
+            ba_v[0] = (byte)Global.Convert_Byte(nMode);
             rtn = send_msg.SetU1Item(ba_v);
 
             rtn = send_msg.SetAsciiItem(sPpid);
@@ -364,7 +364,7 @@ namespace GEM_XGem300Pro
 
                 // The per-block count goes through Int16, so each block count must stay between 0
                 // and 32767 for the list length to match the loop.
-                n_v = (Int16)Global.Covert_Int16(pnParamCount[i_v]);
+                n_v = (Int16)Global.Convert_Int16(pnParamCount[i_v]);
                 rtn = send_msg.SetListItem((int)n_v);
                 for (j_v = 0; j_v < n_v; j_v++)
                 {
@@ -393,7 +393,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
-            lda_v[0] = (uint)Global.Covert_UInt(nLength);
+            lda_v[0] = (uint)Global.Convert_UInt(nLength);
             send_msg.SetU4Item(lda_v);
 
             return rtn;
@@ -412,7 +412,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             rtn = send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -451,7 +451,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             rtn = send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -513,7 +513,7 @@ namespace GEM_XGem300Pro
                 rtn = send_msg.SetAsciiItem(s_v);
             }
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             rtn = send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -574,7 +574,7 @@ namespace GEM_XGem300Pro
                 s_v = psCCode[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
 
-                n_v = (Int16)Global.Covert_Int16(pnParamCount[i_v]);
+                n_v = (Int16)Global.Convert_Int16(pnParamCount[i_v]);
                 rtn = send_msg.SetListItem((int)n_v);
                 for (j_v = 0; j_v < n_v; j_v++)
                 {
@@ -614,7 +614,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sPpid);
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             rtn = send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -666,7 +666,7 @@ namespace GEM_XGem300Pro
                 s_v = psCCode[i_v];
                 rtn = send_msg.SetAsciiItem(s_v);
 
-                n_v = (Int16)Global.Covert_Int16(pnParamCount[i_v]);
+                n_v = (Int16)Global.Convert_Int16(pnParamCount[i_v]);
                 rtn = send_msg.SetListItem((int)n_v);
                 for (j_v = 0; j_v < n_v; j_v++)
                 {
@@ -718,13 +718,13 @@ namespace GEM_XGem300Pro
             {
                 rtn = send_msg.SetListItem(3);
 
-                ba_v[0] = (byte)Global.Covert_Byte(pnAck[i_v]);
+                ba_v[0] = (byte)Global.Convert_Byte(pnAck[i_v]);
                 rtn = send_msg.SetU1Item(ba_v);
 
                 s_v = psSeqNumber[i_v];
                 // The sequence number arrives as a string and is converted to a U4 item. Whether
-                // text that is not a number is accepted depends on Global.Covert_UInt.
-                lda_v[0] = (uint)Global.Covert_UInt(s_v);
+                // text that is not a number is accepted depends on Global.Convert_UInt.
+                lda_v[0] = (uint)Global.Convert_UInt(s_v);
                 rtn = send_msg.SetU4Item(lda_v);
 
                 s_v = psError[i_v];
@@ -752,7 +752,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(2);
 
-            la_v[0] = (UInt16)Global.Covert_UInt16(nTid);
+            la_v[0] = (UInt16)Global.Convert_UInt16(nTid);
             rtn = send_msg.SetU2Item(la_v);
 
             rtn = send_msg.SetAsciiItem(sMsg);
@@ -786,7 +786,7 @@ namespace GEM_XGem300Pro
             {
                 rtn = send_msg.SetListItem(2);
 
-                la_v[0] = (uint)Global.Covert_UInt(pnVid[i_v]);
+                la_v[0] = (uint)Global.Convert_UInt(pnVid[i_v]);
                 rtn = send_msg.SetU4Item(la_v);
 
                 s_v = psValue[i_v];
@@ -854,7 +854,7 @@ namespace GEM_XGem300Pro
             rtn = send_msg.SetListItem((int)(Int16)nCount);
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                la_v[0] = (uint)Global.Covert_UInt(pnVid[i_v]);
+                la_v[0] = (uint)Global.Convert_UInt(pnVid[i_v]);
                 rtn = send_msg.SetU4Item(la_v);
             }
 
@@ -903,7 +903,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_DATA);
             send_msg.SetMsgName4Header("GEMSetProcessingState");
 
-            ca_v[0] = (byte)Global.Covert_Byte(nState);
+            ca_v[0] = (byte)Global.Convert_Byte(nState);
             rtn = send_msg.SetU1Item(ca_v);
 
             return rtn;
@@ -923,7 +923,7 @@ namespace GEM_XGem300Pro
             send_msg.SetMsgType4Header(XSecsMsg_C40_02.XSecsMsgType.XSMTYPE_NOTIFY);
             send_msg.SetMsgName4Header("GEMSetEvent");
 
-            la_v[0] = (uint)Global.Covert_UInt(nEventID);
+            la_v[0] = (uint)Global.Convert_UInt(nEventID);
             rtn = send_msg.SetU4Item(la_v);
 
             return rtn;
@@ -948,7 +948,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(2);
 
-            la_v[0] = (uint)Global.Covert_UInt(nVid);
+            la_v[0] = (uint)Global.Convert_UInt(nVid);
             rtn = send_msg.SetU4Item(la_v);
 
             nBytes = xValue.GetByteLength();
@@ -994,13 +994,13 @@ namespace GEM_XGem300Pro
             {
                 rtn = send_msg.SetListItem(4);
 
-                la_v[0] = (UInt16)Global.Covert_UInt16(nS);
+                la_v[0] = (UInt16)Global.Convert_UInt16(nS);
                 rtn = send_msg.SetU2Item(la_v);
 
-                la_v[0] = (UInt16)Global.Covert_UInt16(nF);
+                la_v[0] = (UInt16)Global.Convert_UInt16(nF);
                 rtn = send_msg.SetU2Item(la_v);
 
-                lda_v[0] = (UInt32)Global.Covert_UInt(nSysbyte);
+                lda_v[0] = (UInt32)Global.Convert_UInt(nSysbyte);
                 rtn = send_msg.SetU4Item(lda_v);
 
                 // The buffer is allocated only when the length is positive; otherwise pbBuffer
@@ -1017,13 +1017,13 @@ namespace GEM_XGem300Pro
             {
                 rtn = send_msg.SetListItem(3);
 
-                la_v[0] = (UInt16)Global.Covert_UInt16(nS);
+                la_v[0] = (UInt16)Global.Convert_UInt16(nS);
                 rtn = send_msg.SetU2Item(la_v);
 
-                la_v[0] = (UInt16)Global.Covert_UInt16(nF);
+                la_v[0] = (UInt16)Global.Convert_UInt16(nF);
                 rtn = send_msg.SetU2Item(la_v);
 
-                lda_v[0] = (UInt32)Global.Covert_UInt(nSysbyte);
+                lda_v[0] = (UInt32)Global.Convert_UInt(nSysbyte);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1171,7 +1171,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sRecipePath);
 
-            l_v[0] = Global.Covert_Int(nResult);
+            l_v[0] = Global.Convert_Int(nResult);
             rtn = send_msg.SetI4Item(l_v);
 
             return rtn;
@@ -1243,7 +1243,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                ba_v[i_v] = (byte)Global.Covert_Byte(pnAbs[i_v]);
+                ba_v[i_v] = (byte)Global.Convert_Byte(pnAbs[i_v]);
             }
 
             rtn = send_msg.SetBinaryItem(ba_v);
@@ -1269,14 +1269,14 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(2);
 
-            ba_v[0] = (byte)Global.Covert_Byte(nEnable);
+            ba_v[0] = (byte)Global.Convert_Byte(nEnable);
             rtn = send_msg.SetU1Item(ba_v);
 
             rtn = send_msg.SetListItem((int)(Int16)nCount);
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnCEIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnCEIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1300,14 +1300,14 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetListItem(2);
 
-            ba_v[0] = (byte)Global.Covert_Byte(nEnable);
+            ba_v[0] = (byte)Global.Convert_Byte(nEnable);
             rtn = send_msg.SetU1Item(ba_v);
 
             rtn = send_msg.SetListItem((int)(Int16)nCount);
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnALIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnALIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1333,7 +1333,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnCEIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnCEIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1356,7 +1356,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnALIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnALIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1378,7 +1378,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnALIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnALIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1400,7 +1400,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnVIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnVIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1421,7 +1421,7 @@ namespace GEM_XGem300Pro
 
             for (i_v = 0; i_v < nCount; i_v++)
             {
-                lda_v[0] = (uint)Global.Covert_UInt(pnECIDs[i_v]);
+                lda_v[0] = (uint)Global.Convert_UInt(pnECIDs[i_v]);
                 rtn = send_msg.SetU4Item(lda_v);
             }
 
@@ -1476,7 +1476,7 @@ namespace GEM_XGem300Pro
             rtn = send_msg.SetListItem(2);
             rtn = send_msg.SetAsciiItem(sName);
 
-            lda_v[0] = (uint)Global.Covert_UInt(nScanTime);
+            lda_v[0] = (uint)Global.Convert_UInt(nScanTime);
             rtn = send_msg.SetU4Item(lda_v);
 
             return rtn;
@@ -1521,7 +1521,7 @@ namespace GEM_XGem300Pro
 
             rtn = send_msg.SetAsciiItem(sCommand);
 
-            lda_v[0] = (uint)Global.Covert_UInt(nTransId);
+            lda_v[0] = (uint)Global.Convert_UInt(nTransId);
             rtn = send_msg.SetU4Item(lda_v);
 
             nBytes = pVal.GetByteLength();

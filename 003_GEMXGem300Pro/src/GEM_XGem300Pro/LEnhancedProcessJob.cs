@@ -24,7 +24,7 @@ namespace GEM_XGem300Pro
 
         /// <summary>
         /// Body: list header, job id, then the command as U2. The long command is narrowed through
-        /// Covert_UInt16.
+        /// Convert_UInt16.
         /// </summary>
         public Int32 MakePj_PJReqCommand(long nCommand, string sPjID, ref XSecsMsg sendmsg)
         {
@@ -36,7 +36,7 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((int)GEM_PJREQCOMMAND.E_REQCOMMAND);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nCommand);
+            buff[0] = Global.Convert_UInt16(nCommand);
             result = sendmsg.SetU2Item(buff);
             return result;
         }
@@ -80,11 +80,11 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((int)GEM_PJREQCREATE.E_REQCREATE);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nMtrlFormat);
+            buff[0] = Global.Convert_UInt16(nMtrlFormat);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nAutoStart);
+            buff[0] = Global.Convert_UInt16(nAutoStart);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nMtrlOrder);
+            buff[0] = Global.Convert_UInt16(nMtrlOrder);
             result = sendmsg.SetU2Item(buff);
             result = sendmsg.SetListItem((short)nMaterialCount);
             i = 0;
@@ -110,7 +110,7 @@ namespace GEM_XGem300Pro
             }
 
             result = sendmsg.SetListItem((int)GEM_PJREQCREATE.E_REQCREATE_RCPOBJ);
-            buff[0] = Global.Covert_UInt16(nRcpMethod);
+            buff[0] = Global.Convert_UInt16(nRcpMethod);
             result = sendmsg.SetU2Item(buff);
             result = sendmsg.SetAsciiItem(sRcpID);
             result = sendmsg.SetListItem((short)nRcpParCount);
@@ -151,14 +151,14 @@ namespace GEM_XGem300Pro
                 str = psPjID[i];
                 result = sendmsg.SetAsciiItem(str);
             }
-            pchanger[0] = Global.Covert_Int(nResult);
+            pchanger[0] = Global.Convert_Int(nResult);
             result = sendmsg.SetI4Item(pchanger);
             result = sendmsg.SetListItem((short)nErrCount);
             i = 0;
             for (; i < nErrCount; i++)
             {
                 result = sendmsg.SetListItem((int)GEM_PJRSPVERIFY.E_RSPVERIFY_ERROBJ);
-                buff[0] = Global.Covert_UInt16(pnErrCode[i]);
+                buff[0] = Global.Convert_UInt16(pnErrCode[i]);
                 result = sendmsg.SetU2Item(buff);
                 str = psErrText[i];
                 result = sendmsg.SetAsciiItem(str);
@@ -177,7 +177,7 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((int)GEM_PJSETSTATE.E_SETSTATE);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nState);
+            buff[0] = Global.Convert_UInt16(nState);
             result = sendmsg.SetU2Item(buff);
             return result;
         }
@@ -243,11 +243,11 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((int)GEM_PJSETJOBINFO.E_SETJOBINFO);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nMtrlFormat);
+            buff[0] = Global.Convert_UInt16(nMtrlFormat);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nAutoStart);
+            buff[0] = Global.Convert_UInt16(nAutoStart);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nMtrlOrder);
+            buff[0] = Global.Convert_UInt16(nMtrlOrder);
             result = sendmsg.SetU2Item(buff);
 
             result = sendmsg.SetListItem((short)nMaterialCount);
@@ -271,7 +271,7 @@ namespace GEM_XGem300Pro
             }
 
             result = sendmsg.SetListItem((int)GEM_PJSETJOBINFO.E_SETJOBINFO_RCPOBJ);
-            buff[0] = Global.Covert_UInt16(nRcpMethod);
+            buff[0] = Global.Convert_UInt16(nRcpMethod);
             result = sendmsg.SetU2Item(buff);
             result = sendmsg.SetAsciiItem(sRcpID);
             result = sendmsg.SetListItem((short)nRcpParCount);
@@ -315,10 +315,10 @@ namespace GEM_XGem300Pro
             result = sendmsg.SetListItem((int)GEM_PJRSPCOMMAND.E_RSPCOMMAND);
 
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nCommand);
+            buff[0] = Global.Convert_UInt16(nCommand);
             result = sendmsg.SetU2Item(buff);
 
-            pchanger[0] = Global.Covert_Int(nResult);
+            pchanger[0] = Global.Convert_Int(nResult);
             result = sendmsg.SetI4Item(pchanger);
 
             result = sendmsg.SetListItem((short)nErrCount);
@@ -326,7 +326,7 @@ namespace GEM_XGem300Pro
             for (; i < nErrCount; i++)
             {
                 result = sendmsg.SetListItem((int)GEM_PJRSPCOMMAND.E_RSPCOMMAND_ERROBJ);
-                buff[0] = Global.Covert_UInt16(pnErrCode[i]);
+                buff[0] = Global.Convert_UInt16(pnErrCode[i]);
                 result = sendmsg.SetU2Item(buff);
                 string str = psErrText[i];
                 result = sendmsg.SetAsciiItem(str);
@@ -346,14 +346,14 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((int)GEM_PJRSPSETRCPVARIABLE.E_RSPSETRCPVARIABLE);
             result = sendmsg.SetAsciiItem(sPjID);
-            pchanger[0] = Global.Covert_Int(nResult);
+            pchanger[0] = Global.Convert_Int(nResult);
             result = sendmsg.SetI4Item(pchanger);
             result = sendmsg.SetListItem((short)nErrCount);
             i = 0;
             for (; i < nErrCount; i++)
             {
                 result = sendmsg.SetListItem((int)GEM_PJRSPSETRCPVARIABLE.E_RSPSETRCPVARIABLE_ERROBJ);
-                buff[0] = Global.Covert_UInt16(pnErrCode[i]);
+                buff[0] = Global.Convert_UInt16(pnErrCode[i]);
                 result = sendmsg.SetU2Item(buff);
                 string str = psErrText[i];
                 result = sendmsg.SetAsciiItem(str);
@@ -381,14 +381,14 @@ namespace GEM_XGem300Pro
                 str = psPjID[i];
                 result = sendmsg.SetAsciiItem(str);
             }
-            pchanger[0] = Global.Covert_Int(nResult);
+            pchanger[0] = Global.Convert_Int(nResult);
             result = sendmsg.SetI4Item(pchanger);
             result = sendmsg.SetListItem((short)nErrCount);
             i = 0;
             for (; i < nErrCount; i++)
             {
                 result = sendmsg.SetListItem((int)GEM_PJRSPSETSTARTMETHOD.E_RSPSETSTARTMETHOD_ERROBJ);
-                buff[0] = Global.Covert_UInt16(pnErrCode[i]);
+                buff[0] = Global.Convert_UInt16(pnErrCode[i]);
                 result = sendmsg.SetU2Item(buff);
                 str = psErrText[i];
                 result = sendmsg.SetAsciiItem(str);
@@ -406,7 +406,7 @@ namespace GEM_XGem300Pro
             sendmsg.SetMsgId4Header((Int32)nMsgId);
             sendmsg.SetMsgType4Header(XSecsMsgType.E_MSGTYPE_RSP);
             sendmsg.SetMsgName4Header("PJRspSetMtrlOrder");
-            pchanger[0] = Global.Covert_Int(nResult);
+            pchanger[0] = Global.Convert_Int(nResult);
             result = sendmsg.SetI4Item(pchanger);
             return result;
         }
@@ -431,11 +431,11 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((Int32)GEM_PJREQCREATE.E_REQCREATE);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nMtrlFormat);
+            buff[0] = Global.Convert_UInt16(nMtrlFormat);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nAutoStart);
+            buff[0] = Global.Convert_UInt16(nAutoStart);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nMtrlOrder);
+            buff[0] = Global.Convert_UInt16(nMtrlOrder);
             result = sendmsg.SetU2Item(buff);
 
             result = sendmsg.SetListItem((short)nMaterialCount);
@@ -450,7 +450,7 @@ namespace GEM_XGem300Pro
                 result = sendmsg.SetAsciiItem(sTmp);
             }
             result = sendmsg.SetListItem((Int32)GEM_PJREQCREATE.E_REQCREATE_RCPOBJ);
-            buff[0] = Global.Covert_UInt16(nRcpMethod);
+            buff[0] = Global.Convert_UInt16(nRcpMethod);
             result = sendmsg.SetU2Item(buff);
             result = sendmsg.SetAsciiItem(sRcpID);
 
@@ -498,11 +498,11 @@ namespace GEM_XGem300Pro
 
             result = sendmsg.SetListItem((Int32)GEM_PJSETJOBINFO.E_SETJOBINFO);
             result = sendmsg.SetAsciiItem(sPjID);
-            buff[0] = Global.Covert_UInt16(nMtrlFormat);
+            buff[0] = Global.Convert_UInt16(nMtrlFormat);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nAutoStart);
+            buff[0] = Global.Convert_UInt16(nAutoStart);
             result = sendmsg.SetU2Item(buff);
-            buff[0] = Global.Covert_UInt16(nMtrlOrder);
+            buff[0] = Global.Convert_UInt16(nMtrlOrder);
             result = sendmsg.SetU2Item(buff);
 
             result = sendmsg.SetListItem((short)nMaterialCount);
@@ -518,7 +518,7 @@ namespace GEM_XGem300Pro
             }
 
             result = sendmsg.SetListItem((Int32)GEM_PJSETJOBINFO.E_SETJOBINFO_RCPOBJ);
-            buff[0] = Global.Covert_UInt16(nRcpMethod);
+            buff[0] = Global.Convert_UInt16(nRcpMethod);
             result = sendmsg.SetU2Item(buff);
             result = sendmsg.SetAsciiItem(sRcpID);
 

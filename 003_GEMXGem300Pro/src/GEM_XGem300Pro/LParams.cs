@@ -51,7 +51,7 @@ namespace GEM_XGem300Pro
         /// </summary>
         public long GetVal()
         {
-            return Global.Covert_long(m_szVal, 0);
+            return Global.Convert_long(m_szVal, 0);
         }
 
         public string GetTypeStr()
@@ -72,7 +72,7 @@ namespace GEM_XGem300Pro
 
         public void SetId(string sId)
         {
-            m_nId = Global.Covert_long(sId, 0);
+            m_nId = Global.Convert_long(sId, 0);
         }
 
 
