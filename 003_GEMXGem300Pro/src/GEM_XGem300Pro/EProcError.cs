@@ -6,7 +6,7 @@ namespace GEM_XGem300Pro
     enum EProcError
     {
         EpError_OK = Global.EHI_NO_ERR,
-        EpError_Invalid_Param = Global.EHI_INVALID_PARAMENTER,
+        EpError_Invalid_Param = Global.EHI_INVALID_PARAMETER,
         EpError_Disconnected = Global.EHI_NOW_NOTCONNECTED_WITH_XGEM
     }
 }

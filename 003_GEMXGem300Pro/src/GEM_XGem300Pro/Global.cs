@@ -18,7 +18,7 @@ namespace GEM_XGem300Pro
         public const int EHI_ALREADY_STARTED            =-10001;
         public const int EHI_INVALID_THREAD             =-10002;
         public const int EHI_INVALID_DOMDOC             =-10003;
-        public const int EHI_ATTIBUTE_INVALID           =-10004;
+        public const int EHI_ATTRIBUTE_INVALID          =-10004;
         public const int EHI_INVALID_COMMAND            = - 10005;
         public const int EHI_CREATE_FAILED_DOMDOC       =-10006;
         public const int EHI_ARGUMENT_VALUE_INVALID     =-10007;
@@ -29,16 +29,16 @@ namespace GEM_XGem300Pro
         public const int EHI_READ_CONFIG               = -10012;
         public const int EHI_INVALID_XVALUE            = -10013;
         public const int EHI_FAIL_DELETE_COMPLEXLIST   = -10014;
-        public const int EHI_ITEMS_NOT_FOUNDED         = -10015;
+        public const int EHI_ITEMS_NOT_FOUND           = -10015;
         public const int EHI_ITEMTYPE_MISMATCH         = -10016;
         public const int EHI_INVALID_ITEMCOUNT         = -10017;
         public const int EHI_INVALID_MSGID             = -10018;
         public const int EHI_ARGUMENT_OUT_OF_RANGE     = -10019;
-        public const int EHI_INVALID_PARAMENTER        = -10020;
+        public const int EHI_INVALID_PARAMETER         = -10020;
         public const int EHI_LICENSE_ERROR              = -10021;
         public const int EHI_FAIL_TO_CREATE_WINDOW      = -10022;
         public const int EHI_INVALID_RECVDATA           = -10023;
-        public const int EHI_ATTIBUTE_MSGNAME_MISMATCH  = -10024;
+        public const int EHI_ATTRIBUTE_MSGNAME_MISMATCH = -10024;
         public const int EHI_ALREADY_INITIALIZED        = -10025;
         public const int EHI_NOT_FILE_MEMORY            = -10026;
         public const int EHI_INCLUDE_FILE_MEMORY        = -10027;
@@ -386,7 +386,7 @@ namespace GEM_XGem300Pro
         }
 
         /// <summary>
-        /// Returns EHI_INVALID_PARAMENTER if any of the first nCount entries is null. A null array
+        /// Returns EHI_INVALID_PARAMETER if any of the first nCount entries is null. A null array
         /// or nCount larger than the array throws inside the try and returns the same code.
         /// </summary>
         public static long IsNullString(long nCount, string[] saValue)
@@ -400,13 +400,13 @@ namespace GEM_XGem300Pro
                 {
                     if (saValue[nPIndex]==null)
                     {
-                        nRetvalue = Global.EHI_INVALID_PARAMENTER;
+                        nRetvalue = Global.EHI_INVALID_PARAMETER;
                         break;
                     }
                 }
             }
             catch {
-                return Global.EHI_INVALID_PARAMENTER;
+                return Global.EHI_INVALID_PARAMETER;
             }
 
                 return nRetvalue;
@@ -433,12 +433,12 @@ namespace GEM_XGem300Pro
 
             if (saPNames.Length < nPCountSum)
             {
-                nRetvalue = EHI_INVALID_PARAMENTER;
+                nRetvalue = EHI_INVALID_PARAMETER;
 
             }
             }
             catch {
-                return Global.EHI_INVALID_PARAMENTER;
+                return Global.EHI_INVALID_PARAMETER;
             }
                 return nRetvalue;
         }
@@ -458,14 +458,14 @@ namespace GEM_XGem300Pro
                 {
                     if (saValue[nPIndex] == null )
                     {
-                        nRetvalue = Global.EHI_INVALID_PARAMENTER;
+                        nRetvalue = Global.EHI_INVALID_PARAMETER;
                         break;
                     }
 
                 }
             }
             catch{
-                return Global.EHI_INVALID_PARAMENTER;
+                return Global.EHI_INVALID_PARAMETER;
             }
 
             return nRetvalue;

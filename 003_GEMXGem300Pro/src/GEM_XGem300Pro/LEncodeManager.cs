@@ -963,7 +963,7 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                rtn = Global.EHI_ATTIBUTE_INVALID;
+                rtn = Global.EHI_ATTRIBUTE_INVALID;
             }
 
             return rtn;
@@ -1535,7 +1535,7 @@ namespace GEM_XGem300Pro
             }
             else
             {
-                rtn = Global.EHI_ATTIBUTE_INVALID;
+                rtn = Global.EHI_ATTRIBUTE_INVALID;
             }
 
             return rtn;

@@ -645,7 +645,7 @@ namespace GEM_XGem300Pro
                 }
                 else
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
 
             }

@@ -568,7 +568,7 @@ namespace GEM_XGem300Pro
                     if (nSize <= 0)
                     {
                         this.WriteErrorLog((int)lReturn, "LXGemProc", "[Error] ItemArray of ObjectID {0} can't founded.(Func:{1}).", nObjectID, "GetCurrentItemInfo");
-                        lReturn = Global.EHI_ITEMS_NOT_FOUNDED;
+                        lReturn = Global.EHI_ITEMS_NOT_FOUND;
                     }
                     else
                     {

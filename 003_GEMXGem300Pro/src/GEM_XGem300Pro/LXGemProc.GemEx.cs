@@ -53,7 +53,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI1");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -140,7 +140,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI2");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -222,7 +222,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI4");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -304,7 +304,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetI8");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -387,7 +387,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF4");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -471,7 +471,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetF8");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 
@@ -554,7 +554,7 @@ namespace GEM_XGem300Pro
                               "[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).",
                               nObjectID,
                               "GetAscii");
-                lRet = Global.EHI_ITEMS_NOT_FOUNDED;
+                lRet = Global.EHI_ITEMS_NOT_FOUND;
                 goto __errorreturn__;
             }
 

@@ -485,7 +485,7 @@ namespace GEM_XGem300Pro
 
             if (pcConQueue.Pop(ref pcItem) < 0)
             {
-                return Global.EHI_ITEMS_NOT_FOUNDED;
+                return Global.EHI_ITEMS_NOT_FOUND;
             }
 
             switch (pcItem.GetMethodType())
@@ -900,7 +900,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBinary" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();
@@ -959,7 +959,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] Items of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetBool" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();
@@ -1024,7 +1024,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU1" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();
@@ -1079,7 +1079,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU2" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();
@@ -1132,7 +1132,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU4" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();
@@ -1185,7 +1185,7 @@ namespace GEM_XGem300Pro
             else if( ( nCount = pcConQueue.GetCount() ) <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetU8" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();

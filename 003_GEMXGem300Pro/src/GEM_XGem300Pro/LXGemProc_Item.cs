@@ -249,7 +249,7 @@ namespace GEM_XGem300Pro
             else if( pcConQueue.GetCount() <= 0 ) {
                 WriteErrorLog( (int)nErrorCode, "LXGemProc","[Error] ItemArray of ObjectID({0}) can't founded.(Func:{1}).", new object[] { nObjectID, "GetList" });
 
-                nErrorCode = Global.EHI_ITEMS_NOT_FOUNDED;
+                nErrorCode = Global.EHI_ITEMS_NOT_FOUND;
             }
             else {
                 pcItem = new LComplex();

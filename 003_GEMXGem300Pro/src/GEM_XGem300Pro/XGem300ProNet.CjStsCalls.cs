@@ -22,17 +22,17 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJReqCreate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCountPRJob > 0)
                 {
-                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
-                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
+                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; }
+                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.CJReqCreate(sCJobID, nStartMethod, nCountPRJob, psPRJobID);
@@ -55,8 +55,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJReqSelect");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqSelect(sCJobID);
@@ -78,8 +78,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJReqHOQJob");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqHOQJob(sCJobID);
@@ -126,18 +126,18 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJSetJobInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nState < 0 || nState > 6) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nState < 0 || nState > 6) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nStartMethod != 0 && nStartMethod != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCountPRJob < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCountPRJob > 0)
                 {
-                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
-                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
+                    if (psPRJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobID.Length < nCountPRJob) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; }
+                    if (Global.IsNullString(nCountPRJob, psPRJobID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.CJSetJobInfo(sCJobID, nState, nStartMethod, nCountPRJob, psPRJobID);
@@ -160,8 +160,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJDelJobInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJDelJobInfo(sCJobID);
@@ -244,7 +244,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobID(nObjID, nIndex, ref psCJobID);
@@ -262,7 +262,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobState");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobState(nObjID, nIndex, ref pnState);
@@ -280,7 +280,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobStartMethod");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobStartMethod(nObjID, nIndex, ref pnStartMethod);
@@ -302,7 +302,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobPRJobCount");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobPRJobCount(nObjID, nIndex, ref pnCount);
@@ -324,14 +324,14 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobPRJobIDs");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psPRJobIDs == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
-                    if (psPRJobIDs.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_CJ_EXIT; }
+                    if (psPRJobIDs == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; } /* Input parameter is null. */
+                    if (psPRJobIDs.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_CJ_EXIT; }
                 }
 
                 lRes = m_pXGemProc.GetCtrlJobPRJobIDs(nObjID, nIndex, nCount, ref psPRJobIDs);
@@ -354,7 +354,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetCtrlJobClose");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetCtrlJobClose(nObjID);
@@ -381,10 +381,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.OpenGEMObject");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sObjType == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sObjType.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sObjID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sObjID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sObjType == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sObjType.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sObjID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sObjID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.OpenGEMObject(ref pnObjID, sObjType, sObjID);
@@ -407,9 +407,9 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetAttrData");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (sAttrName == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sAttrName.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (sAttrName == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sAttrName.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.GetAttrData(ref pnObjectID, nGEMObjID, sAttrName);
@@ -430,7 +430,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CloseGEMObject");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nGEMObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.CloseGEMObject(nGEMObjID);
@@ -456,10 +456,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetSubstLocationInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstLocationInfo(sSubstLocID, sSubstrateID);
@@ -480,10 +480,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetBatchLocationInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sBatchLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sBatchLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sBatchLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sBatchLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetBatchLocationInfo(sBatchLocID, sSubstrateID);
@@ -505,10 +505,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetTransport");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetTransport(sSubstLocID, sSubstrateID, nTransportState);
@@ -530,17 +530,17 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetBatchTransport");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
-                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
-                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; }
+                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; }
+                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.STSSetBatchTransport(nCount, psSubstLocID, psSubstrateID, nTransportState);
@@ -563,10 +563,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetProcessing");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetProcessing(sSubstLocID, sSubstrateID, nProcessingState);
@@ -587,17 +587,17 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetBatchProcessing");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
-                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
-                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; }
-                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (psSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* Input parameter is null. */
+                    if (psSubstLocID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; }
+                    if (psSubstrateID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; }
+                    if (Global.IsNullString(nCount, psSubstLocID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_STS_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.STSSetBatchProcessing(nCount, psSubstLocID, psSubstrateID, nProcessingState);
@@ -640,8 +640,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSDelSubstrateInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSDelSubstrateInfo(sSubstrateID);
@@ -666,10 +666,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetSubstrateInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstrateInfo(sSubstLocID, sSubstrateID, nTransportState, nProcessingState, nReadingState);
@@ -690,8 +690,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetMaterialArrived");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSSetMaterialArrived(sSubstrateID);
@@ -712,10 +712,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSReqCreateSubstrate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqCreateSubstrate(sSubstLocID, sSubstrateID);
@@ -736,10 +736,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSReqCancelSubstrate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqCancelSubstrate(sSubstLocID, sSubstrateID);
@@ -761,12 +761,12 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSReqProceedSubstrate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sReadSubstID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sReadSubstID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sReadSubstID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sReadSubstID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqProceedSubstrate(sSubstLocID, sSubstrateID, sReadSubstID);
@@ -787,10 +787,10 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSReqDeleteSubstrate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.STSReqDeleteSubstrate(sSubstLocID, sSubstrateID);
@@ -813,12 +813,12 @@ namespace GEM_XGem300Pro
             AccessData("XGem.STSSetSubstrateID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sReadSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nResult != 0 && nResult != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sSubstLocID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstLocID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sSubstrateID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sReadSubstrateID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nResult != 0 && nResult != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.STSSetSubstrateID(sSubstLocID, sSubstrateID, sReadSubstrateID, nResult);
@@ -929,18 +929,18 @@ namespace GEM_XGem300Pro
         private Int64 CheckSTSRsp(String sSubstLocID, String sSubstrateID, Int64 nErrCount, Int64[] pnErrCode, String[] psErrText)
         {
             if (m_pXGemProc == null) { return Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            if (sSubstLocID == null) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            if (sSubstLocID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            if (sSubstrateID == null) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            if (sSubstrateID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            if (nErrCount < 0) { return Global.EHI_INVALID_PARAMENTER; }
+            if (sSubstLocID == null) { return Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            if (sSubstLocID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            if (sSubstrateID == null) { return Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            if (sSubstrateID.CompareTo("") == 0) { return Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            if (nErrCount < 0) { return Global.EHI_INVALID_PARAMETER; }
             if (nErrCount > 0)
             {
-                if (pnErrCode == null) { return Global.EHI_INVALID_PARAMENTER; } /* Input parameter is null. */
-                if (psErrText == null) { return Global.EHI_INVALID_PARAMENTER; } /* Input parameter is null. */
-                if (pnErrCode.Length < nErrCount) { return Global.EHI_INVALID_PARAMENTER; }
-                if (psErrText.Length < nErrCount) { return Global.EHI_INVALID_PARAMENTER; }
-                if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { return Global.EHI_INVALID_PARAMENTER; } /* String parameter is empty. */
+                if (pnErrCode == null) { return Global.EHI_INVALID_PARAMETER; } /* Input parameter is null. */
+                if (psErrText == null) { return Global.EHI_INVALID_PARAMETER; } /* Input parameter is null. */
+                if (pnErrCode.Length < nErrCount) { return Global.EHI_INVALID_PARAMETER; }
+                if (psErrText.Length < nErrCount) { return Global.EHI_INVALID_PARAMETER; }
+                if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER) { return Global.EHI_INVALID_PARAMETER; } /* String parameter is empty. */
             }
             return 0;
         }
@@ -977,7 +977,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetSubstrateID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateID(nObjID, nIndex, ref psSubstrateID);
@@ -995,7 +995,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetSubstrateLocID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateLocID(nObjID, nIndex, ref psSubstLocID);
@@ -1016,7 +1016,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetSubstrateState");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateState(nObjID, nIndex, ref pnTransportState, ref pnProcessingState, ref pnReadingState);
@@ -1037,7 +1037,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetSubstrateClose");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetSubstrateClose(nObjID);

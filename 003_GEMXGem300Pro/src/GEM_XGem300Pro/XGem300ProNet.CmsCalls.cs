@@ -46,19 +46,19 @@ namespace GEM_XGem300Pro
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -111,33 +111,33 @@ namespace GEM_XGem300Pro
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sSlotMap == null)
             {
                 // The slot map and usage are tested only for null; an empty string is accepted and
                 // forwarded.
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sUsage == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -147,38 +147,38 @@ namespace GEM_XGem300Pro
                 {
                     if (psLotID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         // The goto skips the engine call but lands on BEFORE_RET, so ReleaseData
                         // still runs and the paired AccessData is released.
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Arrays may be longer than nCount but not shorter; for example nCount 3 with
                     // a lot array of length 2 returns -10020, while length 5 is accepted.
                     if (psLotID.Length < nCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // The element check runs only after the length checks, so it is only reached
                     // when each array holds at least nCount entries.
-                    if (Global.IsNullString(nCount, psLotID) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nCount, psLotID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nCount, psSubstrateID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -226,11 +226,11 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -275,19 +275,19 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -351,23 +351,23 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -377,36 +377,36 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Both error arrays must hold at least nErrCount entries; for example
                     // nErrCount 2 with one error code returns -10020.
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Both Global checks compare their result against -10020, so any other return
                     // value from them lets the call go on.
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -415,7 +415,7 @@ BEFORE_RET:
                 if (nResult < -1)
                 {
                     // An nResult below -1 returns -10020 and nothing is sent to the engine.
-                    lRet = Global.EHI_INVALID_PARAMENTER;
+                    lRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -461,15 +461,15 @@ BEFORE_RET:
             }
             else if (nMode != 0 && nMode != 1)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -494,15 +494,15 @@ BEFORE_RET:
             }
             else if ((nMode != 0 && nMode != 1))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (psLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -512,51 +512,51 @@ BEFORE_RET:
                 {
                     if (psLocID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // psLocID, pnErrCode and psErrText must each hold at least nErrCount entries;
                     // for example nErrCount 3 needs three port IDs, three codes and three texts.
                     if (psLocID.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Each port ID entry goes through the same Global string check as the error
                     // texts.
-                    if (Global.IsNullString(nErrCount, psLocID) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psLocID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -584,19 +584,19 @@ BEFORE_RET:
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -604,32 +604,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -702,11 +702,11 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -995,7 +995,7 @@ BEFORE_RET:
             }
             else if (nCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1004,24 +1004,24 @@ BEFORE_RET:
                 {
                     if (psLotID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Both arrays must be created by the caller with at least nCount slots; for
                     // example nCount 25 needs arrays of length 25 or more.
                     if (psLotID.Length < nCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1129,7 +1129,7 @@ BEFORE_RET:
             }
             else if (nMsgId < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1218,27 +1218,27 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sSlotMap == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sUsage == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nContentsMapCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1247,34 +1247,34 @@ BEFORE_RET:
                 {
                     if (psLotID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Both arrays must hold at least nContentsMapCount entries; longer arrays are
                     // accepted.
                     if (psLotID.Length < nContentsMapCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psSubstrateID.Length < nContentsMapCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nContentsMapCount, psLotID) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nContentsMapCount, psLotID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nContentsMapCount, psSubstrateID) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nContentsMapCount, psSubstrateID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1303,19 +1303,19 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sData == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1324,32 +1324,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1378,15 +1378,15 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1394,32 +1394,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1447,23 +1447,23 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1471,32 +1471,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1524,11 +1524,11 @@ BEFORE_RET:
             }
             else if (sPartID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPartType == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1586,23 +1586,23 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1612,34 +1612,34 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     // Both error arrays must hold at least nErrCount entries; shorter arrays
                     // return -10020 before any element check.
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -1672,19 +1672,19 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1707,11 +1707,11 @@ BEFORE_RET:
             }
             else if (sMaterialID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMaterialID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1743,15 +1743,15 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1787,15 +1787,15 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if ((nState != 0 && nState != 1 && nState != 2 && nState != 3))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1870,33 +1870,33 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (
                  (nTransferState != 0 && nTransferState != 1 && nTransferState != 2 &&
                   nTransferState != 3))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if ((nAccessMode != 0 && nAccessMode != 1))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if ((nReservationState != 0 && nReservationState != 1))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if ((nAssociationState != 0 && nAssociationState != 1))
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1932,15 +1932,15 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nSubstCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1974,15 +1974,15 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sUsage == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -2014,19 +2014,19 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -2051,15 +2051,15 @@ BEFORE_RET:
             }
             else if (sCarrierID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCarrierID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nErrCount < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -2068,32 +2068,32 @@ BEFORE_RET:
                 {
                     if (pnErrCode == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText == null)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (pnErrCode.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                     if (psErrText.Length < nErrCount)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER)
                     {
-                        lRet = Global.EHI_INVALID_PARAMENTER;
+                        lRet = Global.EHI_INVALID_PARAMETER;
                         goto BEFORE_RET;
                     }
                 }
@@ -2116,15 +2116,15 @@ BEFORE_RET:
             }
             else if (sLocID == null)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sLocID.CompareTo("") == 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nState < 0)
             {
-                lRet = Global.EHI_INVALID_PARAMENTER;
+                lRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {

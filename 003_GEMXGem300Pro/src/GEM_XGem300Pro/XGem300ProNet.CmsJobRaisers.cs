@@ -927,11 +927,11 @@ namespace GEM_XGem300Pro
                 // The argument checks run in this order and all report the same -10020, so a
                 // caller cannot tell from the code which argument failed.
                 if (sPpid == null)
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 else if (sPpid.CompareTo(String.Empty) == 0)
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 else if (sRecipePath == null)
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 else
                 {
                     // Reached only with a non-empty PPID and a non-null path. An empty path string
@@ -967,9 +967,9 @@ namespace GEM_XGem300Pro
                 // Unlike GEMReqPPSendEx, only null is rejected here. An empty PPID passes through
                 // to the processor, so the two methods do not validate the same way.
                 if (sPpid == null)
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 else if (sRecipePath == null)
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 else
                 {
                     // nMsgId is passed on unchecked; it should be the id that came with the

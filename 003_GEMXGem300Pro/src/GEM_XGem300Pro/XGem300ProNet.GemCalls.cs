@@ -25,15 +25,15 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -43,39 +43,39 @@ namespace GEM_XGem300Pro
                 {
                     if (pnAck == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psSeqNumber == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psError == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (pnAck.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psSeqNumber.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psError.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnAck) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnAck) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psSeqNumber) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psSeqNumber) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psError) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psError) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                 }
                 // retVal is still 0 here unless an array check above set -10020, so the processor
@@ -102,11 +102,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (baBody == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -130,15 +130,15 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (baBody == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -162,11 +162,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -189,11 +189,11 @@ namespace GEM_XGem300Pro
             }
             else if (nTid < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMsg == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -233,11 +233,11 @@ namespace GEM_XGem300Pro
             }
             else if (sSystemTime == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sSystemTime, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -260,7 +260,7 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -269,31 +269,31 @@ namespace GEM_XGem300Pro
                 {
                     if (pnVid == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (pnVid.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnVid) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnVid) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (RangeCheck(pnVid) < 0)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                 }
                 if (retVal >= 0)
@@ -319,7 +319,7 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -327,27 +327,27 @@ namespace GEM_XGem300Pro
                 {
                     if (psVidName == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psVidName.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psVidName) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psVidName) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psValue) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                 }
                 if (retVal >= 0)
@@ -373,7 +373,7 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -381,23 +381,23 @@ namespace GEM_XGem300Pro
                 {
                     if (pnVID == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (pnVID.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnVID) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnVID) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                 }
                 if (retVal >= 0)
@@ -463,7 +463,7 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -471,23 +471,23 @@ namespace GEM_XGem300Pro
                 {
                     if (psVIDName == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue == null)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psVIDName.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                     else if (psValue.Length < nCount)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psVIDName) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psVIDName) == Global.EHI_INVALID_PARAMETER)
                     {
-                        retVal = Global.EHI_INVALID_PARAMENTER;
+                        retVal = Global.EHI_INVALID_PARAMETER;
                     }
                 }
                 if (retVal >= 0)
@@ -513,11 +513,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (nItemCount < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -540,11 +540,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (nVid < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -568,15 +568,15 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (nStream < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (nFunction < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -598,13 +598,13 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnItemCount < 0)
             {
                 // The incoming value of the ref count is validated before the call, so a caller
                 // must set it to zero or more even though the processor fills it in.
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -627,11 +627,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -673,7 +673,7 @@ namespace GEM_XGem300Pro
             }
             else if (nEventID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -695,15 +695,15 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMsgName == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sMsgName, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -723,21 +723,21 @@ namespace GEM_XGem300Pro
             }
             else if (nSObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnRObjectID < 0)
             {
                 // The ref object id is checked on the way in, so it must start non-negative before
                 // the processor writes the result object id into it.
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMsgName == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sMsgName, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -760,7 +760,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -783,11 +783,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (sValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -810,7 +810,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -852,11 +852,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -880,11 +880,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -907,11 +907,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -934,11 +934,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (string.Compare(sPpid, "") == 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1000,11 +1000,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1028,7 +1028,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1054,11 +1054,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1081,7 +1081,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1105,11 +1105,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1129,7 +1129,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1149,11 +1149,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1177,7 +1177,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1197,11 +1197,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (prValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1224,7 +1224,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1244,11 +1244,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (prValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1271,7 +1271,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1291,11 +1291,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1319,7 +1319,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1339,11 +1339,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pnValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1366,7 +1366,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1386,11 +1386,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (plValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1413,7 +1413,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1433,11 +1433,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (plValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1460,7 +1460,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1480,11 +1480,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (prValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1507,7 +1507,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1527,11 +1527,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (prValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1554,7 +1554,7 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1577,11 +1577,11 @@ namespace GEM_XGem300Pro
             }
             else if (nObjectID < 0)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else if (pszValue == null)
             {
-                retVal = Global.EHI_INVALID_PARAMENTER;
+                retVal = Global.EHI_INVALID_PARAMETER;
             }
             else
             {

@@ -30,14 +30,14 @@ namespace GEM_XGem300Pro
             {
                 if(sPpid == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     // Only the empty string is rejected here. A PPID made of whitespace passes.
                     if(sPpid.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -45,7 +45,7 @@ namespace GEM_XGem300Pro
                         // engine.
                         if(sRecipePath == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
@@ -78,20 +78,20 @@ namespace GEM_XGem300Pro
             {
                 if(sPpid == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(sPpid.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         // The recipe path may be empty, since only null is rejected.
                         if(sRecipePath == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
@@ -121,13 +121,13 @@ namespace GEM_XGem300Pro
                 // Negative IDs are rejected, and 0 is accepted for both nObjectID and nVid.
                 if(nObjectID < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(nVid < 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }    
                     else
                     {
@@ -157,7 +157,7 @@ namespace GEM_XGem300Pro
                 // ReleaseData through the else chain.
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -167,7 +167,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnAbs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             // The goto still reaches ReleaseData at Err_Exit, so AccessData and
                             // ReleaseData stay paired on this early return. Any new early exit has
                             // to go through Err_Exit the same way and must not return directly.
@@ -180,16 +180,16 @@ namespace GEM_XGem300Pro
                             // nCount are still passed to the engine.
                             if(pnAbs.Length < nCount)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                                 goto Err_Exit;
                             }
 
                             // This element check runs last, after null and length have been
                             // checked. It is given nCount, so it covers only the first nCount
                             // entries.
-                            if(Global.IsNullLong(nCount,pnAbs) == Global.EHI_INVALID_PARAMENTER)
+                            if(Global.IsNullLong(nCount,pnAbs) == Global.EHI_INVALID_PARAMETER)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                                 goto Err_Exit;
                             }
                         }
@@ -228,7 +228,7 @@ namespace GEM_XGem300Pro
                 // A negative nCount returns -10020 without checking nEnable.
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -236,23 +236,23 @@ namespace GEM_XGem300Pro
                     {
                         if(pnCEIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                         else
                         {
                             if(pnCEIDs.Length < nCount)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                                 goto Err_Exit;
                             }
 
                             // The CEID element check runs before nEnable is checked. A bad list
                             // therefore exits through Err_Exit, while a bad nEnable alone takes
                             // the normal path to ReleaseData.
-                            if(Global.IsNullLong(nCount,pnCEIDs) == Global.EHI_INVALID_PARAMENTER)
+                            if(Global.IsNullLong(nCount,pnCEIDs) == Global.EHI_INVALID_PARAMETER)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                                 goto Err_Exit;
                             }
                         }
@@ -263,7 +263,7 @@ namespace GEM_XGem300Pro
                     // -10020 and the engine is not called.
                     if( (nEnable != 0) && (nEnable != 1) )
                     {                        
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -297,7 +297,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -305,7 +305,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnCEIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -314,13 +314,13 @@ namespace GEM_XGem300Pro
                         // engine is called.
                         if(nEnable == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnCEIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -328,15 +328,15 @@ namespace GEM_XGem300Pro
                         // For example, nCount 4 needs nEnable.Length of 4 or more.
                         if(nEnable.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         // The element check runs only on the input CEIDs. The output array is
                         // checked for size only.
-                        if(Global.IsNullLong(nCount,pnCEIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnCEIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }
@@ -373,7 +373,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -381,21 +381,21 @@ namespace GEM_XGem300Pro
                     {
                         if(pnALIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnALIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         // The ALID element check happens before the nEnable range check. Either
                         // failure returns -10020.
-                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }
@@ -405,7 +405,7 @@ namespace GEM_XGem300Pro
                     // 0.
                     if( (nEnable !=0) && (nEnable != 1))
                     {                        
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -438,7 +438,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -446,7 +446,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnALIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -454,25 +454,25 @@ namespace GEM_XGem300Pro
                         // nCount. The null checks here run before the length checks.
                         if(nEnable == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(nEnable.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnALIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
-                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }
@@ -508,7 +508,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -516,7 +516,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnALIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -524,25 +524,25 @@ namespace GEM_XGem300Pro
                         // null in either rejects the call even though they are output only.
                         if(pnALCDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psALTXs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnALIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnALCDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -550,13 +550,13 @@ namespace GEM_XGem300Pro
                         // input ALID list is checked element by element below.
                         if(psALTXs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
-                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnALIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }	
@@ -592,7 +592,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -600,7 +600,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnVIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -608,37 +608,37 @@ namespace GEM_XGem300Pro
                         // long. They are checked for size only, not content.
                         if(psMins == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMaxs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnVIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMins.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMaxs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
-                        if(Global.IsNullLong(nCount,pnVIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnVIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }
@@ -679,7 +679,7 @@ namespace GEM_XGem300Pro
             {
                 if(nCount < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -687,7 +687,7 @@ namespace GEM_XGem300Pro
                     {
                         if(pnECIDs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
@@ -696,75 +696,75 @@ namespace GEM_XGem300Pro
                         // untouched by the engine.
                         if(psNames == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psDefs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMins == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMaxs == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psUnits == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(pnECIDs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psNames.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psDefs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMins.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psMaxs.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         if(psUnits.Length < nCount)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
 
                         // Only the input ECID list is checked element by element. The output
                         // arrays are checked only for null and length.
-                        if(Global.IsNullLong(nCount,pnECIDs) == Global.EHI_INVALID_PARAMENTER)
+                        if(Global.IsNullLong(nCount,pnECIDs) == Global.EHI_INVALID_PARAMETER)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                             goto Err_Exit;
                         }
                     }
@@ -893,13 +893,13 @@ namespace GEM_XGem300Pro
                 // any range check, including 0 or negative values.
                 if(sName == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(sName.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -927,7 +927,7 @@ namespace GEM_XGem300Pro
             {
                 if(sName == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -935,7 +935,7 @@ namespace GEM_XGem300Pro
                     // accepted there is also accepted here.
                     if(sName.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -973,13 +973,13 @@ namespace GEM_XGem300Pro
             {
                 if(sPpid == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(sPpid.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -987,19 +987,19 @@ namespace GEM_XGem300Pro
                         // passed on.
                         if(sMdln == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if(sSoftRev == null)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
                                 if(nCount < 0)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
@@ -1009,28 +1009,28 @@ namespace GEM_XGem300Pro
                                     {
                                         if(psCCode == null)
                                         {
-                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                            nRet = Global.EHI_INVALID_PARAMETER;
                                             goto Err_Exit;
                                         }
                                         else
                                         {
                                             if(pnParamCount == null)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
                                             else
                                             {
                                                 if(psParamNames == null)
                                                 {
-                                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                                    nRet = Global.EHI_INVALID_PARAMETER;
                                                     goto Err_Exit;
                                                 }
                                                 else
                                                 {
                                                     if(psParamValues == null)
                                                     {
-                                                        nRet = Global.EHI_INVALID_PARAMENTER;
+                                                        nRet = Global.EHI_INVALID_PARAMETER;
                                                         goto Err_Exit;
                                                     }
                                                     else
@@ -1038,13 +1038,13 @@ namespace GEM_XGem300Pro
 
                                                         if(psCCode.Length < nCount)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         if(pnParamCount.Length < nCount)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
@@ -1060,47 +1060,47 @@ namespace GEM_XGem300Pro
                                                         // Names and values are sized separately against
                                                         // pnParamCount, each into its own total. Both lists
                                                         // must pass before any element check runs.
-                                                        if(Global.IsParamNamesLength(pnParamCount,psParamNames,ref nSumParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsParamNamesLength(pnParamCount,psParamNames,ref nSumParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsParamNamesLength(pnParamCount,psParamValues,ref nValueParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsParamNamesLength(pnParamCount,psParamValues,ref nValueParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         // The CCode and per-code count arrays are checked
                                                         // against nCount, one entry per process command.
-                                                        if(Global.IsNullString(nCount,psCCode) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nCount,psCCode) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsNullLong(nCount,pnParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullLong(nCount,pnParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         // This uses the summed parameter count, not nCount,
                                                         // because the names list holds every parameter of
                                                         // every CCode entry back to back.
-                                                        if(Global.IsNullString(nSumParamCount,psParamNames) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nSumParamCount,psParamNames) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         // Values are checked against their own total, not
                                                         // the names total, so each list is checked against
                                                         // the size the helper found for that list.
-                                                        if(Global.IsNullString(nValueParamCount,psParamValues) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nValueParamCount,psParamValues) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
                                                         
@@ -1160,32 +1160,32 @@ namespace GEM_XGem300Pro
             {
                 if(sPpid == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(sPpid.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         // The model and revision strings may be empty. Only null is rejected.
                         if(sMdln == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if(sSoftRev == null)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
                                 if(nCount < 0)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
@@ -1195,28 +1195,28 @@ namespace GEM_XGem300Pro
                                     {
                                         if(psCCode == null)
                                         {
-                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                            nRet = Global.EHI_INVALID_PARAMETER;
                                             goto Err_Exit;
                                         }
                                         else
                                         {
                                             if(pnParamCount == null)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
                                             else
                                             {
                                                 if(psParamNames == null)
                                                 {
-                                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                                    nRet = Global.EHI_INVALID_PARAMETER;
                                                     goto Err_Exit;
                                                 }
                                                 else
                                                 {
                                                     if(psParamValues == null)
                                                     {
-                                                        nRet = Global.EHI_INVALID_PARAMENTER;
+                                                        nRet = Global.EHI_INVALID_PARAMETER;
                                                         goto Err_Exit;
                                                     }
                                                     else
@@ -1224,13 +1224,13 @@ namespace GEM_XGem300Pro
 
                                                         if(psCCode.Length < nCount)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         if(pnParamCount.Length < nCount)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
@@ -1243,42 +1243,42 @@ namespace GEM_XGem300Pro
 
                                                         // Names and values are each checked against
                                                         // pnParamCount and get separate totals.
-                                                        if(Global.IsParamNamesLength(pnParamCount,psParamNames,ref nSumParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsParamNamesLength(pnParamCount,psParamNames,ref nSumParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsParamNamesLength(pnParamCount,psParamValues,ref nValueParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsParamNamesLength(pnParamCount,psParamValues,ref nValueParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {	
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsNullString(nCount,psCCode) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nCount,psCCode) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsNullLong(nCount,pnParamCount) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullLong(nCount,pnParamCount) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
                                                         // The names list is flat across all CCode entries,
                                                         // so it is checked against the summed parameter
                                                         // count rather than nCount.
-                                                        if(Global.IsNullString(nSumParamCount,psParamNames) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nSumParamCount,psParamNames) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
 
-                                                        if(Global.IsNullString(nValueParamCount,psParamValues) == Global.EHI_INVALID_PARAMENTER)
+                                                        if(Global.IsNullString(nValueParamCount,psParamValues) == Global.EHI_INVALID_PARAMETER)
                                                         {
-                                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                                            nRet = Global.EHI_INVALID_PARAMETER;
                                                             goto Err_Exit;
                                                         }
                                                     }//else
@@ -1328,26 +1328,26 @@ namespace GEM_XGem300Pro
                 // checked, and 0 is allowed for both.
                 if(nObjectID < 0)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if(nTransID < 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if(sCommand == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             // An empty command is rejected, but whitespace is accepted.
                             if(sCommand.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1404,26 +1404,26 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     // Both the location and the carrier ID must be non-empty.
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1457,20 +1457,20 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         // nState must be 0 or 1, and other values return -10020.
                         if ((nState != 0) && (nState != 1) )
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
@@ -1500,20 +1500,20 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         // Only 0 and 1 are accepted for nState.
                         if ((nState != 0) && (nState != 1))
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
@@ -1545,13 +1545,13 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -1559,14 +1559,14 @@ namespace GEM_XGem300Pro
                         // both rejected. It is checked before nState.
                         if ((nSignal <1) || (nSignal > 12))
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             // The signal state must be 0 or 1.
                             if ((nState != 0) && (nState != 1))
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1605,14 +1605,14 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     // Only the location is checked, and it must be non-empty.
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -1644,14 +1644,14 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     // An empty or null location is rejected, and nothing else is checked.
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -1680,26 +1680,26 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             // Both IDs must be non-empty before the movement is passed on.
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1730,25 +1730,25 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1756,7 +1756,7 @@ namespace GEM_XGem300Pro
                                 // both IDs.
                                 if ((nState !=0) && (nState !=1) && (nState!=2) && nState!=3)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
@@ -1792,32 +1792,32 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
                                 // nResult must be 0 or 1 and is checked last, after both IDs.
                                 if ( (nResult != 0) && (nResult != 1) )
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
@@ -1850,38 +1850,38 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sSlotMap == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             // The slot map must be non-empty and is checked before the carrier ID.
                             if( sSlotMap.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
                                 if (sCarrierID == null)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
                                     if (sCarrierID.CompareTo("") == 0)
                                     {
-                                        nRet = Global.EHI_INVALID_PARAMENTER;
+                                        nRet = Global.EHI_INVALID_PARAMETER;
                                     }
                                     else
                                     {
@@ -1889,7 +1889,7 @@ namespace GEM_XGem300Pro
                                         // after all four arguments pass.
                                         if ((nResult != 0) && (nResult != 1))
                                         {
-                                            nRet = Global.EHI_INVALID_PARAMENTER;
+                                            nRet = Global.EHI_INVALID_PARAMETER;
                                         }
                                         else
                                         {
@@ -1926,25 +1926,25 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -1952,7 +1952,7 @@ namespace GEM_XGem300Pro
                                 // test must stay first so CompareTo is never called on null.
                                 if (sSlotMap == null || sSlotMap.CompareTo("") == 0)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
@@ -1985,26 +1985,26 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         // The carrier ID must be non-empty, after the location has passed.
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -2035,26 +2035,26 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             // Both IDs must be non-empty. No other argument is taken.
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -2089,25 +2089,25 @@ namespace GEM_XGem300Pro
                 // is not checked.
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
                         if (sCarrierID == null)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
                             if (sCarrierID.CompareTo("") == 0)
                             {
-                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                nRet = Global.EHI_INVALID_PARAMETER;
                             }
                             else
                             {
@@ -2117,13 +2117,13 @@ namespace GEM_XGem300Pro
                                 // is also bad.
                                 if ((nResult != 0) && (nResult != 1) && (nResult != 2) && (nResult != 3) && (nResult != 4) && (nResult != 5) && (nResult != 6))
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                 }
                                 else
                                 {
                                     if (nErrCount < 0)
                                     {
-                                        nRet = Global.EHI_INVALID_PARAMENTER;
+                                        nRet = Global.EHI_INVALID_PARAMETER;
                                     }
                                     else
                                     {
@@ -2133,13 +2133,13 @@ namespace GEM_XGem300Pro
                                         {
                                             if (pnErrCode == null)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
                                             if (psErrText == null)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
@@ -2147,28 +2147,28 @@ namespace GEM_XGem300Pro
                                             // entries. Longer arrays are accepted.
                                             if (pnErrCode.Length < nErrCount)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
                                             if (psErrText.Length < nErrCount)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
                                             // Codes and texts are both checked over the first
                                             // nErrCount entries. Either check failing skips the
                                             // engine call.
-                                            if (Global.IsNullLong(nErrCount,pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                                            if (Global.IsNullLong(nErrCount,pnErrCode) == Global.EHI_INVALID_PARAMETER)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
-                                            if (Global.IsNullString(nErrCount,psErrText) == Global.EHI_INVALID_PARAMENTER)
+                                            if (Global.IsNullString(nErrCount,psErrText) == Global.EHI_INVALID_PARAMETER)
                                             {
-                                                nRet = Global.EHI_INVALID_PARAMENTER;
+                                                nRet = Global.EHI_INVALID_PARAMETER;
                                                 goto Err_Exit;
                                             }
 
@@ -2215,13 +2215,13 @@ namespace GEM_XGem300Pro
 
                 if (sLocID == null)
                 {
-                    nRet = Global.EHI_INVALID_PARAMENTER;
+                    nRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     if (sLocID.CompareTo("") == 0)
                     {
-                        nRet = Global.EHI_INVALID_PARAMENTER;
+                        nRet = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -2230,7 +2230,7 @@ namespace GEM_XGem300Pro
                         // list. nResult is passed through without a range check in this method.
                         if (nErrCount < 0)
                         {
-                            nRet = Global.EHI_INVALID_PARAMENTER;
+                            nRet = Global.EHI_INVALID_PARAMETER;
                         }
                         else
                         {
@@ -2239,13 +2239,13 @@ namespace GEM_XGem300Pro
                             {
                                 if (pnErrCode == null)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 
                                 if (psErrText == null)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 
@@ -2253,25 +2253,25 @@ namespace GEM_XGem300Pro
                                 // nErrCount 2 needs both arrays to hold at least two entries.
                                 if (pnErrCode.Length < nErrCount)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 
                                 if (psErrText.Length < nErrCount)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 
-                                if (Global.IsNullLong(nErrCount,pnErrCode) == Global.EHI_INVALID_PARAMENTER)
+                                if (Global.IsNullLong(nErrCount,pnErrCode) == Global.EHI_INVALID_PARAMETER)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 
-                                if (Global.IsNullString(nErrCount,psErrText) == Global.EHI_INVALID_PARAMENTER)
+                                if (Global.IsNullString(nErrCount,psErrText) == Global.EHI_INVALID_PARAMETER)
                                 {
-                                    nRet = Global.EHI_INVALID_PARAMENTER;
+                                    nRet = Global.EHI_INVALID_PARAMETER;
                                     goto Err_Exit;
                                 }
 

@@ -171,11 +171,11 @@ namespace GEM_XGem300Pro
             }
             else if (sDriectory == null || sPrefix == null || sExtension == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sDriectory.CompareTo("") == 0 || sPrefix.CompareTo("") == 0 || sExtension.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -194,11 +194,11 @@ namespace GEM_XGem300Pro
             // passed on.
             if (sCfg == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCfg.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -287,19 +287,19 @@ namespace GEM_XGem300Pro
             }
             else if (sPName == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPValue == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPName.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPValue.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -319,11 +319,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPName == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPName.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -343,7 +343,7 @@ namespace GEM_XGem300Pro
             }
             else if (bState != 0 && bState != 1)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -411,11 +411,11 @@ namespace GEM_XGem300Pro
             }
             else if (nID < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nState != 0 && nState != 1)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -435,41 +435,41 @@ namespace GEM_XGem300Pro
             }
             else if (sCmd == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sCmd.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psCpName == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnCpAck == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psCpName.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnCpAck.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullString(nCount, psCpName) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullString(nCount, psCpName) == Global.EHI_INVALID_PARAMETER)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullLong(nCount, pnCpAck) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullLong(nCount, pnCpAck) == Global.EHI_INVALID_PARAMETER)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -516,29 +516,29 @@ namespace GEM_XGem300Pro
             }
             else if (nMode != 1 && nMode != 2 && nMode != 3)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid == null)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nSize < 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nSize > 0)
             {
                 if (baBody == null)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (baBody.Length != nSize)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -564,49 +564,49 @@ namespace GEM_XGem300Pro
             }
             else if (nMode != 1 && nMode != 2 && nMode != 3)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMdln == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sSoftRev == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -615,21 +615,21 @@ namespace GEM_XGem300Pro
                     long nLen = 0;
                     // IsParamNamesLength runs first, so the names array is sized against the
                     // per-code counts before any content checks are made.
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -656,37 +656,37 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (pnEcIds == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psEcVals == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnEcIds.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psEcVals.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullLong(nCount, pnEcIds) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullLong(nCount, pnEcIds) == Global.EHI_INVALID_PARAMETER)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullString(nCount, psEcVals) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullString(nCount, psEcVals) == Global.EHI_INVALID_PARAMETER)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (RangeCheck(pnEcIds) < 0)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -712,7 +712,7 @@ namespace GEM_XGem300Pro
             {
                 if (value < 0)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                     break;
                 }
             }
@@ -733,21 +733,21 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psPpids == null)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psPpids.Length < nCount)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMETER)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -774,21 +774,21 @@ namespace GEM_XGem300Pro
             }
             else if (nCount < 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psPpids == null)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psPpids.Length < nCount)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
-                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMENTER)
+                else if (Global.IsNullString(nCount, psPpids) == Global.EHI_INVALID_PARAMETER)
                 {
-                    iRet = Global.EHI_INVALID_PARAMENTER;
+                    iRet = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
@@ -813,60 +813,60 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMdln == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sSoftRev == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     long nLen = 0;
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -892,15 +892,15 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nLength < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -920,64 +920,64 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sMdln == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (sSoftRev == null)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount < 0)
             {
-                nResult = Global.EHI_INVALID_PARAMENTER;
+                nResult = Global.EHI_INVALID_PARAMETER;
             }
             else if (nCount > 0)
             {
                 if (psCCode == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psParamNames == null)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (psCCode.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else if (pnParamCount.Length < nCount)
                 {
-                    nResult = Global.EHI_INVALID_PARAMENTER;
+                    nResult = Global.EHI_INVALID_PARAMETER;
                 }
                 else
                 {
                     long nLen = 0;
-                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMENTER)
+                    if (Global.IsParamNamesLength(pnParamCount, psParamNames, ref nLen) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nCount, psCCode) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullLong(nCount, pnParamCount) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
-                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMENTER)
+                    else if (Global.IsNullString(nLen, psParamNames) == Global.EHI_INVALID_PARAMETER)
                     {
-                        nResult = Global.EHI_INVALID_PARAMENTER;
+                        nResult = Global.EHI_INVALID_PARAMETER;
                     }
                     else
                     {
@@ -1003,11 +1003,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1027,11 +1027,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {
@@ -1051,11 +1051,11 @@ namespace GEM_XGem300Pro
             }
             else if (sPpid == null)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else if (sPpid.CompareTo("") == 0)
             {
-                iRet = Global.EHI_INVALID_PARAMENTER;
+                iRet = Global.EHI_INVALID_PARAMETER;
             }
             else
             {

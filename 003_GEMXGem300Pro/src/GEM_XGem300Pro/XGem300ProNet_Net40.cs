@@ -20,8 +20,8 @@ namespace GEM_XGem300Pro
             // The checks run in order and stop at the first failure. The missing Gem object is
             // reported before any input fault, so a null ID with no Gem object gives -10009.
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJReqCommand(nCommand, sPJobID);
@@ -42,8 +42,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJReqGetJob");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJReqGetJob(sPJobID);
@@ -90,12 +90,12 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJReqCreate");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlOrder != 1 && nMtrlOrder != 2 && nMtrlOrder != 3) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlOrder != 1 && nMtrlOrder != 2 && nMtrlOrder != 3) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 // A material count of zero skips every array check, so null material and slot
@@ -104,36 +104,36 @@ namespace GEM_XGem300Pro
                 {
                     // Each null test comes before the Length test on the same array. Reading
                     // Length first would throw on a null array instead of returning -10020.
-                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
                     // Slot info is required only for format 13. For format 14 a null psSlotInfo
                     // passes and is forwarded.
-                    if (nMtrlFormat == 13 && psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (nMtrlFormat == 13 && psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
                     // The arrays may be longer than the count. For example, a count of 3 with an
                     // array of length 5 passes, but an array of length 2 fails. Entries past the
                     // count are not checked here.
-                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (nMtrlFormat == 13 && psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
+                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (nMtrlFormat == 13 && psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
                     // The emptiness check runs after the length check, so it only looks at entries
                     // that exist within the first nMtrlCount.
-                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                    if (nMtrlFormat == 13 && Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (nMtrlFormat == 13 && Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 // A null recipe ID is rejected, but an empty one is not, unlike the job ID.
-                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     // As with materials, a parameter count of zero lets null name and value arrays
                     // through unchecked.
                     if (nRcpParCount > 0)
                     {
-                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (psRcpParValue.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                        if (Global.IsNullString(nRcpParCount, psRcpParValue) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (psRcpParValue.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (Global.IsNullString(nRcpParCount, psRcpParValue) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                     }
 
                     // nRcpMethod is forwarded without any range check.
@@ -168,33 +168,33 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJRspVerify");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nPJobCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nPJobCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 // A job count of zero allows psPJobID to be null.
                 if (nPJobCount > 0)
                 {
-                    if (psPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psPJobID.Length < nPJobCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullString(nPJobCount, psPJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (psPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psPJobID.Length < nPJobCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullString(nPJobCount, psPJobID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 // Job array faults jump straight to the exit label, so an invalid nResult is
                 // reported only when the job list has already passed.
-                if (nResult != 0 && nResult != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-                else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (nResult != 0 && nResult != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+                else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     // The error codes and error texts must both hold at least nErrCount entries.
                     // Each list is checked for empty entries within that count.
                     if (nErrCount > 0)
                     {
-                        if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
-                        if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                        if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                     }
 
                     lRes = m_pXGemProc.PJRspVerify(nMsgID, nPJobCount, psPJobID, nResult, nErrCount, pnErrCode, psErrText);
@@ -218,8 +218,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJSetState");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJSetState(sPJobID, nState);
@@ -240,8 +240,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJSettingUpCompt");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJSettingUpCompt(sPJobID);
@@ -284,7 +284,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobID(nObjID, nIndex, ref psPJobID);
@@ -305,7 +305,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobState");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobState(nObjID, nIndex, ref pnState);
@@ -326,7 +326,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobAutoStart");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobAutoStart(nObjID, nIndex, ref pnAutoStart);
@@ -347,7 +347,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobMtrlOrder");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobMtrlOrder(nObjID, nIndex, ref pnMtrlOrder);
@@ -368,7 +368,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobMtrlFormat");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobMtrlFormat(nObjID, nIndex, ref pnMtrlFormat);
@@ -389,7 +389,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobCarrierCount");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobCarrierCount(nObjID, nIndex, ref pnCount);
@@ -414,18 +414,18 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobCarrier");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 // Only null and length are checked. The output arrays may hold empty or null
                 // entries on entry. A count of zero lets null arrays through.
                 if (nCount > 0)
                 {
-                    if (psCarrierID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psCarrierID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psSlotInfo.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
+                    if (psCarrierID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psCarrierID.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psSlotInfo.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
                 }
 
                 lRes = m_pXGemProc.GetPRJobCarrier(nObjID, nIndex, nCount, ref psCarrierID, ref psSlotInfo);
@@ -448,7 +448,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobRcpID");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobRcpID(nObjID, nIndex, ref psRcpID);
@@ -470,7 +470,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobRcpParamCount");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobRcpParamCount(nObjID, nIndex, ref pnCount);
@@ -495,16 +495,16 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobRcpParam");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psRcpParName.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psRcpParValue.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
+                    if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psRcpParName.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psRcpParValue.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
                 }
 
                 lRes = m_pXGemProc.GetPRJobRcpParam(nObjID, nIndex, nCount, ref psRcpParName, ref psRcpParValue);
@@ -527,7 +527,7 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobClose");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 lRes = m_pXGemProc.GetPRJobClose(nObjID);
@@ -548,8 +548,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJDelJobInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJDelJobInfo(sPJobID);
@@ -594,37 +594,37 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJSetJobInfo");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 // Slot info is required only for format 13, as in PJReqCreate.
                 if (nMtrlCount > 0)
                 {
-                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (nMtrlFormat == 13 && psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (nMtrlFormat == 13 && psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                    if (nMtrlFormat == 13 && Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (nMtrlFormat == 13 && psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (nMtrlFormat == 13 && psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (nMtrlFormat == 13 && Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 // A null recipe ID is rejected, but an empty one is accepted.
-                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     if (nRcpParCount > 0)
                     {
-                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParVal == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (psRcpParVal.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                        if (Global.IsNullString(nRcpParCount, psRcpParVal) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParVal == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (psRcpParVal.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (Global.IsNullString(nRcpParCount, psRcpParVal) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                     }
 
                     lRes = m_pXGemProc.PJSetJobInfo(
@@ -653,8 +653,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJSettingUpStart");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.PJSettingUpStart(sPJobID);
@@ -679,20 +679,20 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJRspCommand");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 // A count of zero allows both error arrays to be null.
                 if (nErrCount > 0)
                 {
-                    if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.PJRspCommand(nMsgID, nCommand, sPJobID, nResult, nErrCount, pnErrCode, psErrText);
@@ -718,19 +718,19 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJRspSetRcpVariable");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nErrCount > 0)
                 {
-                    if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
-                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                    if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 lRes = m_pXGemProc.PJRspSetRcpVariable(nMsgID, sPJobID, nResult, nErrCount, pnErrCode, psErrText);
@@ -757,29 +757,29 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJRspSetStartMethod");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nPJobCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nPJobCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nPJobCount > 0)
                 {
-                    if (psPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psPJobID.Length < nPJobCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullString(nPJobCount, psPJobID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (psPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psPJobID.Length < nPJobCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullString(nPJobCount, psPJobID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
                 // Job array faults jump straight to the exit label, so error list faults are
                 // reported only when the job list has already passed.
-                if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (nErrCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     if (nErrCount > 0)
                     {
-                        if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
-                        if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (pnErrCode == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psErrText == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (pnErrCode.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (psErrText.Length < nErrCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullLong(nErrCount, pnErrCode) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                        if (Global.IsNullString(nErrCount, psErrText) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                     }
 
                     lRes = m_pXGemProc.PJRspSetStartMethod(nMsgID, nPJobCount, psPJobID, nResult, nErrCount, pnErrCode, psErrText);
@@ -830,39 +830,39 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJReqCreateEx");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlOrder != 1 && nMtrlOrder != 2 && nMtrlOrder != 3) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlOrder != 1 && nMtrlOrder != 2 && nMtrlOrder != 3) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nMtrlCount > 0)
                 {
-                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
                     // Unlike PJReqCreate, a null slot array is rejected here even for format 14.
-                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
-                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     if (nRcpParCount > 0)
                     {
-                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (pnRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (pnRcpParValue.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (pnRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (pnRcpParValue.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                         // Long values are tested with IsNullLong instead of the string check,
                         // within the first nRcpParCount entries.
-                        if (Global.IsNullLong(nRcpParCount, pnRcpParValue) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                        if (Global.IsNullLong(nRcpParCount, pnRcpParValue) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
                     }
 
                     lRes = m_pXGemProc.PJReqCreateEx(
@@ -894,16 +894,16 @@ namespace GEM_XGem300Pro
             AccessData("XGem.GetPRJobRcpParamEx");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (nObjID < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nCount > 0)
                 {
-                    if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (pnRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psRcpParName.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (pnRcpParValue.Length < nCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
+                    if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (pnRcpParValue == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psRcpParName.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (pnRcpParValue.Length < nCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
                 }
 
                 lRes = m_pXGemProc.GetPRJobRcpParamEx(nObjID, nIndex, nCount, ref psRcpParName, ref pnRcpParValue);
@@ -933,35 +933,35 @@ namespace GEM_XGem300Pro
             AccessData("XGem.PJSetJobInfoEx");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+            else if (sPJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sPJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (nMtrlFormat != 13 && nMtrlFormat != 14) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nAutoStart != 0 && nAutoStart != 1) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (nMtrlCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
             else
             {
                 if (nMtrlCount > 0)
                 {
-                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                    if (Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (psMtrlID == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psSlotInfo == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                    if (psMtrlID.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (psSlotInfo.Length < nMtrlCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                    if (Global.IsNullString(nMtrlCount, psMtrlID) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                    if (Global.IsNullString(nMtrlCount, psSlotInfo) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
                 }
 
-                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMENTER; }
+                if (sRcpID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+                else if (nRcpParCount < 0) { lRes = Global.EHI_INVALID_PARAMETER; }
                 else
                 {
                     if (nRcpParCount > 0)
                     {
-                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (pnRcpParVal == null) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
-                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (pnRcpParVal.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; }
-                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
-                        if (Global.IsNullLong(nRcpParCount, pnRcpParVal) == Global.EHI_INVALID_PARAMENTER) { lRes = Global.EHI_INVALID_PARAMENTER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
+                        if (psRcpParName == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (pnRcpParVal == null) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Input parameter is null. */
+                        if (psRcpParName.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (pnRcpParVal.Length < nRcpParCount) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; }
+                        if (Global.IsNullString(nRcpParCount, psRcpParName) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* String parameter is empty. */
+                        if (Global.IsNullLong(nRcpParCount, pnRcpParVal) == Global.EHI_INVALID_PARAMETER) { lRes = Global.EHI_INVALID_PARAMETER; goto XGEM_PJ_EXIT; } /* Long parameter is empty. */
                     }
 
                     lRes = m_pXGemProc.PJSetJobInfoEx(
@@ -988,12 +988,12 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJReqCommand");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else if (nCommand != 1 && nCommand != 2 && nCommand != 3 && nCommand != 4 &&
-                        nCommand != 5 && nCommand != 6 && nCommand != 7 && nCommand != 8) { lRes = Global.EHI_INVALID_PARAMENTER; }
-            else if (sCPName == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCPVal == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+                        nCommand != 5 && nCommand != 6 && nCommand != 7 && nCommand != 8) { lRes = Global.EHI_INVALID_PARAMETER; }
+            else if (sCPName == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCPVal == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqCommand(sCJobID, nCommand, sCPName, sCPVal);
@@ -1014,8 +1014,8 @@ namespace GEM_XGem300Pro
             AccessData("XGem.CJReqGetJob");
 
             if (m_pXGemProc == null) { lRes = Global.EHI_NOT_INITIALIZED; /* Gem does not exist. */ }
-            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
-            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMENTER; /* Input parameter is null. */ }
+            else if (sCJobID == null) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
+            else if (sCJobID.CompareTo("") == 0) { lRes = Global.EHI_INVALID_PARAMETER; /* Input parameter is null. */ }
             else
             {
                 lRes = m_pXGemProc.CJReqGetJob(sCJobID);

@@ -6,6 +6,6 @@ namespace GEM_XGem300Pro
     enum _eErrIdx
     {
         eNOT_INIT_DRIVER = Global.EHI_NOT_INITIALIZED,
-        eInvalidParam = Global.EHI_INVALID_PARAMENTER
+        eInvalidParam = Global.EHI_INVALID_PARAMETER
     }
 }
