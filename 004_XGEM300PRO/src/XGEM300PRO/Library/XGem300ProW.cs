@@ -588,21 +588,21 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMCommStateChanged(int nState)
         {
-            OnGEMCommStateChanged handler1 = OnGEMCommStateChanged;
-            if (handler1 != null)
+            OnGEMCommStateChanged handler = OnGEMCommStateChanged;
+            if (handler != null)
             {
                 // Handlers run in subscription order on the calling thread. An exception thrown by
                 // one handler stops the rest and propagates back to this method's caller.
-                handler1(nState);
+                handler(nState);
             }
         }
 
         private void Fire_GEMControlStateChanged(int nState)
         {
-            OnGEMControlStateChanged handler1 = OnGEMControlStateChanged;
-            if (handler1 != null)
+            OnGEMControlStateChanged handler = OnGEMControlStateChanged;
+            if (handler != null)
             {
-                handler1(nState);
+                handler(nState);
             }
         }
 
@@ -612,28 +612,28 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMErrorEvent(string sInterfaceName, int nErrorCode)
         {
-            OnGEMErrorEvent handler1 = OnGEMErrorEvent;
-            if (handler1 != null)
+            OnGEMErrorEvent handler = OnGEMErrorEvent;
+            if (handler != null)
             {
-                handler1(sInterfaceName, nErrorCode);
+                handler(sInterfaceName, nErrorCode);
             }
         }
 
         private void Fire_GEMNotifyPerformanceWarning(int nLevel)
         {
-            OnGEMNotifyPerformanceWarning handler1 = OnGEMNotifyPerformanceWarning;
-            if (handler1 != null)
+            OnGEMNotifyPerformanceWarning handler = OnGEMNotifyPerformanceWarning;
+            if (handler != null)
             {
-                handler1(nLevel);
+                handler(nLevel);
             }
         }
 
         private void Fire_GEMReportedEvent(int nEventID)
         {
-            OnGEMReportedEvent handler1 = OnGEMReportedEvent;
-            if (handler1 != null)
+            OnGEMReportedEvent handler = OnGEMReportedEvent;
+            if (handler != null)
             {
-                handler1(nEventID);
+                handler(nEventID);
             }
         }
 
@@ -643,19 +643,19 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqDateTime(int nMsgId, string sSystemTime)
         {
-            OnGEMReqDateTime handler1 = OnGEMReqDateTime;
-            if (handler1 != null)
+            OnGEMReqDateTime handler = OnGEMReqDateTime;
+            if (handler != null)
             {
-                handler1(nMsgId, sSystemTime);
+                handler(nMsgId, sSystemTime);
             }
         }
 
         private void Fire_GEMReqGetDateTime(int nMsgId)
         {
-            OnGEMReqGetDateTime handler1 = OnGEMReqGetDateTime;
-            if (handler1 != null)
+            OnGEMReqGetDateTime handler = OnGEMReqGetDateTime;
+            if (handler != null)
             {
-                handler1(nMsgId);
+                handler(nMsgId);
             }
         }
 
@@ -664,55 +664,55 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqOffline(int nMsgId, int nFromState, int nToState)
         {
-            OnGEMReqOffline handler1 = OnGEMReqOffline;
-            if (handler1 != null)
+            OnGEMReqOffline handler = OnGEMReqOffline;
+            if (handler != null)
             {
-                handler1(nMsgId, nFromState, nToState);
+                handler(nMsgId, nFromState, nToState);
             }
         }
 
         private void Fire_GEMReqOnline(int nMsgId, int nFromState, int nToState)
         {
-            OnGEMReqOnline handler1 = OnGEMReqOnline;
-            if (handler1 != null)
+            OnGEMReqOnline handler = OnGEMReqOnline;
+            if (handler != null)
             {
-                handler1(nMsgId, nFromState, nToState);
+                handler(nMsgId, nFromState, nToState);
             }
         }
 
         private void Fire_GEMReqPP(int nMsgId, string sPpid)
         {
-            OnGEMReqPP handler1 = OnGEMReqPP;
-            if (handler1 != null)
+            OnGEMReqPP handler = OnGEMReqPP;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid);
+                handler(nMsgId, sPpid);
             }
         }
 
         private void Fire_GEMReqPPEx(int nMsgId, string sPpid, string sRecipePath)
         {
-            OnGEMReqPPEx handler1 = OnGEMReqPPEx;
-            if (handler1 != null)
+            OnGEMReqPPEx handler = OnGEMReqPPEx;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid, sRecipePath);
+                handler(nMsgId, sPpid, sRecipePath);
             }
         }
 
         private void Fire_GEMReqPPFmt(int nMsgId, string sPpid)
         {
-            OnGEMReqPPFmt handler1 = OnGEMReqPPFmt;
-            if (handler1 != null)
+            OnGEMReqPPFmt handler = OnGEMReqPPFmt;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid);
+                handler(nMsgId, sPpid);
             }
         }
 
         private void Fire_GEMReqPPList(int nMsgId)
         {
-            OnGEMReqPPList handler1 = OnGEMReqPPList;
-            if (handler1 != null)
+            OnGEMReqPPList handler = OnGEMReqPPList;
+            if (handler != null)
             {
-                handler1(nMsgId);
+                handler(nMsgId);
             }
         }
 
@@ -722,82 +722,82 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqPPLoadInquire(int nMsgId, string sPpid, int nLength)
         {
-            OnGEMReqPPLoadInquire handler1 = OnGEMReqPPLoadInquire;
-            if (handler1 != null)
+            OnGEMReqPPLoadInquire handler = OnGEMReqPPLoadInquire;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid, nLength);
+                handler(nMsgId, sPpid, nLength);
             }
         }
 
         private void Fire_GEMReqPPSendEx(int nMsgId, string sPpid, string sRecipePath)
         {
-            OnGEMReqPPSendEx handler1 = OnGEMReqPPSendEx;
-            if (handler1 != null)
+            OnGEMReqPPSendEx handler = OnGEMReqPPSendEx;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid, sRecipePath);
+                handler(nMsgId, sPpid, sRecipePath);
             }
         }
 
         private void Fire_GEMRspGetDateTime(string sSystemTime)
         {
-            OnGEMRspGetDateTime handler1 = OnGEMRspGetDateTime;
-            if (handler1 != null)
+            OnGEMRspGetDateTime handler = OnGEMRspGetDateTime;
+            if (handler != null)
             {
-                handler1(sSystemTime);
+                handler(sSystemTime);
             }
         }
 
         private void Fire_GEMRspPPEx(string sPpid, string sRecipePath)
         {
-            OnGEMRspPPEx handler1 = OnGEMRspPPEx;
-            if (handler1 != null)
+            OnGEMRspPPEx handler = OnGEMRspPPEx;
+            if (handler != null)
             {
-                handler1(sPpid, sRecipePath);
+                handler(sPpid, sRecipePath);
             }
         }
 
         private void Fire_GEMRspPPFmtSend(string sPpid, int nResult)
         {
-            OnGEMRspPPFmtSend handler1 = OnGEMRspPPFmtSend;
-            if (handler1 != null)
+            OnGEMRspPPFmtSend handler = OnGEMRspPPFmtSend;
+            if (handler != null)
             {
-                handler1(sPpid, nResult);
+                handler(sPpid, nResult);
             }
         }
 
         private void Fire_GEMRspPPFmtVerification(string sPpid, int nResult)
         {
-            OnGEMRspPPFmtVerification handler1 = OnGEMRspPPFmtVerification;
-            if (handler1 != null)
+            OnGEMRspPPFmtVerification handler = OnGEMRspPPFmtVerification;
+            if (handler != null)
             {
-                handler1(sPpid, nResult);
+                handler(sPpid, nResult);
             }
         }
 
         private void Fire_GEMRspPPLoadInquire(string sPpid, int nResult)
         {
-            OnGEMRspPPLoadInquire handler1 = OnGEMRspPPLoadInquire;
-            if (handler1 != null)
+            OnGEMRspPPLoadInquire handler = OnGEMRspPPLoadInquire;
+            if (handler != null)
             {
-                handler1(sPpid, nResult);
+                handler(sPpid, nResult);
             }
         }
 
         private void Fire_GEMRspPPSend(string sPpid, int nResult)
         {
-            OnGEMRspPPSend handler1 = OnGEMRspPPSend;
-            if (handler1 != null)
+            OnGEMRspPPSend handler = OnGEMRspPPSend;
+            if (handler != null)
             {
-                handler1(sPpid, nResult);
+                handler(sPpid, nResult);
             }
         }
 
         private void Fire_GEMRspPPSendEx(string sPpid, string sRecipePath, int nResult)
         {
-            OnGEMRspPPSendEx handler1 = OnGEMRspPPSendEx;
-            if (handler1 != null)
+            OnGEMRspPPSendEx handler = OnGEMRspPPSendEx;
+            if (handler != null)
             {
-                handler1(sPpid, sRecipePath, nResult);
+                handler(sPpid, sRecipePath, nResult);
             }
         }
 
@@ -807,10 +807,10 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMSecondaryMsgReceived(int nS, int nF, int nSysbyte, string sParam1, string sParam2, string sParam3)
         {
-            OnGEMSecondaryMsgReceived handler1 = OnGEMSecondaryMsgReceived;
-            if (handler1 != null)
+            OnGEMSecondaryMsgReceived handler = OnGEMSecondaryMsgReceived;
+            if (handler != null)
             {
-                handler1(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
+                handler(nS, nF, nSysbyte, sParam1, sParam2, sParam3);
             }
         }
 
@@ -820,19 +820,19 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMSpoolStateChanged(int nState, int nLoadState, int nUnloadState, string sFullTime, int nMaxTransmit, int nMsgNum, int nTotalNum, int nTransmitFail)
         {
-            OnGEMSpoolStateChanged handler1 = OnGEMSpoolStateChanged;
-            if (handler1 != null)
+            OnGEMSpoolStateChanged handler = OnGEMSpoolStateChanged;
+            if (handler != null)
             {
-                handler1(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
+                handler(nState, nLoadState, nUnloadState, sFullTime, nMaxTransmit, nMsgNum, nTotalNum, nTransmitFail);
             }
         }
 
         private void Fire_GEMTerminalMessage(int nTid, string sMsg)
         {
-            OnGEMTerminalMessage handler1 = OnGEMTerminalMessage;
-            if (handler1 != null)
+            OnGEMTerminalMessage handler = OnGEMTerminalMessage;
+            if (handler != null)
             {
-                handler1(nTid, sMsg);
+                handler(nTid, sMsg);
             }
         }
 
@@ -842,19 +842,19 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_SECSMessageReceived(int nObjectID, int nStream, int nFunction, int nSysbyte)
         {
-            OnSECSMessageReceived handler1 = OnSECSMessageReceived;
-            if (handler1 != null)
+            OnSECSMessageReceived handler = OnSECSMessageReceived;
+            if (handler != null)
             {
-                handler1(nObjectID, nStream, nFunction, nSysbyte);
+                handler(nObjectID, nStream, nFunction, nSysbyte);
             }
         }
 
         private void Fire_XGEMStateEvent(int nState)
         {
-            OnXGEMStateEvent handler1 = OnXGEMStateEvent;
-            if (handler1 != null)
+            OnXGEMStateEvent handler = OnXGEMStateEvent;
+            if (handler != null)
             {
-                handler1(nState);
+                handler(nState);
             }
         }
 
@@ -864,19 +864,19 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReportedEvent2(int nEventID, int nSysbyte)
         {
-            OnGEMReportedEvent2 handler1 = OnGEMReportedEvent2;
-            if (handler1 != null)
+            OnGEMReportedEvent2 handler = OnGEMReportedEvent2;
+            if (handler != null)
             {
-                handler1(nEventID, nSysbyte);
+                handler(nEventID, nSysbyte);
             }
         }
 
         private void Fire_RecvSignal(string sFrom, string sSignal, int nObjectID)
         {
-            OnRecvSignal handler1 = OnRecvSignal;
-            if (handler1 != null)
+            OnRecvSignal handler = OnRecvSignal;
+            if (handler != null)
             {
-                handler1(sFrom, sSignal, nObjectID);
+                handler(sFrom, sSignal, nObjectID);
             }
         }
 
@@ -886,64 +886,64 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqEnhancedPPSend(int nMsgId, string sPpPath, string sPpid, int nLength, string sVersion)
         {
-            OnGEMReqEnhancedPPSend handler1 = OnGEMReqEnhancedPPSend;
-            if (handler1 != null)
+            OnGEMReqEnhancedPPSend handler = OnGEMReqEnhancedPPSend;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpPath, sPpid, nLength, sVersion);
+                handler(nMsgId, sPpPath, sPpid, nLength, sVersion);
             }
         }
 
         private void Fire_GEMRspEnhancedPPSend(string sPpid, int nResult)
         {
-            OnGEMRspEnhancedPPSend handler1 = OnGEMRspEnhancedPPSend;
-            if (handler1 != null)
+            OnGEMRspEnhancedPPSend handler = OnGEMRspEnhancedPPSend;
+            if (handler != null)
             {
-                handler1(sPpid, nResult);
+                handler(sPpid, nResult);
             }
         }
 
         private void Fire_GEMReqEnhancedPP(int nMsgId, string sPpid)
         {
-            OnGEMReqEnhancedPP handler1 = OnGEMReqEnhancedPP;
-            if (handler1 != null)
+            OnGEMReqEnhancedPP handler = OnGEMReqEnhancedPP;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid);
+                handler(nMsgId, sPpid);
             }
         }
 
         private void Fire_GEMRspEnhancedPP(int nResult, string sPpPath, string sPpid, int nLength, string sVersion)
         {
-            OnGEMRspEnhancedPP handler1 = OnGEMRspEnhancedPP;
-            if (handler1 != null)
+            OnGEMRspEnhancedPP handler = OnGEMRspEnhancedPP;
+            if (handler != null)
             {
-                handler1(nResult, sPpPath, sPpid, nLength, sVersion);
+                handler(nResult, sPpPath, sPpid, nLength, sVersion);
             }
         }
 
         private void Fire_GEMReqEnhancedPPList(int nMsgId)
         {
-            OnGEMReqEnhancedPPList handler1 = OnGEMReqEnhancedPPList;
-            if (handler1 != null)
+            OnGEMReqEnhancedPPList handler = OnGEMReqEnhancedPPList;
+            if (handler != null)
             {
-                handler1(nMsgId);
+                handler(nMsgId);
             }
         }
 
         private void Fire_CMSAccessModeStateChanged(string sLocID, int nState)
         {
-            OnCMSAccessModeStateChanged handler1 = OnCMSAccessModeStateChanged;
-            if (handler1 != null)
+            OnCMSAccessModeStateChanged handler = OnCMSAccessModeStateChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState);
+                handler(sLocID, nState);
             }
         }
 
         private void Fire_CMSAssociationStateChanged(string sLocID, int nState)
         {
-            OnCMSAssociationStateChanged handler1 = OnCMSAssociationStateChanged;
-            if (handler1 != null)
+            OnCMSAssociationStateChanged handler = OnCMSAssociationStateChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState);
+                handler(sLocID, nState);
             }
         }
 
@@ -953,127 +953,127 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CMSCancelAllCarrierOut()
         {
-            OnCMSCancelAllCarrierOut handler1 = OnCMSCancelAllCarrierOut;
-            if (handler1 != null)
+            OnCMSCancelAllCarrierOut handler = OnCMSCancelAllCarrierOut;
+            if (handler != null)
             {
-                handler1();
+                handler();
             }
         }
 
         private void Fire_CMSCarrierAccessStatusChanged(string sLocID, int nState, string sCarrierID)
         {
-            OnCMSCarrierAccessStatusChanged handler1 = OnCMSCarrierAccessStatusChanged;
-            if (handler1 != null)
+            OnCMSCarrierAccessStatusChanged handler = OnCMSCarrierAccessStatusChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState, sCarrierID);
+                handler(sLocID, nState, sCarrierID);
             }
         }
 
         private void Fire_CMSCarrierDeleted(string sCarrierID)
         {
-            OnCMSCarrierDeleted handler1 = OnCMSCarrierDeleted;
-            if (handler1 != null)
+            OnCMSCarrierDeleted handler = OnCMSCarrierDeleted;
+            if (handler != null)
             {
-                handler1(sCarrierID);
+                handler(sCarrierID);
             }
         }
 
         private void Fire_CMSCarrierIDStatusChanged(string sLocID, int nState, string sCarrierID)
         {
-            OnCMSCarrierIDStatusChanged handler1 = OnCMSCarrierIDStatusChanged;
-            if (handler1 != null)
+            OnCMSCarrierIDStatusChanged handler = OnCMSCarrierIDStatusChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState, sCarrierID);
+                handler(sLocID, nState, sCarrierID);
             }
         }
 
         private void Fire_CMSCarrierIDVerifyDisplay(string sLocID, string sCarrierID, int nType, int nResult)
         {
-            OnCMSCarrierIDVerifyDisplay handler1 = OnCMSCarrierIDVerifyDisplay;
-            if (handler1 != null)
+            OnCMSCarrierIDVerifyDisplay handler = OnCMSCarrierIDVerifyDisplay;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nType, nResult);
+                handler(sLocID, sCarrierID, nType, nResult);
             }
         }
 
         private void Fire_CMSCarrierInStart(string sLocID, string sCarrierID)
         {
-            OnCMSCarrierInStart handler1 = OnCMSCarrierInStart;
-            if (handler1 != null)
+            OnCMSCarrierInStart handler = OnCMSCarrierInStart;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID);
+                handler(sLocID, sCarrierID);
             }
         }
 
         private void Fire_CMSCarrierReCreated(string sLocID, string sCarrierID)
         {
-            OnCMSCarrierReCreated handler1 = OnCMSCarrierReCreated;
-            if (handler1 != null)
+            OnCMSCarrierReCreated handler = OnCMSCarrierReCreated;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID);
+                handler(sLocID, sCarrierID);
             }
         }
 
         private void Fire_CMSCarrierVerifyFailed(int nVerifyType, string sLocID, string sCarrierID, int nFailReason)
         {
-            OnCMSCarrierVerifyFailed handler1 = OnCMSCarrierVerifyFailed;
-            if (handler1 != null)
+            OnCMSCarrierVerifyFailed handler = OnCMSCarrierVerifyFailed;
+            if (handler != null)
             {
-                handler1(nVerifyType, sLocID, sCarrierID, nFailReason);
+                handler(nVerifyType, sLocID, sCarrierID, nFailReason);
             }
         }
 
         private void Fire_CMSReqCancelCarrier(int nMsgId, string sLocID, string sCarrierID)
         {
-            OnCMSReqCancelCarrier handler1 = OnCMSReqCancelCarrier;
-            if (handler1 != null)
+            OnCMSReqCancelCarrier handler = OnCMSReqCancelCarrier;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID);
+                handler(nMsgId, sLocID, sCarrierID);
             }
         }
 
         private void Fire_CMSReqCancelCarrierAtPort(int nMsgId, string sLocID)
         {
-            OnCMSReqCancelCarrierAtPort handler1 = OnCMSReqCancelCarrierAtPort;
-            if (handler1 != null)
+            OnCMSReqCancelCarrierAtPort handler = OnCMSReqCancelCarrierAtPort;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID);
+                handler(nMsgId, sLocID);
             }
         }
 
         private void Fire_CMSReqCancelCarrierOut(int nMsgId, string sCarrierID)
         {
-            OnCMSReqCancelCarrierOut handler1 = OnCMSReqCancelCarrierOut;
-            if (handler1 != null)
+            OnCMSReqCancelCarrierOut handler = OnCMSReqCancelCarrierOut;
+            if (handler != null)
             {
-                handler1(nMsgId, sCarrierID);
+                handler(nMsgId, sCarrierID);
             }
         }
 
         private void Fire_CMSReqCarrierIn(int nMsgId, string sLocID, string sCarrierID)
         {
-            OnCMSReqCarrierIn handler1 = OnCMSReqCarrierIn;
-            if (handler1 != null)
+            OnCMSReqCarrierIn handler = OnCMSReqCarrierIn;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID);
+                handler(nMsgId, sLocID, sCarrierID);
             }
         }
 
         private void Fire_CMSReqCarrierOut(int nMsgId, string sLocID, string sCarrierID)
         {
-            OnCMSReqCarrierOut handler1 = OnCMSReqCarrierOut;
-            if (handler1 != null)
+            OnCMSReqCarrierOut handler = OnCMSReqCarrierOut;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID);
+                handler(nMsgId, sLocID, sCarrierID);
             }
         }
 
         private void Fire_CMSReqCarrierRelease(int nMsgId, string sLocID, string sCarrierID)
         {
-            OnCMSReqCarrierRelease handler1 = OnCMSReqCarrierRelease;
-            if (handler1 != null)
+            OnCMSReqCarrierRelease handler = OnCMSReqCarrierRelease;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID);
+                handler(nMsgId, sLocID, sCarrierID);
             }
         }
 
@@ -1083,10 +1083,10 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CMSReqCarrierTagReadData(int nMsgId, string sLocID, string sCarrierID, string sDataSeg, int nLength)
         {
-            OnCMSReqCarrierTagReadData handler1 = OnCMSReqCarrierTagReadData;
-            if (handler1 != null)
+            OnCMSReqCarrierTagReadData handler = OnCMSReqCarrierTagReadData;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
+                handler(nMsgId, sLocID, sCarrierID, sDataSeg, nLength);
             }
         }
 
@@ -1096,109 +1096,109 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CMSReqCarrierTagWriteData(int nMsgId, string sLocID, string sCarrierID, string sDataSeg, int nLength, string sData)
         {
-            OnCMSReqCarrierTagWriteData handler1 = OnCMSReqCarrierTagWriteData;
-            if (handler1 != null)
+            OnCMSReqCarrierTagWriteData handler = OnCMSReqCarrierTagWriteData;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
+                handler(nMsgId, sLocID, sCarrierID, sDataSeg, nLength, sData);
             }
         }
 
         private void Fire_CMSReqChangeServiceStatus(int nMsgId, string sLocID, int nState)
         {
-            OnCMSReqChangeServiceStatus handler1 = OnCMSReqChangeServiceStatus;
-            if (handler1 != null)
+            OnCMSReqChangeServiceStatus handler = OnCMSReqChangeServiceStatus;
+            if (handler != null)
             {
-                handler1(nMsgId, sLocID, nState);
+                handler(nMsgId, sLocID, nState);
             }
         }
 
         private void Fire_CMSReservationStateChanged(string sLocID, int nState)
         {
-            OnCMSReservationStateChanged handler1 = OnCMSReservationStateChanged;
-            if (handler1 != null)
+            OnCMSReservationStateChanged handler = OnCMSReservationStateChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState);
+                handler(sLocID, nState);
             }
         }
 
         private void Fire_CMSRspBind(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspBind handler1 = OnCMSRspBind;
-            if (handler1 != null)
+            OnCMSRspBind handler = OnCMSRspBind;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspCancelBind(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspCancelBind handler1 = OnCMSRspCancelBind;
-            if (handler1 != null)
+            OnCMSRspCancelBind handler = OnCMSRspCancelBind;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspCancelCarrier(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspCancelCarrier handler1 = OnCMSRspCancelCarrier;
-            if (handler1 != null)
+            OnCMSRspCancelCarrier handler = OnCMSRspCancelCarrier;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspCarrierIn(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspCarrierIn handler1 = OnCMSRspCarrierIn;
-            if (handler1 != null)
+            OnCMSRspCarrierIn handler = OnCMSRspCarrierIn;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspCarrierOut(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspCarrierOut handler1 = OnCMSRspCarrierOut;
-            if (handler1 != null)
+            OnCMSRspCarrierOut handler = OnCMSRspCarrierOut;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspCarrierReCreate(string sLocID, string sCarrierID, int nResult)
         {
-            OnCMSRspCarrierReCreate handler1 = OnCMSRspCarrierReCreate;
-            if (handler1 != null)
+            OnCMSRspCarrierReCreate handler = OnCMSRspCarrierReCreate;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nResult);
+                handler(sLocID, sCarrierID, nResult);
             }
         }
 
         private void Fire_CMSRspChangeAccess(int nMode, string sLocID, int nResult)
         {
-            OnCMSRspChangeAccess handler1 = OnCMSRspChangeAccess;
-            if (handler1 != null)
+            OnCMSRspChangeAccess handler = OnCMSRspChangeAccess;
+            if (handler != null)
             {
-                handler1(nMode, sLocID, nResult);
+                handler(nMode, sLocID, nResult);
             }
         }
 
         private void Fire_CMSRspChangeServiceStatus(string sLocID, int nState, int nResult)
         {
-            OnCMSRspChangeServiceStatus handler1 = OnCMSRspChangeServiceStatus;
-            if (handler1 != null)
+            OnCMSRspChangeServiceStatus handler = OnCMSRspChangeServiceStatus;
+            if (handler != null)
             {
-                handler1(sLocID, nState, nResult);
+                handler(sLocID, nState, nResult);
             }
         }
 
         private void Fire_CMSSlotMapStatusChanged(string sLocID, int nState, string sCarrierID)
         {
-            OnCMSSlotMapStatusChanged handler1 = OnCMSSlotMapStatusChanged;
-            if (handler1 != null)
+            OnCMSSlotMapStatusChanged handler = OnCMSSlotMapStatusChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState, sCarrierID);
+                handler(sLocID, nState, sCarrierID);
             }
         }
 
@@ -1208,10 +1208,10 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CMSSlotMapVerifyDisplay(string sLocID, string sCarrierID, int nType, string sSlotMap, string sRealMap, int nResult)
         {
-            OnCMSSlotMapVerifyDisplay handler1 = OnCMSSlotMapVerifyDisplay;
-            if (handler1 != null)
+            OnCMSSlotMapVerifyDisplay handler = OnCMSSlotMapVerifyDisplay;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
+                handler(sLocID, sCarrierID, nType, sSlotMap, sRealMap, nResult);
             }
         }
 
@@ -1221,136 +1221,136 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CMSSuIntPtrateCountChanged(string sCarrierID, int nSubstCount)
         {
-            OnCMSSubstrateCountChanged handler1 = OnCMSSubstrateCountChanged;
-            if (handler1 != null)
+            OnCMSSubstrateCountChanged handler = OnCMSSubstrateCountChanged;
+            if (handler != null)
             {
-                handler1(sCarrierID, nSubstCount);
+                handler(sCarrierID, nSubstCount);
             }
         }
 
         private void Fire_CMSTransferStateChanged(string sLocID, int nState)
         {
-            OnCMSTransferStateChanged handler1 = OnCMSTransferStateChanged;
-            if (handler1 != null)
+            OnCMSTransferStateChanged handler = OnCMSTransferStateChanged;
+            if (handler != null)
             {
-                handler1(sLocID, nState);
+                handler(sLocID, nState);
             }
         }
 
         private void Fire_CMSUsageChanged(string sCarrierID, string sUsage)
         {
-            OnCMSUsageChanged handler1 = OnCMSUsageChanged;
-            if (handler1 != null)
+            OnCMSUsageChanged handler = OnCMSUsageChanged;
+            if (handler != null)
             {
-                handler1(sCarrierID, sUsage);
+                handler(sCarrierID, sUsage);
             }
         }
 
         private void Fire_PJDeleted(string sPJobID)
         {
-            OnPJDeleted handler1 = OnPJDeleted;
-            if (handler1 != null)
+            OnPJDeleted handler = OnPJDeleted;
+            if (handler != null)
             {
-                handler1(sPJobID);
+                handler(sPJobID);
             }
         }
 
         private void Fire_PJManualStartDisplay(string sPJobID)
         {
-            OnPJManualStartDisplay handler1 = OnPJManualStartDisplay;
-            if (handler1 != null)
+            OnPJManualStartDisplay handler = OnPJManualStartDisplay;
+            if (handler != null)
             {
-                handler1(sPJobID);
+                handler(sPJobID);
             }
         }
 
         private void Fire_PJReqCommand(int nMsgId, string sPJobID, int nCommand)
         {
-            OnPJReqCommand handler1 = OnPJReqCommand;
-            if (handler1 != null)
+            OnPJReqCommand handler = OnPJReqCommand;
+            if (handler != null)
             {
-                handler1(nMsgId, sPJobID, nCommand);
+                handler(nMsgId, sPJobID, nCommand);
             }
         }
 
         private void Fire_PJReqSetMtrlOrder(int nMsgId, int nMtrlOrder)
         {
-            OnPJReqSetMtrlOrder handler1 = OnPJReqSetMtrlOrder;
-            if (handler1 != null)
+            OnPJReqSetMtrlOrder handler = OnPJReqSetMtrlOrder;
+            if (handler != null)
             {
-                handler1(nMsgId, nMtrlOrder);
+                handler(nMsgId, nMtrlOrder);
             }
         }
 
         private void Fire_PJRspCommand(string sPRJobID, int nCommand, int nResult)
         {
-            OnPJRspCommand handler1 = OnPJRspCommand;
-            if (handler1 != null)
+            OnPJRspCommand handler = OnPJRspCommand;
+            if (handler != null)
             {
-                handler1(sPRJobID, nCommand, nResult);
+                handler(sPRJobID, nCommand, nResult);
             }
         }
 
         private void Fire_PJRspCreate(string sPJobID, int nResult)
         {
-            OnPJRspCreate handler1 = OnPJRspCreate;
-            if (handler1 != null)
+            OnPJRspCreate handler = OnPJRspCreate;
+            if (handler != null)
             {
-                handler1(sPJobID, nResult);
+                handler(sPJobID, nResult);
             }
         }
 
         private void Fire_PJSettingUpStart(string sPJobID)
         {
-            OnPJSettingUpStart handler1 = OnPJSettingUpStart;
-            if (handler1 != null)
+            OnPJSettingUpStart handler = OnPJSettingUpStart;
+            if (handler != null)
             {
-                handler1(sPJobID);
+                handler(sPJobID);
             }
         }
 
         private void Fire_PJStateChanged(string sPJobID, int nState)
         {
-            OnPJStateChanged handler1 = OnPJStateChanged;
-            if (handler1 != null)
+            OnPJStateChanged handler = OnPJStateChanged;
+            if (handler != null)
             {
-                handler1(sPJobID, nState);
+                handler(sPJobID, nState);
             }
         }
 
         private void Fire_CJDeleted(string sCJobID)
         {
-            OnCJDeleted handler1 = OnCJDeleted;
-            if (handler1 != null)
+            OnCJDeleted handler = OnCJDeleted;
+            if (handler != null)
             {
-                handler1(sCJobID);
+                handler(sCJobID);
             }
         }
 
         private void Fire_CJGetHOQJob(string sCJobID)
         {
-            OnCJGetHOQJob handler1 = OnCJGetHOQJob;
-            if (handler1 != null)
+            OnCJGetHOQJob handler = OnCJGetHOQJob;
+            if (handler != null)
             {
-                handler1(sCJobID);
+                handler(sCJobID);
             }
         }
 
         private void Fire_CJHOQJobChanged(string sCJobID)
         {
-            OnCJHOQJobChanged handler1 = OnCJHOQJobChanged;
-            if (handler1 != null)
+            OnCJHOQJobChanged handler = OnCJHOQJobChanged;
+            if (handler != null)
             {
-                handler1(sCJobID);
+                handler(sCJobID);
             }
         }
 
         private void Fire_CJManualStartDisplay(string sCJobID)
         {
-            OnCJManualStartDisplay handler1 = OnCJManualStartDisplay;
-            if (handler1 != null)
+            OnCJManualStartDisplay handler = OnCJManualStartDisplay;
+            if (handler != null)
             {
-                handler1(sCJobID);
+                handler(sCJobID);
             }
         }
 
@@ -1359,64 +1359,64 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CJReqCommand(int nMsgId, string sCJobID, int nCommand, string sCPName, string sCPVal)
         {
-            OnCJReqCommand handler1 = OnCJReqCommand;
-            if (handler1 != null)
+            OnCJReqCommand handler = OnCJReqCommand;
+            if (handler != null)
             {
-                handler1(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
+                handler(nMsgId, sCJobID, nCommand, sCPName, sCPVal);
             }
         }
 
         private void Fire_CJRspCommand(string sCJobID, int nCommand, int nResult)
         {
-            OnCJRspCommand handler1 = OnCJRspCommand;
-            if (handler1 != null)
+            OnCJRspCommand handler = OnCJRspCommand;
+            if (handler != null)
             {
-                handler1(sCJobID, nCommand, nResult);
+                handler(sCJobID, nCommand, nResult);
             }
         }
 
         private void Fire_CJRspCreate(string sCJobID, int nResult)
         {
-            OnCJRspCreate handler1 = OnCJRspCreate;
-            if (handler1 != null)
+            OnCJRspCreate handler = OnCJRspCreate;
+            if (handler != null)
             {
-                handler1(sCJobID, nResult);
+                handler(sCJobID, nResult);
             }
         }
 
         private void Fire_CJRspHOQJob(string sCJobID, int nResult)
         {
-            OnCJRspHOQJob handler1 = OnCJRspHOQJob;
-            if (handler1 != null)
+            OnCJRspHOQJob handler = OnCJRspHOQJob;
+            if (handler != null)
             {
-                handler1(sCJobID, nResult);
+                handler(sCJobID, nResult);
             }
         }
 
         private void Fire_CJRspSelect(string sCJobID, int nResult)
         {
-            OnCJRspSelect handler1 = OnCJRspSelect;
-            if (handler1 != null)
+            OnCJRspSelect handler = OnCJRspSelect;
+            if (handler != null)
             {
-                handler1(sCJobID, nResult);
+                handler(sCJobID, nResult);
             }
         }
 
         private void Fire_CJStateChanged(string sCJobID, int nState)
         {
-            OnCJStateChanged handler1 = OnCJStateChanged;
-            if (handler1 != null)
+            OnCJStateChanged handler = OnCJStateChanged;
+            if (handler != null)
             {
-                handler1(sCJobID, nState);
+                handler(sCJobID, nState);
             }
         }
 
         private void Fire_STSBatchLocStateChanged(string sBatchLocID, int nState)
         {
-            OnSTSBatchLocStateChanged handler1 = OnSTSBatchLocStateChanged;
-            if (handler1 != null)
+            OnSTSBatchLocStateChanged handler = OnSTSBatchLocStateChanged;
+            if (handler != null)
             {
-                handler1(sBatchLocID, nState);
+                handler(sBatchLocID, nState);
             }
         }
 
@@ -1426,73 +1426,73 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_STSConfirmDisplay(string sSubstLocID, string sSuIntPtrateID, string sReadSubstID)
         {
-            OnSTSConfirmDisplay handler1 = OnSTSConfirmDisplay;
-            if (handler1 != null)
+            OnSTSConfirmDisplay handler = OnSTSConfirmDisplay;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, sReadSubstID);
+                handler(sSubstLocID, sSuIntPtrateID, sReadSubstID);
             }
         }
 
         private void Fire_STSConfirmFailed(string sSubstLocID, string sSuIntPtrateID)
         {
-            OnSTSConfirmFailed handler1 = OnSTSConfirmFailed;
-            if (handler1 != null)
+            OnSTSConfirmFailed handler = OnSTSConfirmFailed;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID);
+                handler(sSubstLocID, sSuIntPtrateID);
             }
         }
 
         private void Fire_STSConfirmSucceeded(string sSubstLocID, string sSuIntPtrateID, string sReadSubstID)
         {
-            OnSTSConfirmSucceeded handler1 = OnSTSConfirmSucceeded;
-            if (handler1 != null)
+            OnSTSConfirmSucceeded handler = OnSTSConfirmSucceeded;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, sReadSubstID);
+                handler(sSubstLocID, sSuIntPtrateID, sReadSubstID);
             }
         }
 
         private void Fire_STSProcessingChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
         {
-            OnSTSProcessingChanged handler1 = OnSTSProcessingChanged;
-            if (handler1 != null)
+            OnSTSProcessingChanged handler = OnSTSProcessingChanged;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nState);
+                handler(sSubstLocID, sSuIntPtrateID, nState);
             }
         }
 
         private void Fire_STSReadingChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
         {
-            OnSTSReadingChanged handler1 = OnSTSReadingChanged;
-            if (handler1 != null)
+            OnSTSReadingChanged handler = OnSTSReadingChanged;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nState);
+                handler(sSubstLocID, sSuIntPtrateID, nState);
             }
         }
 
         private void Fire_STSReqCancelSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
         {
-            OnSTSReqCancelSubstrate handler1 = OnSTSReqCancelSubstrate;
-            if (handler1 != null)
+            OnSTSReqCancelSubstrate handler = OnSTSReqCancelSubstrate;
+            if (handler != null)
             {
-                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+                handler(nMsgId, sSubstLocID, sSuIntPtrateID);
             }
         }
 
         private void Fire_STSReqCreateSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
         {
-            OnSTSReqCreateSubstrate handler1 = OnSTSReqCreateSubstrate;
-            if (handler1 != null)
+            OnSTSReqCreateSubstrate handler = OnSTSReqCreateSubstrate;
+            if (handler != null)
             {
-                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+                handler(nMsgId, sSubstLocID, sSuIntPtrateID);
             }
         }
 
         private void Fire_STSReqDeleteSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID)
         {
-            OnSTSReqDeleteSubstrate handler1 = OnSTSReqDeleteSubstrate;
-            if (handler1 != null)
+            OnSTSReqDeleteSubstrate handler = OnSTSReqDeleteSubstrate;
+            if (handler != null)
             {
-                handler1(nMsgId, sSubstLocID, sSuIntPtrateID);
+                handler(nMsgId, sSubstLocID, sSuIntPtrateID);
             }
         }
 
@@ -1502,46 +1502,46 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_STSReqUpdateSuIntPtrate(int nMsgId, string sSubstLocID, string sSuIntPtrateID, int nSubstType, int nTransportState, int nProcessingState)
         {
-            OnSTSReqUpdateSubstrate handler1 = OnSTSReqUpdateSubstrate;
-            if (handler1 != null)
+            OnSTSReqUpdateSubstrate handler = OnSTSReqUpdateSubstrate;
+            if (handler != null)
             {
-                handler1(nMsgId, sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
+                handler(nMsgId, sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
             }
         }
 
         private void Fire_STSRspCancelSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
         {
-            OnSTSRspCancelSubstrate handler1 = OnSTSRspCancelSubstrate;
-            if (handler1 != null)
+            OnSTSRspCancelSubstrate handler = OnSTSRspCancelSubstrate;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+                handler(sSubstLocID, sSuIntPtrateID, nResult);
             }
         }
 
         private void Fire_STSRspCreateSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
         {
-            OnSTSRspCreateSubstrate handler1 = OnSTSRspCreateSubstrate;
-            if (handler1 != null)
+            OnSTSRspCreateSubstrate handler = OnSTSRspCreateSubstrate;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+                handler(sSubstLocID, sSuIntPtrateID, nResult);
             }
         }
 
         private void Fire_STSRspDeleteSuIntPtrate(string sSubstLocID, string sSuIntPtrateID, int nResult)
         {
-            OnSTSRspDeleteSubstrate handler1 = OnSTSRspDeleteSubstrate;
-            if (handler1 != null)
+            OnSTSRspDeleteSubstrate handler = OnSTSRspDeleteSubstrate;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nResult);
+                handler(sSubstLocID, sSuIntPtrateID, nResult);
             }
         }
 
         private void Fire_STSSubstLocStateChanged(string sSubstLocID, int nState)
         {
-            OnSTSSubstLocStateChanged handler1 = OnSTSSubstLocStateChanged;
-            if (handler1 != null)
+            OnSTSSubstLocStateChanged handler = OnSTSSubstLocStateChanged;
+            if (handler != null)
             {
-                handler1(sSubstLocID, nState);
+                handler(sSubstLocID, nState);
             }
         }
 
@@ -1551,28 +1551,28 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_STSSuIntPtrateCreated(string sSubstLocID, string sSuIntPtrateID, int nSubstType, int nTransportState, int nProcessingState)
         {
-            OnSTSSubstrateCreated handler1 = OnSTSSubstrateCreated;
-            if (handler1 != null)
+            OnSTSSubstrateCreated handler = OnSTSSubstrateCreated;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
+                handler(sSubstLocID, sSuIntPtrateID, nSubstType, nTransportState, nProcessingState);
             }
         }
 
         private void Fire_STSSuIntPtrateDeleted(string sSuIntPtrateID)
         {
-            OnSTSSubstrateDeleted handler1 = OnSTSSubstrateDeleted;
-            if (handler1 != null)
+            OnSTSSubstrateDeleted handler = OnSTSSubstrateDeleted;
+            if (handler != null)
             {
-                handler1(sSuIntPtrateID);
+                handler(sSuIntPtrateID);
             }
         }
 
         private void Fire_STSTransportChanged(string sSubstLocID, string sSuIntPtrateID, int nState)
         {
-            OnSTSTransportChanged handler1 = OnSTSTransportChanged;
-            if (handler1 != null)
+            OnSTSTransportChanged handler = OnSTSTransportChanged;
+            if (handler != null)
             {
-                handler1(sSubstLocID, sSuIntPtrateID, nState);
+                handler(sSubstLocID, sSuIntPtrateID, nState);
             }
         }
 
@@ -1581,10 +1581,10 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_EPTStateChanged(string sEPTTrackerID, int nState, string sTaskName)
         {
-            OnEPTStateChanged handler1 = OnEPTStateChanged;
-            if (handler1 != null)
+            OnEPTStateChanged handler = OnEPTStateChanged;
+            if (handler != null)
             {
-                handler1(sEPTTrackerID, nState, sTaskName);
+                handler(sEPTTrackerID, nState, sTaskName);
             }
         }
 
@@ -1595,28 +1595,28 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMECVChanged(int nCount, nint pnEcIds, nint psVals)
         {
-            OnGEMECVChanged handler1 = OnGEMECVChanged;
-            if (handler1 != null)
+            OnGEMECVChanged handler = OnGEMECVChanged;
+            if (handler != null)
             {
-                handler1(nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
+                handler(nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
             }
         }
 
         private void Fire_GEMReqChangeECV(int nMsgId, int nCount, nint pnEcIds, nint psVals)
         {
-            OnGEMReqChangeECV handler1 = OnGEMReqChangeECV;
-            if (handler1 != null)
+            OnGEMReqChangeECV handler = OnGEMReqChangeECV;
+            if (handler != null)
             {
-                handler1(nMsgId, nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
+                handler(nMsgId, nCount, ReadInts(pnEcIds, nCount), ReadStrings(psVals, nCount));
             }
         }
 
         private void Fire_GEMReqPPDelete(int nMsgId, int nCount, nint psPpid)
         {
-            OnGEMReqPPDelete handler1 = OnGEMReqPPDelete;
-            if (handler1 != null)
+            OnGEMReqPPDelete handler = OnGEMReqPPDelete;
+            if (handler != null)
             {
-                handler1(nMsgId, nCount, ReadStrings(psPpid, nCount));
+                handler(nMsgId, nCount, ReadStrings(psPpid, nCount));
             }
         }
 
@@ -1626,21 +1626,21 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqPPFmtSend(int nMsgId, string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames)
         {
-            OnGEMReqPPFmtSend handler1 = OnGEMReqPPFmtSend;
-            if (handler1 != null)
+            OnGEMReqPPFmtSend handler = OnGEMReqPPFmtSend;
+            if (handler != null)
             {
                 int[] pnCount = ReadInts(pnParamCount, nCount);
-                handler1(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
+                handler(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
             }
         }
 
         private void Fire_GEMReqPPFmtSend2(int nMsgId, string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames, nint psParamValues)
         {
-            OnGEMReqPPFmtSend2 handler1 = OnGEMReqPPFmtSend2;
-            if (handler1 != null)
+            OnGEMReqPPFmtSend2 handler = OnGEMReqPPFmtSend2;
+            if (handler != null)
             {
                 int[] pnCount = ReadInts(pnParamCount, nCount);
-                handler1(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
+                handler(nMsgId, sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
             }
         }
 
@@ -1649,165 +1649,165 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_GEMReqPPSend(int nMsgId, string sPpid, int nLength, nint pbBody)
         {
-            OnGEMReqPPSend handler1 = OnGEMReqPPSend;
-            if (handler1 != null)
+            OnGEMReqPPSend handler = OnGEMReqPPSend;
+            if (handler != null)
             {
-                handler1(nMsgId, sPpid, ReadBytes(pbBody, nLength));
+                handler(nMsgId, sPpid, ReadBytes(pbBody, nLength));
             }
         }
 
         private void Fire_GEMReqRemoteCommand(int nMsgId, string sRcmd, int nCount, nint psNames, nint psVals)
         {
-            OnGEMReqRemoteCommand handler1 = OnGEMReqRemoteCommand;
-            if (handler1 != null)
+            OnGEMReqRemoteCommand handler = OnGEMReqRemoteCommand;
+            if (handler != null)
             {
-                handler1(nMsgId, sRcmd, nCount, ReadStrings(psNames, nCount), ReadStrings(psVals, nCount));
+                handler(nMsgId, sRcmd, nCount, ReadStrings(psNames, nCount), ReadStrings(psVals, nCount));
             }
         }
 
         private void Fire_GEMRspAllECInfo(int lCount, nint plVid, nint psName, nint psValue, nint psDefault, nint psMin, nint psMax, nint psUnit)
         {
-            OnGEMRspAllECInfo handler1 = OnGEMRspAllECInfo;
-            if (handler1 != null)
+            OnGEMRspAllECInfo handler = OnGEMRspAllECInfo;
+            if (handler != null)
             {
-                handler1(lCount, ReadInts(plVid, lCount), ReadStrings(psName, lCount), ReadStrings(psValue, lCount), ReadStrings(psDefault, lCount), ReadStrings(psMin, lCount), ReadStrings(psMax, lCount), ReadStrings(psUnit, lCount));
+                handler(lCount, ReadInts(plVid, lCount), ReadStrings(psName, lCount), ReadStrings(psValue, lCount), ReadStrings(psDefault, lCount), ReadStrings(psMin, lCount), ReadStrings(psMax, lCount), ReadStrings(psUnit, lCount));
             }
         }
 
         private void Fire_GEMRspLoopback(int nCount, nint pnAbs)
         {
-            OnGEMRspLoopback handler1 = OnGEMRspLoopback;
-            if (handler1 != null)
+            OnGEMRspLoopback handler = OnGEMRspLoopback;
+            if (handler != null)
             {
-                handler1(nCount, ReadInts(pnAbs, nCount));
+                handler(nCount, ReadInts(pnAbs, nCount));
             }
         }
 
         private void Fire_GEMRspPP(string sPpid, int nLength, nint pbBody)
         {
-            OnGEMRspPP handler1 = OnGEMRspPP;
-            if (handler1 != null)
+            OnGEMRspPP handler = OnGEMRspPP;
+            if (handler != null)
             {
-                handler1(sPpid, ReadBytes(pbBody, nLength));
+                handler(sPpid, ReadBytes(pbBody, nLength));
             }
         }
 
         private void Fire_GEMRspPPFmt(string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames)
         {
-            OnGEMRspPPFmt handler1 = OnGEMRspPPFmt;
-            if (handler1 != null)
+            OnGEMRspPPFmt handler = OnGEMRspPPFmt;
+            if (handler != null)
             {
                 int[] pnCount = ReadInts(pnParamCount, nCount);
-                handler1(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
+                handler(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()));
             }
         }
 
         private void Fire_GEMRspPPFmt2(string sPpid, string sMdln, string sSoftRev, int nCount, nint psCCode, nint pnParamCount, nint psParamNames, nint psParamValues)
         {
-            OnGEMRspPPFmt2 handler1 = OnGEMRspPPFmt2;
-            if (handler1 != null)
+            OnGEMRspPPFmt2 handler = OnGEMRspPPFmt2;
+            if (handler != null)
             {
                 int[] pnCount = ReadInts(pnParamCount, nCount);
-                handler1(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
+                handler(sPpid, sMdln, sSoftRev, nCount, ReadStrings(psCCode, nCount), pnCount, ReadStrings(psParamNames, pnCount.Sum()), ReadStrings(psParamValues, pnCount.Sum()));
             }
         }
 
         private void Fire_GEMTerminalMultiMessage(int nTid, int nCount, nint psMsg)
         {
-            OnGEMTerminalMultiMessage handler1 = OnGEMTerminalMultiMessage;
-            if (handler1 != null)
+            OnGEMTerminalMultiMessage handler = OnGEMTerminalMultiMessage;
+            if (handler != null)
             {
-                handler1(nTid, nCount, ReadStrings(psMsg, nCount));
+                handler(nTid, nCount, ReadStrings(psMsg, nCount));
             }
         }
 
         private void Fire_GEMReqEnhancedPPDelete(int nMsgId, int nCount, nint psPpIDs)
         {
-            OnGEMReqEnhancedPPDelete handler1 = OnGEMReqEnhancedPPDelete;
-            if (handler1 != null)
+            OnGEMReqEnhancedPPDelete handler = OnGEMReqEnhancedPPDelete;
+            if (handler != null)
             {
-                handler1(nMsgId, nCount, ReadStrings(psPpIDs, nCount));
+                handler(nMsgId, nCount, ReadStrings(psPpIDs, nCount));
             }
         }
 
         private void Fire_CMSCarrierVerifySucceeded(int nVerifyType, string sLocID, string sCarrierID, string sSlotMap, int nCount, nint psLotID, nint psSubstrateID, string sUsage)
         {
-            OnCMSCarrierVerifySucceeded handler1 = OnCMSCarrierVerifySucceeded;
-            if (handler1 != null)
+            OnCMSCarrierVerifySucceeded handler = OnCMSCarrierVerifySucceeded;
+            if (handler != null)
             {
-                handler1(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
+                handler(nVerifyType, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
             }
         }
 
         private void Fire_CMSReqChangeAccess(int nMsgId, int nMode, int nCount, nint psLocID)
         {
-            OnCMSReqChangeAccess handler1 = OnCMSReqChangeAccess;
-            if (handler1 != null)
+            OnCMSReqChangeAccess handler = OnCMSReqChangeAccess;
+            if (handler != null)
             {
-                handler1(nMsgId, nMode, nCount, ReadStrings(psLocID, nCount));
+                handler(nMsgId, nMode, nCount, ReadStrings(psLocID, nCount));
             }
         }
 
         private void Fire_CMSRspProceedCarrier(string sLocID, string sCarrierID, int nCount, nint psLotID, nint psSubstrateID, string sUsage, int nResult)
         {
-            OnCMSRspProceedCarrier handler1 = OnCMSRspProceedCarrier;
-            if (handler1 != null)
+            OnCMSRspProceedCarrier handler = OnCMSRspProceedCarrier;
+            if (handler != null)
             {
-                handler1(sLocID, sCarrierID, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage, nResult);
+                handler(sLocID, sCarrierID, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage, nResult);
             }
         }
 
         private void Fire_CMSServiceReceived(int nService, string sLocID, string sCarrierID, string sSlotMap, int nCount, nint psLotID, nint psSubstrateID, string sUsage)
         {
-            OnCMSServiceReceived handler1 = OnCMSServiceReceived;
-            if (handler1 != null)
+            OnCMSServiceReceived handler = OnCMSServiceReceived;
+            if (handler != null)
             {
-                handler1(nService, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
+                handler(nService, sLocID, sCarrierID, sSlotMap, nCount, ReadStrings(psLotID, nCount), ReadStrings(psSubstrateID, nCount), sUsage);
             }
         }
 
         private void Fire_PJCreated(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint psRcpParValue)
         {
-            OnPJCreated handler1 = OnPJCreated;
-            if (handler1 != null)
+            OnPJCreated handler = OnPJCreated;
+            if (handler != null)
             {
-                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
+                handler(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
             }
         }
 
         private void Fire_PJCreatedEx(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint pnRcpParValue)
         {
-            OnPJCreatedEx handler1 = OnPJCreatedEx;
-            if (handler1 != null)
+            OnPJCreatedEx handler = OnPJCreatedEx;
+            if (handler != null)
             {
-                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
+                handler(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
             }
         }
 
         private void Fire_PJReqSetRecipeVariable(int nMsgId, string sPJobID, int nRcpCount, nint psRcpParName, nint psRcpParValue)
         {
-            OnPJReqSetRecipeVariable handler1 = OnPJReqSetRecipeVariable;
-            if (handler1 != null)
+            OnPJReqSetRecipeVariable handler = OnPJReqSetRecipeVariable;
+            if (handler != null)
             {
-                handler1(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadStrings(psRcpParValue, nRcpCount));
+                handler(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadStrings(psRcpParValue, nRcpCount));
             }
         }
 
         private void Fire_PJReqSetRecipeVariableEx(int nMsgId, string sPJobID, int nRcpCount, nint psRcpParName, nint pnRcpParValue)
         {
-            OnPJReqSetRecipeVariableEx handler1 = OnPJReqSetRecipeVariableEx;
-            if (handler1 != null)
+            OnPJReqSetRecipeVariableEx handler = OnPJReqSetRecipeVariableEx;
+            if (handler != null)
             {
-                handler1(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadInts(pnRcpParValue, nRcpCount));
+                handler(nMsgId, sPJobID, nRcpCount, ReadStrings(psRcpParName, nRcpCount), ReadInts(pnRcpParValue, nRcpCount));
             }
         }
 
         private void Fire_PJReqSetStartMethod(int nMsgId, int nPJobCount, nint psPJobID, int nProcessStart)
         {
-            OnPJReqSetStartMethod handler1 = OnPJReqSetStartMethod;
-            if (handler1 != null)
+            OnPJReqSetStartMethod handler = OnPJReqSetStartMethod;
+            if (handler != null)
             {
-                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessStart);
+                handler(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessStart);
             }
         }
 
@@ -1818,59 +1818,59 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_PJReqVerify(int nMsgId, int nPJobCount, nint psPJobID, nint pnMtrlFormat, nint pnAutoStart, nint pnMtrlOrder, nint pnMtrlCount, nint psMtrlID, nint psSlotInfo, nint pnRcpMethod, nint psRcpID, nint pnRcpParCount, nint psRcpParName, nint psRcpParValue)
         {
-            OnPJReqVerify handler1 = OnPJReqVerify;
-            if (handler1 != null)
+            OnPJReqVerify handler = OnPJReqVerify;
+            if (handler != null)
             {
                 int[] pnMtrl = ReadInts(pnMtrlCount, nPJobCount);
                 int[] pnRcpPar = ReadInts(pnRcpParCount, nPJobCount);
-                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadStrings(psRcpParValue, pnRcpPar));
+                handler(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadStrings(psRcpParValue, pnRcpPar));
             }
         }
 
         private void Fire_PJReqVerifyEx(int nMsgId, int nPJobCount, nint psPJobID, nint pnMtrlFormat, nint pnAutoStart, nint pnMtrlOrder, nint pnMtrlCount, nint psMtrlID, nint psSlotInfo, nint pnRcpMethod, nint psRcpID, nint pnRcpParCount, nint psRcpParName, nint pnRcpParValue)
         {
-            OnPJReqVerifyEx handler1 = OnPJReqVerifyEx;
-            if (handler1 != null)
+            OnPJReqVerifyEx handler = OnPJReqVerifyEx;
+            if (handler != null)
             {
                 int[] pnMtrl = ReadInts(pnMtrlCount, nPJobCount);
                 int[] pnRcpPar = ReadInts(pnRcpParCount, nPJobCount);
-                handler1(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadInts(pnRcpParValue, pnRcpPar));
+                handler(nMsgId, nPJobCount, ReadStrings(psPJobID, nPJobCount), ReadInts(pnMtrlFormat, nPJobCount), ReadInts(pnAutoStart, nPJobCount), ReadInts(pnMtrlOrder, nPJobCount), pnMtrl, ReadStrings(psMtrlID, pnMtrl), ReadStrings(psSlotInfo, pnMtrl), ReadInts(pnRcpMethod, nPJobCount), ReadStrings(psRcpID, nPJobCount), pnRcpPar, ReadStrings(psRcpParName, pnRcpPar), ReadInts(pnRcpParValue, pnRcpPar));
             }
         }
 
         private void Fire_PJRspGetAllJobID(int nPJobCount, nint psPJobID)
         {
-            OnPJRspGetAllJobID handler1 = OnPJRspGetAllJobID;
-            if (handler1 != null)
+            OnPJRspGetAllJobID handler = OnPJRspGetAllJobID;
+            if (handler != null)
             {
-                handler1(nPJobCount, ReadStrings(psPJobID, nPJobCount));
+                handler(nPJobCount, ReadStrings(psPJobID, nPJobCount));
             }
         }
 
         private void Fire_PJRspGetJob(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint psRcpParValue)
         {
-            OnPJRspGetJob handler1 = OnPJRspGetJob;
-            if (handler1 != null)
+            OnPJRspGetJob handler = OnPJRspGetJob;
+            if (handler != null)
             {
-                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
+                handler(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadStrings(psRcpParValue, nRcpParCount));
             }
         }
 
         private void Fire_PJRspGetJobEx(string sPJobID, int nMtrlFormat, int nAutoStart, int nMtrlOrder, int nMtrlCount, nint psMtrlID, nint psSlotInfo, int nRcpMethod, string sRcpID, int nRcpParCount, nint psRcpParName, nint pnRcpParValue)
         {
-            OnPJRspGetJobEx handler1 = OnPJRspGetJobEx;
-            if (handler1 != null)
+            OnPJRspGetJobEx handler = OnPJRspGetJobEx;
+            if (handler != null)
             {
-                handler1(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
+                handler(sPJobID, nMtrlFormat, nAutoStart, nMtrlOrder, nMtrlCount, ReadStrings(psMtrlID, nMtrlCount), ReadStrings(psSlotInfo, nMtrlCount), nRcpMethod, sRcpID, nRcpParCount, ReadStrings(psRcpParName, nRcpParCount), ReadInts(pnRcpParValue, nRcpParCount));
             }
         }
 
         private void Fire_CJCreated(string sCJobID, int nStartMethod, int nCountPRJob, nint psPRJobID)
         {
-            OnCJCreated handler1 = OnCJCreated;
-            if (handler1 != null)
+            OnCJCreated handler = OnCJCreated;
+            if (handler != null)
             {
-                handler1(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob));
+                handler(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob));
             }
         }
 
@@ -1879,28 +1879,28 @@ namespace XGEM300PRO.Library
         /// </summary>
         private void Fire_CJReqVerify(int nMsgId, string sCJobID, int nCarrierCount, nint psCarrierID, int nPJobCount, nint psPJobID, int nProcessOrderMgmt, int nStartMethod)
         {
-            OnCJReqVerify handler1 = OnCJReqVerify;
-            if (handler1 != null)
+            OnCJReqVerify handler = OnCJReqVerify;
+            if (handler != null)
             {
-                handler1(nMsgId, sCJobID, nCarrierCount, ReadStrings(psCarrierID, nCarrierCount), nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessOrderMgmt, nStartMethod);
+                handler(nMsgId, sCJobID, nCarrierCount, ReadStrings(psCarrierID, nCarrierCount), nPJobCount, ReadStrings(psPJobID, nPJobCount), nProcessOrderMgmt, nStartMethod);
             }
         }
 
         private void Fire_CJRspGetAllJobID(int nCountCJob, nint psCJobID)
         {
-            OnCJRspGetAllJobID handler1 = OnCJRspGetAllJobID;
-            if (handler1 != null)
+            OnCJRspGetAllJobID handler = OnCJRspGetAllJobID;
+            if (handler != null)
             {
-                handler1(nCountCJob, ReadStrings(psCJobID, nCountCJob));
+                handler(nCountCJob, ReadStrings(psCJobID, nCountCJob));
             }
         }
 
         private void Fire_CJRspGetJob(string sCJobID, int nStartMethod, int nCountPRJob, nint psPRJobID, int nResult)
         {
-            OnCJRspGetJob handler1 = OnCJRspGetJob;
-            if (handler1 != null)
+            OnCJRspGetJob handler = OnCJRspGetJob;
+            if (handler != null)
             {
-                handler1(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob), nResult);
+                handler(sCJobID, nStartMethod, nCountPRJob, ReadStrings(psPRJobID, nCountPRJob), nResult);
             }
         }
 
