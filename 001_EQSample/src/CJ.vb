@@ -127,7 +127,7 @@ Public Class CJ
         Else
             ' The timestamp is 24-hour time with milliseconds. For example, 2:05:09.123 PM gives
             ' "[14:05:09 123] ".
-            Dim msg As String = DateTime.Now.ToString("[HH:mm:ss fff] ") & String.Format(format)
+            Dim msg As String = DateTime.Now.ToString("[HH:mm:ss fff] ") & format
 
             Me.m_lstMsg.Items.Add(msg)
 
