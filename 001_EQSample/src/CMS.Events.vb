@@ -263,10 +263,10 @@ Partial Public Class CMS
         Dim ErrorCount As Long
         Dim nRet As Long
         Dim nCount2 As Long
-        ' Both psLocID(0) and psLocID(1) are read whatever nCount says, so the host must send at
-        ' least two locations. With fewer, this line throws before any response goes out. The
-        ' reply count nCount2 is fixed at 1 rather than taken from nCount.
-        nCount2 = 1 : ErrorCount = 2 : sLocID(0) = psLocID(0) : ErrorCode(0) = 10 : ErrorText(0) = "this is error 1" : sLocID(1) = psLocID(1) : ErrorCode(1) = 20 : ErrorText(1) = "this is error 2"
+        ' psLocID(0) is always read; psLocID(1) is read only when the host sent a second
+        ' location, otherwise sLocID(1) is sent empty. The reply count nCount2 is fixed at 1
+        ' rather than taken from nCount.
+        nCount2 = 1 : ErrorCount = 2 : sLocID(0) = psLocID(0) : ErrorCode(0) = 10 : ErrorText(0) = "this is error 1" : sLocID(1) = If(psLocID.Length > 1, psLocID(1), "") : ErrorCode(1) = 20 : ErrorText(1) = "this is error 2"
         nRet = m_MainForm.m_XGem.CMSRspChangeAccess(nMsgId, nMode, nCount2, ErrorCount, sLocID, ErrorCode, ErrorText)
         If (nRet = 0) Then
             AddMessage("[EQ ==> XGEM] Send Response Change Access successfully")
