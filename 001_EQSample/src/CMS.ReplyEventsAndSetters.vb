@@ -570,6 +570,7 @@ Partial Public Class CMS
                 ' An index at or beyond the stored count returns without reading; with no stored
                 ' carriers every index returns here.
                 If (nIndex >= nCount) Then
+                    m_MainForm.m_XGem.GetCarrierClose(hData)
                     Return
                 End If
 
@@ -608,6 +609,7 @@ Partial Public Class CMS
             AddMessage("[EQ ==> XGEM] CMSGetAllCarrierInfo Successfully.(Count : " & nCount & ") (" & nErr & ")")
             If nErr = 0 Then
                 If (nIndex >= nCount) Then
+                    m_MainForm.m_XGem.GetCarrierClose(hData)
                     Return
                 End If
 
@@ -645,6 +647,7 @@ Partial Public Class CMS
             AddMessage("[EQ ==> XGEM] CMSGetAllCarrierInfo Successfully.(Count : " & nCount & ") (" & nErr & ")")
             If nErr = 0 Then
                 If (nIndex >= nCount) Then
+                    m_MainForm.m_XGem.GetCarrierClose(hData)
                     Return
                 End If
 
