@@ -26,6 +26,7 @@ Partial Public Class CMS
                 ' The index is zero-based, so with a count of 3 only 0 to 2 go on. Larger values
                 ' return without any further log line.
                 If index >= pCarrCount Then
+                    m_MainForm.m_XGem.GetCarrierClose(pCarSvr)
                     Return
                 End If
                 nResult = m_MainForm.m_XGem.GetCarrierSlotMapStatus(pCarSvr, index, state)
@@ -63,6 +64,7 @@ Partial Public Class CMS
             AddMessage("[EQ ==> XGEM] CMSGetAllCarrierInfo Successfully.(Count : " & pCarrCount & ") (" & nResult & ")")
             If nResult = 0 Then
                 If index >= pCarrCount Then
+                    m_MainForm.m_XGem.GetCarrierClose(pCarSvr)
                     Return
                 End If
                 nResult = m_MainForm.m_XGem.GetCarrierAccessingStatus(pCarSvr, index, state)
@@ -102,6 +104,7 @@ Partial Public Class CMS
             AddMessage("[EQ ==> XGEM] CMSGetAllCarrierInfo Successfully.(Count : " & pCarrCount & ") (" & nResult & ")")
             If nResult = 0 Then
                 If index >= pCarrCount Then
+                    m_MainForm.m_XGem.GetCarrierClose(pCarSvr)
                     Return
                 End If
                 nResult = m_MainForm.m_XGem.GetCarrierContentsMapCount(pCarSvr, index, contentsMap)
@@ -150,6 +153,7 @@ Partial Public Class CMS
             AddMessage("[EQ ==> XGEM] CMSGetAllCarrierInfo Successfully.(Count : " & pCarrCount & ") (" & nResult & ")")
             If nResult = 0 Then
                 If index >= pCarrCount Then
+                    m_MainForm.m_XGem.GetCarrierClose(pCarSvr)
                     Return
                 End If
                 nResult = m_MainForm.m_XGem.GetCarrierUsage(pCarSvr, index, usage)
