@@ -240,7 +240,7 @@ Public Class STS
             m_lstMsg.BeginInvoke(CallBack, format)
         Else
             ' Each line is prefixed with the time down to milliseconds, e.g. "[14:03:07 042] ".
-            Dim sMsg As String = Date.Now.ToString("[HH:mm:ss fff] ") & String.Format(format)
+            Dim sMsg As String = Date.Now.ToString("[HH:mm:ss fff] ") & format
             m_lstMsg.Items.Add(sMsg)
             ' Keeps at most 100 lines: adding the 101st drops the oldest.
             If m_lstMsg.Items.Count > 100 Then
