@@ -107,10 +107,8 @@ Partial Public Class CMS
         Else
 
             Dim strData As String
-            ' The text is run through String.Format with no arguments, so any literal brace in it
-            ' must be doubled. Example line: "[14:05:09 123] [EQ ==> XGEM] Send Request Bind
-            ' successfully".
-            strData = DateTime.Now.ToString("[HH:mm:ss fff] ") & String.Format(format)
+            ' Example line: "[14:05:09 123] [EQ ==> XGEM] Send Request Bind successfully".
+            strData = DateTime.Now.ToString("[HH:mm:ss fff] ") & format
 
             m_lstMsg.Items.Add(strData)
 

@@ -230,7 +230,7 @@ Public Class EQSample
         If m_lstMsg.InvokeRequired Then
             m_lstMsg.BeginInvoke(New AddMessageCallBack(AddressOf AddMessage), New Object() {format})
         Else
-            m_lstMsg.Items.Add(DateTime.Now.ToString("[HH:mm:ss fff] ") & String.Format(format))
+            m_lstMsg.Items.Add(DateTime.Now.ToString("[HH:mm:ss fff] ") & format)
 
             ' Keeps at most 100 lines: adding the 101st drops the oldest.
             If m_lstMsg.Items.Count > 100 Then m_lstMsg.Items.RemoveAt(0)

@@ -347,9 +347,7 @@ Public Class PJ
         If m_lstMsg.InvokeRequired Then
             m_lstMsg.BeginInvoke(New AddMessageCallBack(AddressOf AddMessage), New Object() {[format]})
         Else
-            ' The text is used as a format string with no arguments. A literal brace must be
-            ' doubled, or String.Format throws.
-            sMessage = DateTime.Now.ToString("[HH:mm:ss fff] ") & String.Format(format)
+            sMessage = DateTime.Now.ToString("[HH:mm:ss fff] ") & format
             m_lstMsg.Items.Add(sMessage)
 
             ' Only one line is dropped per call, so the log holds at most 100 lines; the 101st add
