@@ -139,6 +139,12 @@ Public Class FormTests
                     m_engine.Execute("CMSReqCarrierIn id=17 <L <A ""LP1""> <A ""CAR01"">>")
                     UntilLogged(cms, "OnCMSReqCarrierIn : MsgId = 17, LocID = LP1, CarrierID = CAR01")
                     Until(Function() EngineLog().Contains("<- CMSRspCarrierIn type=2 id=17 value=0"))
+
+                    ' One load port is answered too, and a brace in a host's ID is logged as sent.
+                    m_engine.Execute("CMSReqChangeAccess id=18 <L <U1 1> <L <A ""LP1"">>>")
+                    Until(Function() EngineLog().Contains("<- CMSRspChangeAccess type=2 id=18"))
+                    m_engine.Execute("CMSReqCarrierIn id=19 <L <A ""LP1""> <A ""CAR{0}"">>")
+                    UntilLogged(cms, "CarrierID = CAR{0}")
                 End Sub)
     End Sub
 
