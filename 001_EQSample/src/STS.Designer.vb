@@ -62,13 +62,13 @@ Partial Class STS
         Me.btnSetTransportState = New System.Windows.Forms.Button()
         Me.cmbState2 = New System.Windows.Forms.ComboBox()
         Me.groupBox10 = New System.Windows.Forms.GroupBox()
-        Me.cmbBatchLocID2 = New System.Windows.Forms.ComboBox()
+        Me.cmbSubstID2 = New System.Windows.Forms.ComboBox()
         Me.cmbSubstLocID2 = New System.Windows.Forms.ComboBox()
         Me.groupBox2 = New System.Windows.Forms.GroupBox()
         Me.btnSetBatchProcessingState = New System.Windows.Forms.Button()
         Me.btnSetProcessingState = New System.Windows.Forms.Button()
         Me.cmbState3 = New System.Windows.Forms.ComboBox()
-        Me.cmbBatchLocID3 = New System.Windows.Forms.ComboBox()
+        Me.cmbSubstID3 = New System.Windows.Forms.ComboBox()
         Me.cmbSubstLocID3 = New System.Windows.Forms.ComboBox()
         Me.groupBox1 = New System.Windows.Forms.GroupBox()
         Me.groupBox3 = New System.Windows.Forms.GroupBox()
@@ -535,15 +535,15 @@ Partial Class STS
         Me.groupBox10.TabStop = False
         Me.groupBox10.Text = "6. Set Material Arrived"
         '
-        'cmbBatchLocID2
+        'cmbSubstID2
         '
-        Me.cmbBatchLocID2.FormattingEnabled = True
-        Me.cmbBatchLocID2.Items.AddRange(New Object() {"SUBSTID.01", "SUBSTID.02", "SUBSTID.03", "SUBSTID.04", "SUBSTID.05", "SUBSTID.06", "SUBSTID.07", "SUBSTID.08", "SUBSTID.09", "SUBSTID.10"})
-        Me.cmbBatchLocID2.Location = New System.Drawing.Point(14, 42)
-        Me.cmbBatchLocID2.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.cmbBatchLocID2.Name = "cmbBatchLocID2"
-        Me.cmbBatchLocID2.Size = New System.Drawing.Size(184, 20)
-        Me.cmbBatchLocID2.TabIndex = 1
+        Me.cmbSubstID2.FormattingEnabled = True
+        Me.cmbSubstID2.Items.AddRange(New Object() {"SUBSTID.01", "SUBSTID.02", "SUBSTID.03", "SUBSTID.04", "SUBSTID.05", "SUBSTID.06", "SUBSTID.07", "SUBSTID.08", "SUBSTID.09", "SUBSTID.10"})
+        Me.cmbSubstID2.Location = New System.Drawing.Point(14, 42)
+        Me.cmbSubstID2.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.cmbSubstID2.Name = "cmbSubstID2"
+        Me.cmbSubstID2.Size = New System.Drawing.Size(184, 20)
+        Me.cmbSubstID2.TabIndex = 1
         '
         'cmbSubstLocID2
         '
@@ -560,7 +560,7 @@ Partial Class STS
         Me.groupBox2.Controls.Add(Me.btnSetBatchProcessingState)
         Me.groupBox2.Controls.Add(Me.btnSetProcessingState)
         Me.groupBox2.Controls.Add(Me.cmbState3)
-        Me.groupBox2.Controls.Add(Me.cmbBatchLocID3)
+        Me.groupBox2.Controls.Add(Me.cmbSubstID3)
         Me.groupBox2.Controls.Add(Me.cmbSubstLocID3)
         Me.groupBox2.Location = New System.Drawing.Point(10, 323)
         Me.groupBox2.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
@@ -601,15 +601,15 @@ Partial Class STS
         Me.cmbState3.Size = New System.Drawing.Size(184, 20)
         Me.cmbState3.TabIndex = 2
         '
-        'cmbBatchLocID3
+        'cmbSubstID3
         '
-        Me.cmbBatchLocID3.FormattingEnabled = True
-        Me.cmbBatchLocID3.Items.AddRange(New Object() {"SUBSTID.01", "SUBSTID.02", "SUBSTID.03", "SUBSTID.04", "SUBSTID.05", "SUBSTID.06", "SUBSTID.07", "SUBSTID.08", "SUBSTID.09", "SUBSTID.10"})
-        Me.cmbBatchLocID3.Location = New System.Drawing.Point(14, 42)
-        Me.cmbBatchLocID3.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.cmbBatchLocID3.Name = "cmbBatchLocID3"
-        Me.cmbBatchLocID3.Size = New System.Drawing.Size(184, 20)
-        Me.cmbBatchLocID3.TabIndex = 1
+        Me.cmbSubstID3.FormattingEnabled = True
+        Me.cmbSubstID3.Items.AddRange(New Object() {"SUBSTID.01", "SUBSTID.02", "SUBSTID.03", "SUBSTID.04", "SUBSTID.05", "SUBSTID.06", "SUBSTID.07", "SUBSTID.08", "SUBSTID.09", "SUBSTID.10"})
+        Me.cmbSubstID3.Location = New System.Drawing.Point(14, 42)
+        Me.cmbSubstID3.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.cmbSubstID3.Name = "cmbSubstID3"
+        Me.cmbSubstID3.Size = New System.Drawing.Size(184, 20)
+        Me.cmbSubstID3.TabIndex = 1
         '
         'cmbSubstLocID3
         '
@@ -626,7 +626,7 @@ Partial Class STS
         Me.groupBox1.Controls.Add(Me.btnSetBatchTransportState)
         Me.groupBox1.Controls.Add(Me.btnSetTransportState)
         Me.groupBox1.Controls.Add(Me.cmbState2)
-        Me.groupBox1.Controls.Add(Me.cmbBatchLocID2)
+        Me.groupBox1.Controls.Add(Me.cmbSubstID2)
         Me.groupBox1.Controls.Add(Me.cmbSubstLocID2)
         Me.groupBox1.Location = New System.Drawing.Point(10, 165)
         Me.groupBox1.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
@@ -893,13 +893,13 @@ Partial Class STS
     Private WithEvents btnSetTransportState As System.Windows.Forms.Button
     Private WithEvents cmbState2 As System.Windows.Forms.ComboBox
     Private WithEvents groupBox10 As System.Windows.Forms.GroupBox
-    Private WithEvents cmbBatchLocID2 As System.Windows.Forms.ComboBox
+    Private WithEvents cmbSubstID2 As System.Windows.Forms.ComboBox
     Private WithEvents cmbSubstLocID2 As System.Windows.Forms.ComboBox
     Private WithEvents groupBox2 As System.Windows.Forms.GroupBox
     Private WithEvents btnSetBatchProcessingState As System.Windows.Forms.Button
     Private WithEvents btnSetProcessingState As System.Windows.Forms.Button
     Private WithEvents cmbState3 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbBatchLocID3 As System.Windows.Forms.ComboBox
+    Private WithEvents cmbSubstID3 As System.Windows.Forms.ComboBox
     Private WithEvents cmbSubstLocID3 As System.Windows.Forms.ComboBox
     Private WithEvents groupBox1 As System.Windows.Forms.GroupBox
     Private WithEvents groupBox3 As System.Windows.Forms.GroupBox

@@ -279,10 +279,9 @@ Public Class STS
     Private Sub btnSetTransportState_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetTransportState.Click
 
         Dim sSubstLocID As String = cmbSubstLocID2.Text
-        Dim sSubstrateID As String = cmbBatchLocID2.Text
+        Dim sSubstrateID As String = cmbSubstID2.Text
         ' The state number is the combo position. The items are listed 0, 1, 2 in order, so "1 -
         ' AtWork" gives 1. With nothing selected, SelectedIndex is -1 and that is what gets sent.
-        ' The substrate ID comes from cmbBatchLocID2, the combo that lists the substrate IDs.
         Dim nTransportState As Long = cmbState2.SelectedIndex
         Dim nRet As Long = m_MainForm.m_XGem.STSSetTransport(sSubstLocID, sSubstrateID, nTransportState)
         If nRet = 0 Then
@@ -321,7 +320,7 @@ Public Class STS
     Private Sub btnSetProcessingState_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetProcessingState.Click
 
         Dim sSubstLocID As String = cmbSubstLocID3.Text
-        Dim sSubstrateID As String = cmbBatchLocID3.Text
+        Dim sSubstrateID As String = cmbSubstID3.Text
         Dim nProcessingState As Long = cmbState3.SelectedIndex
         Dim nRet As Long = m_MainForm.m_XGem.STSSetProcessing(sSubstLocID, sSubstrateID, nProcessingState)
         If nRet = 0 Then

@@ -245,7 +245,7 @@ Public Class FormTests
         Program(Sub()
                     Dim sts As Form = Open("STS")
                     Ctl(sts, "cmbSubstLocID2").Text = "SUBLOC1"
-                    Ctl(sts, "cmbBatchLocID2").Text = "SUBSTID.01"
+                    Ctl(sts, "cmbSubstID2").Text = "SUBSTID.01"
                     Ctl(sts, "cmbState2").SelectedIndex = 1
                     Ctl(sts, "btnSetTransportState").PerformClick()
                     Ctl(sts, "btnGetSubstrateID").PerformClick()
