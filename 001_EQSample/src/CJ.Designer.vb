@@ -46,7 +46,7 @@ Partial Class CJ
         Me.label7 = New System.Windows.Forms.Label()
         Me.btnCJReqGetAllJobID = New System.Windows.Forms.Button()
         Me.btnCJDelJobInfo = New System.Windows.Forms.Button()
-        Me.brnCJGetAllJobInfo = New System.Windows.Forms.Button()
+        Me.btnCJGetAllJobInfo = New System.Windows.Forms.Button()
         Me.btnCJGetHOQJob = New System.Windows.Forms.Button()
         Me.btnCJDelAllJobInfo = New System.Windows.Forms.Button()
         Me.txtControlJobID7 = New System.Windows.Forms.TextBox()
@@ -327,15 +327,15 @@ Partial Class CJ
         Me.btnCJDelJobInfo.Text = "CJDelJobInfo"
         Me.btnCJDelJobInfo.UseVisualStyleBackColor = True
         '
-        'brnCJGetAllJobInfo
+        'btnCJGetAllJobInfo
         '
-        Me.brnCJGetAllJobInfo.Location = New System.Drawing.Point(16, 46)
-        Me.brnCJGetAllJobInfo.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.brnCJGetAllJobInfo.Name = "brnCJGetAllJobInfo"
-        Me.brnCJGetAllJobInfo.Size = New System.Drawing.Size(187, 28)
-        Me.brnCJGetAllJobInfo.TabIndex = 7
-        Me.brnCJGetAllJobInfo.Text = "CJGetAllJobInfo"
-        Me.brnCJGetAllJobInfo.UseVisualStyleBackColor = True
+        Me.btnCJGetAllJobInfo.Location = New System.Drawing.Point(16, 46)
+        Me.btnCJGetAllJobInfo.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.btnCJGetAllJobInfo.Name = "btnCJGetAllJobInfo"
+        Me.btnCJGetAllJobInfo.Size = New System.Drawing.Size(187, 28)
+        Me.btnCJGetAllJobInfo.TabIndex = 7
+        Me.btnCJGetAllJobInfo.Text = "CJGetAllJobInfo"
+        Me.btnCJGetAllJobInfo.UseVisualStyleBackColor = True
         '
         'btnCJGetHOQJob
         '
@@ -369,7 +369,7 @@ Partial Class CJ
         '
         Me.groupBox8.Controls.Add(Me.btnCJDelAllJobInfo)
         Me.groupBox8.Controls.Add(Me.btnCJReqGetAllJobID)
-        Me.groupBox8.Controls.Add(Me.brnCJGetAllJobInfo)
+        Me.groupBox8.Controls.Add(Me.btnCJGetAllJobInfo)
         Me.groupBox8.Controls.Add(Me.btnCJGetHOQJob)
         Me.groupBox8.Location = New System.Drawing.Point(479, 300)
         Me.groupBox8.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
@@ -703,7 +703,7 @@ Partial Class CJ
     Private WithEvents label7 As System.Windows.Forms.Label
     Private WithEvents btnCJReqGetAllJobID As System.Windows.Forms.Button
     Private WithEvents btnCJDelJobInfo As System.Windows.Forms.Button
-    Private WithEvents brnCJGetAllJobInfo As System.Windows.Forms.Button
+    Private WithEvents btnCJGetAllJobInfo As System.Windows.Forms.Button
     Private WithEvents btnCJGetHOQJob As System.Windows.Forms.Button
     Private WithEvents btnCJDelAllJobInfo As System.Windows.Forms.Button
     Private WithEvents txtControlJobID7 As System.Windows.Forms.TextBox

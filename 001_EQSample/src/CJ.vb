@@ -278,7 +278,7 @@ Public Class CJ
     End Sub
 
     ' Processing CJGetAllJobInfo & Sample Access Parser Data
-    Private Sub brnCJGetAllJobInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles brnCJGetAllJobInfo.Click
+    Private Sub btnCJGetAllJobInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCJGetAllJobInfo.Click
         Dim i, j As Integer
         Dim nAutoStart As Int64
         Dim nCountCJob As Int64

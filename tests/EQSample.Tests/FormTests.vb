@@ -229,7 +229,7 @@ Public Class FormTests
                     Ctl(cj, "cmbStartMethod1").SelectedIndex = 0
                     Ctl(cj, "txtProcessJobID1").Text = "PJ01"
                     Ctl(cj, "btnCJReqCreate").PerformClick()
-                    Ctl(cj, "brnCJGetAllJobInfo").PerformClick()
+                    Ctl(cj, "btnCJGetAllJobInfo").PerformClick()
                     Assert.Contains("Send GetCtrlJobID successfully CJobID=CJ01", Log(cj))
                     Assert.Contains("] PRJobID=PJ01" & vbLf, Log(cj))
 
